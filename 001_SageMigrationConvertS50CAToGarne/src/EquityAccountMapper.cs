@@ -1,0 +1,21 @@
+using System;
+using System.Diagnostics.CodeAnalysis;
+
+namespace Sage.Migration.Convert.S50_CA_To_Garnezo_CA
+{
+    /// <summary>
+    /// Every equity class maps to one category.
+    /// </summary>
+    [ExcludeFromCodeCoverage]
+    public class EquityAccountMapper : NominalAccountMapper
+    {
+        /// <summary>
+        /// Returns the S1 account category code  based on the s50 account class.
+        /// </summary>
+        public override string GetS1AccountCategoryCode(string s50AccountClass)
+        {
+            // The class is ignored and never parsed, so null or text input cannot throw here.
+            return "EQUITY";
+        }
+    }
+}

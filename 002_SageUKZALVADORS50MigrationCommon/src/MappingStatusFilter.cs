@@ -1,0 +1,12 @@
+namespace Sage.UK.ZALVADOR.S50.Migration.Common
+{
+    public enum MappingStatusFilter
+    {
+        /// <summary>
+        /// Filters grid rows by mapping state.
+        /// </summary>
+        ShowCompleteOnly,
+        ShowIncompleteOnly,
+        ShowAll
+    }
+}

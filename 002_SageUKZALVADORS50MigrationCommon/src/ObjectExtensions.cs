@@ -1,0 +1,18 @@
+namespace Sage.UK.ZALVADOR.S50.Migration.Common
+{
+	public static class ObjectExtensions
+	{
+		/// <summary>
+		/// Returns 0 for null, for text that does not parse, and for values outside the short
+		/// range, e.g. "40000".
+		/// </summary>
+		public static short ToShort( this object obj )
+		{
+			short result = 0;
+			if ( obj != null )
+				short.TryParse( obj.ToString(), out result );
+
+			return result;
+		}
+	}
+}

@@ -1,0 +1,50 @@
+''' <summary>
+''' There is one search: lNLAcct, an Integer, then sNLDept, a String.
+''' </summary>
+Public Interface IChartOfAccountsTable
+
+    Property lNLAcct() As Integer
+    Property sNLDept() As String
+    Property sDesc() As String
+    ''' <summary>
+    ''' Debit and credit are held apart, and no net balance property exists here.
+    ''' </summary>
+    Property cDrAmt() As Decimal
+    Property cCrAmt() As Decimal
+    Function RecordLengthIsValid() As Boolean
+    ''' <summary>
+    ''' Returns an Integer code. A False from Open, Find, Update, Insert or Zap carries no detail of
+    ''' its own.
+    ''' </summary>
+    Function GetLastError() As Integer
+    Function Clone() As IChartOfAccountsTable
+    Function CRC() As Integer
+    ReadOnly Property TableName() As String
+    ReadOnly Property Count() As Integer
+    ReadOnly Property Length() As Integer
+    Function ReIndex() As Boolean
+    ''' <summary>
+    ''' Only DataPath is required. FileName, OpenMode and TrxID are optional.
+    ''' </summary>
+    Function Open(ByVal DataPath As String, Optional ByVal FileName As String = "", Optional ByVal OpenMode As btrOpen = btrOpen.Normal, Optional ByVal TrxID As TransactionIds = TransactionIds.eTrxNone) As Boolean
+    Function Close() As Boolean
+    Sub SearchByKey0(ByVal lNLAcct As Integer, ByVal sNLDept As String)
+    Sub SearchByNLAcctNLDept(ByVal lNLAcct As Integer, ByVal sNLDept As String)
+    Sub PopulateKey0()
+    Function FindExact(Optional ByVal LockType As btrLock = btrLock.None) As Boolean
+    Function FindLessOrEqual(Optional ByVal LockType As btrLock = btrLock.None) As Boolean
+    Function FindLessThan(Optional ByVal LockType As btrLock = btrLock.None) As Boolean
+    Function FindLast(Optional ByVal LockType As btrLock = btrLock.None) As Boolean
+    Function FindPrevious(Optional ByVal LockType As btrLock = btrLock.None) As Boolean
+    Function FindNext(Optional ByVal LockType As btrLock = btrLock.None) As Boolean
+    Function FindFirst(Optional ByVal LockType As btrLock = btrLock.None) As Boolean
+    Function FindNearest(Optional ByVal LockType As btrLock = btrLock.None) As Boolean
+    Function Update() As Boolean
+    Function Insert() As Boolean
+    ''' <summary>
+    ''' Takes the concrete MTWCOA class, not an interface.
+    ''' </summary>
+    Function InsertFromSimilarTable(ByVal Table As MTWCOA) As Boolean
+    Function Zap() As Boolean
+
+End Interface

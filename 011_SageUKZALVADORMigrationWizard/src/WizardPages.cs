@@ -1,0 +1,39 @@
+namespace Sage.UK.ZALVADOR.Migration.Wizard
+{
+    /// <summary>
+    /// Hidden removes a wizard button, while Disabled leaves it visible but inactive.
+    /// </summary>
+    public enum ButtonState
+    {
+        Enabled,
+        Disabled,
+        Hidden,
+    }
+
+    /// <summary>
+    /// Declaration order gives the chapter sequence shown by the wizard.
+    /// </summary>
+    public enum Chapters
+    {
+        Welcome,
+        SelectCompany,
+        Settings,
+        Mappings,
+        Migrate
+    }
+		
+    public delegate void WizardPageOnUpdateDelegate(object source);
+
+    public delegate void WizardPageOnPageMovedDelegate(object source, PageMovedEventArgs pageMoved);
+
+    public delegate void WizardPageOnChapterMoved(object source, ChapterMovedEventArgs chapterMoved);
+
+    /// <summary>
+    /// The parameter carries the company name, despite its name.
+    /// </summary>
+    public delegate void WizardPageOnCompanySelected(object source, CompanySelectedEventArgs chapterMoved);
+
+    public delegate void WizardPageOnMigrationPathChanged(object source, MigrationPathEventArgs migrationPath);
+
+    public delegate void WizardPageOnPageSetLoaded(object source, MigrationPathEventArgs migrationPath);
+}
