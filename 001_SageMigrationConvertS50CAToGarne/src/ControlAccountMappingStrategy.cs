@@ -59,7 +59,7 @@ namespace Sage.Migration.Convert.S50_CA_To_Garnezo_CA
         {
             _conversionPlugin = conversionPlugin;
 
-            _accountTypeMappings = conversionPlugin.Mappers.FirstOrDefault(mapper => mapper.Type == MapperType.Account).Mappings;
+            _accountTypeMappings = conversionPlugin.Mappers.FirstOrDefault(mapper => mapper.Type == MapperType.NominalCodes).Mappings;
             
             // Keyed by the source account key. IncludeItem looks options up by their Id tag, so
             // the two must hold the same value.
@@ -123,7 +123,7 @@ namespace Sage.Migration.Convert.S50_CA_To_Garnezo_CA
             {
                 return;
             }
-            _accountTypeMappings = _conversionPlugin.Mappers.FirstOrDefault(mapper => mapper.Type == MapperType.Account).Mappings;
+            _accountTypeMappings = _conversionPlugin.Mappers.FirstOrDefault(mapper => mapper.Type == MapperType.NominalCodes).Mappings;
             _lookup = _accountTypeMappings.ToLookup(m => m.Key.Key);
         }
 
@@ -304,7 +304,7 @@ namespace Sage.Migration.Convert.S50_CA_To_Garnezo_CA
         {
             
             ReadOnlyDictionary<IIndexItem, IIndexItem> taxMappings = _conversionPlugin.Mappers.FirstOrDefault(
-                            mapper => mapper.Type == MapperType.TaxAccount).Mappings;
+                            mapper => mapper.Type == MapperType.TaxRatesForCanada).Mappings;
 
 
              try

@@ -119,8 +119,8 @@ namespace Sage.Migration.Convert.S50_CA_To_Garnezo_CA
         {
             _mappers = new List<IGenericMapper>();
             var builder = new MapperBuilder(Source.AsExportPlugin(), Target.AsImportPlugin(), this);
-            _mappers.Add(builder.GetMapper(MapperType.TradingTermsMap));
-            _mappers.Add(builder.GetMapper(MapperType.MapEverythingExportPlugin));
+            _mappers.Add(builder.GetMapper(MapperType.TaxRatesForCanada));
+            _mappers.Add(builder.GetMapper(MapperType.MigrationOptions));
         }
 
         /// <summary>
@@ -134,15 +134,15 @@ namespace Sage.Migration.Convert.S50_CA_To_Garnezo_CA
             bool activeSuppliersOnly = false;
             foreach (var mapper in stepModel.Mappers)
             {
-                if (mapper.Type == MapperType.MapEverythingExportPlugin)
+                if (mapper.Type == MapperType.MigrationOptions)
                 {
                     foreach (var x in mapper.Mappings.Keys)
                     {
-                        if (x.Key.Equals(EQuestionIds.q1.ToString()))
+                        if (x.Key.Equals(EQuestionIds.Accounts.ToString()))
                         {
-                            // The answer to q1 is stored as a string key and compared as a number
-                            // with the active-accounts option value.
-                            activeSuppliersOnly = (MigrationOptions.ActiveAccounts.ToShort() == System.Convert.ToInt32(mapper.Mappings[x].Key));
+                            // The answer to the accounts question is stored as a string key and compared
+                            // as a number with the exclude-inactive (active accounts) option value.
+                            activeSuppliersOnly = (MigrationOptions.AllAccounts_None.ToShort() == System.Convert.ToInt32(mapper.Mappings[x].Key));
                         }
                     }
                 }
@@ -159,9 +159,9 @@ namespace Sage.Migration.Convert.S50_CA_To_Garnezo_CA
             // type newMapper stays null.
             switch (type)
             {
-                case MapperType.ServicesMap:
-                case MapperType.StockItemMap:
-                case MapperType.PriceMap1:
+                case MapperType.NominalCodes:
+                case MapperType.ControlAccounts:
+                case MapperType.DefaultAccounts:
                     newMapper = builder.GetMapper(type);
                     break;
             }

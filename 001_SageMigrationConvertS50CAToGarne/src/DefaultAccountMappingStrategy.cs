@@ -35,13 +35,13 @@ namespace Sage.Migration.Convert.S50_CA_To_Garnezo_CA
             _conversionPlugin = conversionPlugin;
             // conversionPlugin must be non-null and must carry an Accounts mapper, or the ToLookup
             // below throws.
-            _accountTypeMappings = conversionPlugin.Mappers.FirstOrDefault(mapper => mapper.Type == MapperType.Accounts)?.Mappings;
+            _accountTypeMappings = conversionPlugin.Mappers.FirstOrDefault(mapper => mapper.Type == MapperType.NominalCodes)?.Mappings;
             // Keyed by source account key, so several account-type mappings for one key fall into
             // one group.
             _lookup = _accountTypeMappings.ToLookup(m => m.Key.Key);
             // Every control account except the bank account is kept off the option list.
-            _excludeControlAccounts = conversionPlugin.Mappers.FirstOrDefault(mapper => mapper.Type == MapperType.AccountControl)?.Mappings
-                .Where(x => System.Convert.ToInt32(x.Key.Key) != Sage1ControlAccountName.BANK_ACCOUNT.ToShort())
+            _excludeControlAccounts = conversionPlugin.Mappers.FirstOrDefault(mapper => mapper.Type == MapperType.ControlAccounts)?.Mappings
+                .Where(x => System.Convert.ToInt32(x.Key.Key) != Sage1ControlAccountName.BankChargesAndInterest.ToShort())
                 .Select(x => x.Value)
                 .ToList();
                 
@@ -72,10 +72,10 @@ namespace Sage.Migration.Convert.S50_CA_To_Garnezo_CA
 
             // Receivable, payable and the two deposit/prepayment accounts are always excluded from
             // the option list.
-            if (GetLinkedAccountID(Sage1DefaultAccountName.INVOICE_DUE.ToShort()) == optionItem.Key
-                || GetLinkedAccountID(Sage1DefaultAccountName.BILL_DUE.ToShort()) == optionItem.Key
-                || GetLinkedAccountID(Sage1DefaultAccountName.DEPOSITS_AND_PREPAID_ORDERS.ToShort()) == optionItem.Key
-                || GetLinkedAccountID(Sage1DefaultAccountName.PREPAYMENTS_AND_PREPAID_SUPPLIES.ToShort()) == optionItem.Key)
+            if (GetLinkedAccountID(Sage1DefaultAccountName.account_receivable_account_id.ToShort()) == optionItem.Key
+                || GetLinkedAccountID(Sage1DefaultAccountName.account_payable_account_id.ToShort()) == optionItem.Key
+                || GetLinkedAccountID(Sage1DefaultAccountName.receivable_deposits_and_prepaid_id.ToShort()) == optionItem.Key
+                || GetLinkedAccountID(Sage1DefaultAccountName.payable_prepayment_and_prepaid_id.ToShort()) == optionItem.Key)
             {
                 return false;
             }
@@ -115,10 +115,10 @@ namespace Sage.Migration.Convert.S50_CA_To_Garnezo_CA
         {
             // Unlike DefaultMapping, this throws NullReferenceException if there is no Accounts
             // mapper.
-            _accountTypeMappings = _conversionPlugin.Mappers.FirstOrDefault(mapper => mapper.Type == MapperType.Accounts).Mappings;
+            _accountTypeMappings = _conversionPlugin.Mappers.FirstOrDefault(mapper => mapper.Type == MapperType.NominalCodes).Mappings;
             _lookup = _accountTypeMappings.ToLookup(m => m.Key.Key);
-            _excludeControlAccounts = _conversionPlugin.Mappers.FirstOrDefault(mapper => mapper.Type == MapperType.AccountControl)?.Mappings
-                .Where(x => System.Convert.ToInt32(x.Key.Key) != Sage1ControlAccountName.BANK_ACCOUNT.ToShort())
+            _excludeControlAccounts = _conversionPlugin.Mappers.FirstOrDefault(mapper => mapper.Type == MapperType.ControlAccounts)?.Mappings
+                .Where(x => System.Convert.ToInt32(x.Key.Key) != Sage1ControlAccountName.BankChargesAndInterest.ToShort())
                 .Select(x => x.Value)
                 .ToList();
         }
@@ -190,32 +190,32 @@ namespace Sage.Migration.Convert.S50_CA_To_Garnezo_CA
         {
             switch (S1defaultAccountName)
             {
-                case (int)Sage1DefaultAccountName.BANK_CHARGES: // BANK_CHARGES
+                case (int)Sage1DefaultAccountName.bank_interest_charges_paid_ledger_account_id: // BANK_CHARGES
                     return Utility.GetDefaultAccount("BANK_CHARGES");
-                case (int)Sage1DefaultAccountName.INTEREST_ON_BANK_ACCOUNT: //INTEREST_ON_BANK_ACCOUNT
+                case (int)Sage1DefaultAccountName.bank_interest_received_ledger_account_id: //INTEREST_ON_BANK_ACCOUNT
                     return Utility.GetDefaultAccount("BANK_INTEREST_REV");
-                case (int)Sage1DefaultAccountName.SALES_DISCOUNTS_GRANTED:
-                case (int)Sage1DefaultAccountName.CUSTOMERS_SETTLEMENT_DISCOUNT:
+                case (int)Sage1DefaultAccountName.sales_discount_ledger_account_id:
+                case (int)Sage1DefaultAccountName.customer_receipt_discount_ledger_account_id:
                     return Utility.GetDefaultAccount("SALES_DISCOUNT");
-                case (int)Sage1DefaultAccountName.SUPPLIERS_SETTLEMENT_DISCOUNT_TAKEN:
-                case (int)Sage1DefaultAccountName.PURCHASE_DISCOUNTS: 
+                case (int)Sage1DefaultAccountName.vendor_payment_discount_ledger_account_id:
+                case (int)Sage1DefaultAccountName.purchase_discount_ledger_account_id: 
                     return Utility.GetDefaultAccount("PURCHASE_DISCOUNT");
-                case (int)Sage1DefaultAccountName.CURRENCY_GAINS:
-                case (int)Sage1DefaultAccountName.CURRENCY_LOSSES:
+                case (int)Sage1DefaultAccountName.exchange_rate_gains_ledger_account_id:
+                case (int)Sage1DefaultAccountName.exchange_rate_losses_ledger_account_id:
                     return Utility.GetDefaultAccount("CURRENCY_EXCHANGE");
-                case (int)Sage1DefaultAccountName.TURNOVER:
-                case (int)Sage1DefaultAccountName.OTHER_TURNOVER:
-                case (int)Sage1DefaultAccountName.CUSTOMERS_OVERPAYMENTS:
+                case (int)Sage1DefaultAccountName.sales_ledger_account_id:
+                case (int)Sage1DefaultAccountName.product_sales_ledger_account_id:
+                case (int)Sage1DefaultAccountName.service_sales_ledger_account_id:
                     return Utility.GetDefaultAccount("SALES");
-                case (int)Sage1DefaultAccountName.FREIGHT:
+                case (int)Sage1DefaultAccountName.carriage_ledger_account_id:
                     return Utility.GetDefaultAccount("FREIGHT_REVENUE");
-                case (int)Sage1DefaultAccountName.INVOICE_DUE:
+                case (int)Sage1DefaultAccountName.account_receivable_account_id:
                     return Utility.GetDefaultAccount("ACCOUNT_RECEIVABLE");
-                case (int)Sage1DefaultAccountName.BILL_DUE:
+                case (int)Sage1DefaultAccountName.account_payable_account_id:
                     return Utility.GetDefaultAccount("ACCOUNT_PAYABLE");
-                case (int)Sage1DefaultAccountName.DEPOSITS_AND_PREPAID_ORDERS:
+                case (int)Sage1DefaultAccountName.receivable_deposits_and_prepaid_id:
                     return Utility.GetDefaultAccount("RECEIVABLE_DEPOSITS_AND_PREPAID");
-                case (int)Sage1DefaultAccountName.PREPAYMENTS_AND_PREPAID_SUPPLIES:
+                case (int)Sage1DefaultAccountName.payable_prepayment_and_prepaid_id:
                     return Utility.GetDefaultAccount("PAYABLE_PREPAYMENT_AND_PREPAID");
             }
 
@@ -235,7 +235,7 @@ namespace Sage.Migration.Convert.S50_CA_To_Garnezo_CA
             }
             int id = System.Convert.ToInt32(S1defaultAccountName);
 
-            return (id == (int)Sage1DefaultAccountName.CURRENCY_GAINS || id == (int)Sage1DefaultAccountName.CURRENCY_LOSSES);
+            return (id == (int)Sage1DefaultAccountName.exchange_rate_gains_ledger_account_id || id == (int)Sage1DefaultAccountName.exchange_rate_losses_ledger_account_id);
         }
 
         private IEnumerable<string> GetMatchList(IIndexItem item, string tagname)

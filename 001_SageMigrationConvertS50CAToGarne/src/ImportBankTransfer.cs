@@ -25,7 +25,7 @@ namespace Sage.Migration.Convert.S50_CA_To_Garnezo_CA
         #region Fields
 
         private List<BankDeposit> _bankDepositList;
-        private List<CA.SSB.S1.Migration.XMLImport.Entities.BankTransfer> _bankTransferList;
+        private List<CA.ZALVADOR.S1.Migration.XMLImport.Entities.BankTransfer> _bankTransferList;
         private List<Journal> _journalList;
 
         #endregion
@@ -38,7 +38,7 @@ namespace Sage.Migration.Convert.S50_CA_To_Garnezo_CA
         protected override void ResetEntities()
         {
             _bankDepositList = new List<BankDeposit>();
-            _bankTransferList = new List<CA.SSB.S1.Migration.XMLImport.Entities.BankTransfer>();
+            _bankTransferList = new List<CA.ZALVADOR.S1.Migration.XMLImport.Entities.BankTransfer>();
             _journalList = new List<Journal>();
         }
 
@@ -49,7 +49,7 @@ namespace Sage.Migration.Convert.S50_CA_To_Garnezo_CA
             if (bankTransfer == null)
                 return false;
 
-            CA.SSB.S1.Migration.XMLImport.Entities.BankTransfer transfer = null;
+            CA.ZALVADOR.S1.Migration.XMLImport.Entities.BankTransfer transfer = null;
             BankDeposit bankDeposit = null;
             // The deposit test is checked first because every deposit also meets the bank-to-bank
             // condition used for transfers.
@@ -78,7 +78,7 @@ namespace Sage.Migration.Convert.S50_CA_To_Garnezo_CA
             }
             else if (IsBankTransfer(bankTransfer))
             {
-                transfer = new CA.SSB.S1.Migration.XMLImport.Entities.BankTransfer();
+                transfer = new CA.ZALVADOR.S1.Migration.XMLImport.Entities.BankTransfer();
 
                 transfer.id = BelviVanImportHelper.GetItemId(BelviVanImportHelper.DataPrefix.FundsTransfer, bankTransfer.JournalId.ToString());
                 transfer.amount = Math.Abs(bankTransfer.FromAmount);
@@ -91,7 +91,7 @@ namespace Sage.Migration.Convert.S50_CA_To_Garnezo_CA
                 {
                     // Created here for the same reason: SaveEntity adds to this list without
                     // checking for null.
-                    Entity.business.bank_transfers = new List<CA.SSB.S1.Migration.XMLImport.Entities.BankTransfer>();
+                    Entity.business.bank_transfers = new List<CA.ZALVADOR.S1.Migration.XMLImport.Entities.BankTransfer>();
                 }
 
                 Validate(transfer, transfer.description);
@@ -189,7 +189,7 @@ namespace Sage.Migration.Convert.S50_CA_To_Garnezo_CA
 
             if (_bankTransferList != null)
             {
-                foreach (CA.SSB.S1.Migration.XMLImport.Entities.BankTransfer bankTransfer in _bankTransferList)
+                foreach (CA.ZALVADOR.S1.Migration.XMLImport.Entities.BankTransfer bankTransfer in _bankTransferList)
                 {
                     Entity.business.bank_transfers.Add(bankTransfer);
                 }

@@ -4,14 +4,14 @@ namespace Sage.Migration.Convert.S50_CA_To_Garnezo_CA
     using System.Collections.Generic;
     using System.Linq;
     using System.Xml.Serialization;
-    using CA.SSB.S1.Migration.XMLImport.Entities;
-    using UK.SSB.S50.Migration.Common;
-    using UK.SSB.S50.Migration.Common.Resources;
-    using CA.SSB.S1.Migration.XMLImport;
-    using CA.SSB.S1.Migration.XMLImport.Helper;
-    using CA.SSB.S1.Migration.XMLImport.Modifier;
-    using CA.SSB.S1.Migration.XMLImport.Validation;
-    using CA.SSB.S50.Migration.S50;
+    using CA.ZALVADOR.S1.Migration.XMLImport.Entities;
+    using UK.ZALVADOR.S50.Migration.Common;
+    using UK.ZALVADOR.S50.Migration.Common.Resources;
+    using CA.ZALVADOR.S1.Migration.XMLImport;
+    using CA.ZALVADOR.S1.Migration.XMLImport.Helper;
+    using CA.ZALVADOR.S1.Migration.XMLImport.Modifier;
+    using CA.ZALVADOR.S1.Migration.XMLImport.Validation;
+    using CA.ZALVADOR.S50.Migration.S50;
     using System.Collections.ObjectModel;
     using System.Reflection;
     using Importers;
@@ -294,7 +294,7 @@ namespace Sage.Migration.Convert.S50_CA_To_Garnezo_CA
         protected string GetMappedDefaultAccount(string defaultAccountName)
         {
             // Receivable
-            KeyValuePair<IIndexItem, IIndexItem> mapping = this.GetMapper(MapperType.MapDefaults).Where(m =>
+            KeyValuePair<IIndexItem, IIndexItem> mapping = this.GetMapper(MapperType.DefaultAccounts).Where(m =>
                 (m.Key == null ? null : m.Key.Key) == defaultAccountName).FirstOrDefault();
 
             // FirstOrDefault on a dictionary yields a pair with null key and value when nothing
@@ -331,7 +331,7 @@ namespace Sage.Migration.Convert.S50_CA_To_Garnezo_CA
             }
 
             // Other account types exported as CONTROL_ACCOUNT
-            KeyValuePair<IIndexItem, IIndexItem> mapping = this.GetMapper(MapperType.MapAccounts).Where(m =>
+            KeyValuePair<IIndexItem, IIndexItem> mapping = this.GetMapper(MapperType.ControlAccounts).Where(m =>
                 (m.Value == null ? null : m.Value.Key) == accountId).FirstOrDefault();
 
             // The lookup is reversed here: the match is on the mapped target key, and the control
@@ -352,7 +352,7 @@ namespace Sage.Migration.Convert.S50_CA_To_Garnezo_CA
         {
             // "CREATENEW" as a target marks an account to be created, and the source item's
             // "Value" tag names it.
-            return this.GetMapper(MapperType.MapAccounts).Where(m =>
+            return this.GetMapper(MapperType.ControlAccounts).Where(m =>
                     "CREATENEW".Equals((m.Value == null ? null : m.Value.Key))).Select(m => m.Key.TagValue("Value")).ToList();
         }
 
@@ -363,7 +363,7 @@ namespace Sage.Migration.Convert.S50_CA_To_Garnezo_CA
         protected List<string> GetNewDefaultAccountNames()
         {
             // Default accounts take their new names from the "Description" tag instead of "Value".
-            return this.GetMapper(MapperType.MapDefaults).Where(m =>
+            return this.GetMapper(MapperType.DefaultAccounts).Where(m =>
                     "CREATENEW".Equals((m.Value == null ? null : m.Value.Key))).Select(m => m.Key.TagValue("Description")).ToList();
         }
 
@@ -374,7 +374,7 @@ namespace Sage.Migration.Convert.S50_CA_To_Garnezo_CA
         /// <returns>Returns a value indicating whether the account exists.</returns>
         protected bool AccountIdExists(string accountId)
         {
-            KeyValuePair<IIndexItem, IIndexItem> mapping = this.GetMapper(MapperType.MapSchemeAccountNo)
+            KeyValuePair<IIndexItem, IIndexItem> mapping = this.GetMapper(MapperType.NominalCodes)
                 .Where(m => (m.Key == null ? null : m.Key.Key) == accountId).FirstOrDefault();
             // An id found in the scheme mapper counts as existing even if no ledger account has
             // been exported for it yet.
@@ -428,7 +428,7 @@ namespace Sage.Migration.Convert.S50_CA_To_Garnezo_CA
         protected string GetMappedAccountType(string accountId)
         {
             //Search and return the Mapped Account Type
-            KeyValuePair<IIndexItem, IIndexItem> mapping = this.GetMapper(MapperType.MapSchemeAccountNo)
+            KeyValuePair<IIndexItem, IIndexItem> mapping = this.GetMapper(MapperType.NominalCodes)
                 .Where(m => (m.Key == null ? null : m.Key.Key) == accountId).FirstOrDefault();
 
             if (mapping.Value == null)
@@ -443,7 +443,7 @@ namespace Sage.Migration.Convert.S50_CA_To_Garnezo_CA
 
         protected string GetMappedTaxProfile(string s50TaxProfileId)
         {
-            KeyValuePair<IIndexItem, IIndexItem> mapping = this.GetMapper(MapperType.MapTaxRates).Where(m =>
+            KeyValuePair<IIndexItem, IIndexItem> mapping = this.GetMapper(MapperType.TaxRatesForCanada).Where(m =>
                 (m.Key == null ? null : m.Key.Key) == s50TaxProfileId).FirstOrDefault();
 
             if (mapping.Value == null)

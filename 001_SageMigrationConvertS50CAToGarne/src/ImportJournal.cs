@@ -19,7 +19,7 @@ namespace Sage.Migration.Convert.S50_CA_To_Garnezo_CA
         /// <summary>
         /// Local list member
         /// </summary>
-        private List<CA.SSB.S1.Migration.XMLImport.Entities.Journal> _journalList;
+        private List<CA.ZALVADOR.S1.Migration.XMLImport.Entities.Journal> _journalList;
         #endregion
 
         #region Public Method
@@ -29,17 +29,17 @@ namespace Sage.Migration.Convert.S50_CA_To_Garnezo_CA
         /// </summary>        
         /// <param name="data">Journal object</param>
         /// <returns>Result object</returns>
-        public CA.SSB.S1.Migration.XMLImport.Entities.Journal ConvertJournal(Journal data)
+        public CA.ZALVADOR.S1.Migration.XMLImport.Entities.Journal ConvertJournal(Journal data)
         {
             if (data == null)
             {
                 return null;
             }
 
-            CA.SSB.S1.Migration.XMLImport.Entities.Journal journal = new CA.SSB.S1.Migration.XMLImport.Entities.Journal();
+            CA.ZALVADOR.S1.Migration.XMLImport.Entities.Journal journal = new CA.ZALVADOR.S1.Migration.XMLImport.Entities.Journal();
 
             // Journal --- > Journal
-            journal = new CA.SSB.S1.Migration.XMLImport.Entities.Journal
+            journal = new CA.ZALVADOR.S1.Migration.XMLImport.Entities.Journal
             {
                 id = ConvertHelper.GetJournalId(data.Id.ToString(), data.Date),
                 date = GetDate(data.Date),
@@ -49,12 +49,12 @@ namespace Sage.Migration.Convert.S50_CA_To_Garnezo_CA
             // A journal with no source lines keeps journal_lines null.
             if (journal.journal_lines == null && data.JournalLines.Count() > 0)
             {
-                journal.journal_lines = new List<CA.SSB.S1.Migration.XMLImport.Entities.JournalLine>();
+                journal.journal_lines = new List<CA.ZALVADOR.S1.Migration.XMLImport.Entities.JournalLine>();
             }
 
             foreach (var jLine in data.JournalLines)
             {
-                var aJournalLine = new CA.SSB.S1.Migration.XMLImport.Entities.JournalLine
+                var aJournalLine = new CA.ZALVADOR.S1.Migration.XMLImport.Entities.JournalLine
                 {
                     id = ConvertHelper.GetLineNumberId(journal.id, jLine.LineNum.ToString()),
                     ledger_account_id = GetLedgerAccountId(jLine.AccountID),
@@ -88,7 +88,7 @@ namespace Sage.Migration.Convert.S50_CA_To_Garnezo_CA
         /// <see cref="ImportEntityBase.ResetEntities"/>
         protected override void ResetEntities()
         {
-            _journalList = new List<CA.SSB.S1.Migration.XMLImport.Entities.Journal>();
+            _journalList = new List<CA.ZALVADOR.S1.Migration.XMLImport.Entities.Journal>();
         }
 
         /// <summary>
@@ -122,7 +122,7 @@ namespace Sage.Migration.Convert.S50_CA_To_Garnezo_CA
             // make it sure business.journals is already initialized
             if (Entity.business.journals == null)
             {
-                Entity.business.journals = new List<CA.SSB.S1.Migration.XMLImport.Entities.Journal>();
+                Entity.business.journals = new List<CA.ZALVADOR.S1.Migration.XMLImport.Entities.Journal>();
             }
 
             var journal = ConvertJournal(item);
@@ -165,7 +165,7 @@ namespace Sage.Migration.Convert.S50_CA_To_Garnezo_CA
             }
         }
 
-        protected bool ValidateLedgerAccounts(CA.SSB.S1.Migration.XMLImport.Entities.Journal item)
+        protected bool ValidateLedgerAccounts(CA.ZALVADOR.S1.Migration.XMLImport.Entities.Journal item)
         {
             // Every line is checked before returning, so all missing accounts in the journal are
             // reported, not just the first.

@@ -140,7 +140,7 @@ namespace Sage.Migration.Convert.S50_CA_To_Garnezo_CA
             _nominalAccountOpeningBalanceList = new List<xmlImport.OpeningBalanceJournalLine>();
         }
 
-        protected override void VerifyPreCondition(UK.SSB.S50.Migration.Common.ISourceEntity source)
+        protected override void VerifyPreCondition(UK.ZALVADOR.S50.Migration.Common.ISourceEntity source)
         {
             NominalAccount data = source as NominalAccount;
             if (data == null)
@@ -166,7 +166,7 @@ namespace Sage.Migration.Convert.S50_CA_To_Garnezo_CA
         /// </summary>
         /// <param name="source"></param>
         /// <returns></returns>
-        protected override bool ProcessEntity(UK.SSB.S50.Migration.Common.ISourceEntity source)
+        protected override bool ProcessEntity(UK.ZALVADOR.S50.Migration.Common.ISourceEntity source)
         {
             NominalAccount data = source as NominalAccount;
 
@@ -231,7 +231,7 @@ namespace Sage.Migration.Convert.S50_CA_To_Garnezo_CA
         /// This method saves all the accounts and opening balances that were created for the entity
         /// </summary>
         /// <param name="source"></param>
-        protected override void SaveEntity(UK.SSB.S50.Migration.Common.ISourceEntity source)
+        protected override void SaveEntity(UK.ZALVADOR.S50.Migration.Common.ISourceEntity source)
         {
             // Everything gathered for this entity is appended to the shared business object. The
             // lists are recreated in ResetEntities, so each entity is added once.

@@ -478,7 +478,7 @@ namespace Sage.Migration.Convert.S50_CA_To_Garnezo_CA
                 bankAccountNo = data.BankAccountNo = ConvertHelper.FindBankAccountInJournalEntries(Entity, data.JournalId.ToString(), data.Date, data.Amount, accountIds);
 
                 // if payment method is Credit Card and until now we don't find a bank account.
-                if (string.IsNullOrEmpty(bankAccountNo) && data.PaymentMethod == Sage.CA.ZALVADOR.S50.Migration.S50.S50PaymentMethod.Creditcard)
+                if (string.IsNullOrEmpty(bankAccountNo) && data.PaymentMethod == Sage.CA.ZALVADOR.S50.Migration.S50.S50PaymentMethod.CREDITCARD)
                 {
                     // find the bank and fee account, #60406
                     string cardAccountId;

@@ -371,7 +371,7 @@ namespace Sage.Migration.Convert.S50_CA_To_Garnezo_CA
                 // With no bank account given, the account is looked up in the source journal
                 // entries by amount; the result is stored back for later steps.
                 bankAccountCode = data.BankAccountNo = ConvertHelper.FindBankAccountInJournalEntries(Entity, data.JournalId.ToString(), data.JournalDate, payment.total_amount.Value, accounts);
-                if (string.IsNullOrEmpty(bankAccountCode) && data.PaymentMethod == S50PaymentMethod.CreditCard)
+                if (string.IsNullOrEmpty(bankAccountCode) && data.PaymentMethod == S50PaymentMethod.CREDITCARD)
                 {
                     string bankAccountCode2;
                     decimal ccFeeAmt;
@@ -450,7 +450,7 @@ namespace Sage.Migration.Convert.S50_CA_To_Garnezo_CA
             {
                 List<string> accounts = data.LineItems.Where(x => x.TotalLineAmount != 0).Select(x => x.AccountNo).ToList();
                 bankAccountCode = ConvertHelper.FindBankAccountInJournalEntries(Entity, data.JournalId.ToString(), data.JournalDate, amount, accounts);
-                if (string.IsNullOrEmpty(bankAccountCode) && data.PaymentMethod == S50PaymentMethod.CreditCard)
+                if (string.IsNullOrEmpty(bankAccountCode) && data.PaymentMethod == S50PaymentMethod.CREDITCARD)
                 {
                     string bankAccountCode2;
                     decimal ccFeeAmt;
@@ -695,7 +695,7 @@ namespace Sage.Migration.Convert.S50_CA_To_Garnezo_CA
                 decimal amount = -(refund.total_amount.Value + discountAmt);
                 List<string> accounts = data.LineItems.Where(x => x.TotalLineAmount != 0).Select(x => x.AccountNo).ToList();
                 bankAccountCode = data.BankAccountNo = ConvertHelper.FindBankAccountInJournalEntries(Entity, data.JournalId.ToString(), data.JournalDate, amount, accounts);
-                if (string.IsNullOrEmpty(bankAccountCode) && data.PaymentMethod == S50PaymentMethod.CreditCard)
+                if (string.IsNullOrEmpty(bankAccountCode) && data.PaymentMethod == S50PaymentMethod.CREDITCARD)
                 {
                     string bankAccountCode2;
                     decimal ccFeeAmt;

@@ -497,7 +497,7 @@ namespace Sage.Migration.Convert.S50_CA_To_Garnezo_CA
                         lineItemsAccountNos.ToList());
                 // The credit card fallback runs only when the plain match fails. A found card bank
                 // account and fee produce a separate fee journal.
-                if (string.IsNullOrEmpty(bankAccountId) && data.PaymentMethod == Sage.CA.ZALVADOR.S50.Migration.S50.S50PaymentMethod.Creditcard)
+                if (string.IsNullOrEmpty(bankAccountId) && data.PaymentMethod == Sage.CA.ZALVADOR.S50.Migration.S50.S50PaymentMethod.CREDITCARD)
                 {
                     bankAccountId = data.BankAccountNo =
                         ConvertHelper.FindCreditCardBankAndFeeInJournalEntries(
@@ -610,7 +610,7 @@ namespace Sage.Migration.Convert.S50_CA_To_Garnezo_CA
                         data.JournalDate,
                         remainingBalanceToRemove,
                         lineItemsAccountNos.ToList());
-                if (string.IsNullOrEmpty(bankAccountId) && data.PaymentMethod == Sage.CA.ZALVADOR.S50.Migration.S50.S50PaymentMethod.Creditcard)
+                if (string.IsNullOrEmpty(bankAccountId) && data.PaymentMethod == Sage.CA.ZALVADOR.S50.Migration.S50.S50PaymentMethod.CREDITCARD)
                 {
                     bankAccountId =
                         ConvertHelper.FindCreditCardBankAndFeeInJournalEntries(
@@ -904,7 +904,7 @@ namespace Sage.Migration.Convert.S50_CA_To_Garnezo_CA
                         data.JournalDate,
                         remainingBalanceToRemove,
                         lineItemsAccountNos.ToList());
-                if (string.IsNullOrEmpty(bankAccountId) && data.PaymentMethod == Sage.CA.ZALVADOR.S50.Migration.S50.S50PaymentMethod.Creditcard)
+                if (string.IsNullOrEmpty(bankAccountId) && data.PaymentMethod == Sage.CA.ZALVADOR.S50.Migration.S50.S50PaymentMethod.CREDITCARD)
                 {
                     bankAccountId = data.BankAccountNo =
                         ConvertHelper.FindCreditCardBankAndFeeInJournalEntries(

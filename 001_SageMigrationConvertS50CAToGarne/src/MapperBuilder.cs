@@ -45,18 +45,18 @@ namespace Sage.Migration.Convert.S50_CA_To_Garnezo_CA
         {
             switch (type)
             {
-                case MapperType.ControlAccount:
-                    return _sourcePlugin.GetDataProvider(MapperType.ControlAccount);
-                case MapperType.DefaultAccount:
-                    return _sourcePlugin.GetDataProvider(MapperType.DefaultAccount);
-                case MapperType.NominalAccount:
-                    return _sourcePlugin.GetDataProvider(MapperType.NominalAccount);
+                case MapperType.ControlAccounts:
+                    return _sourcePlugin.GetDataProvider(MapperType.ControlAccounts);
+                case MapperType.DefaultAccounts:
+                    return _sourcePlugin.GetDataProvider(MapperType.DefaultAccounts);
+                case MapperType.NominalCodes:
+                    return _sourcePlugin.GetDataProvider(MapperType.NominalCodes);
                 // Migration option questions are built locally rather than read from the source
                 // plugin.
-                case MapperType.MigrationOption:
+                case MapperType.MigrationOptions:
                     return new MigrationOptionQuestionProvider(false);
-                case MapperType.TaxRate:
-                    return _sourcePlugin.GetDataProvider(MapperType.TaxRate);
+                case MapperType.TaxRatesForCanada:
+                    return _sourcePlugin.GetDataProvider(MapperType.TaxRatesForCanada);
                 default:
                     return _sourcePlugin.GetDataProvider(type);
             }
@@ -70,16 +70,16 @@ namespace Sage.Migration.Convert.S50_CA_To_Garnezo_CA
         {
             switch (type)
             {
-                case MapperType.ControlAccount:
-                    return _targetPlugin.GetDataProvider(MapperType.ControlAccount);
-                case MapperType.DefaultAccount:
-                    return _targetPlugin.GetDataProvider(MapperType.DefaultAccount);
-                case MapperType.NominalAccount:
-                    return _targetPlugin.GetDataProvider(MapperType.NominalAccount);
-                case MapperType.MigrationOption:
+                case MapperType.ControlAccounts:
+                    return _targetPlugin.GetDataProvider(MapperType.ControlAccounts);
+                case MapperType.DefaultAccounts:
+                    return _targetPlugin.GetDataProvider(MapperType.DefaultAccounts);
+                case MapperType.NominalCodes:
+                    return _targetPlugin.GetDataProvider(MapperType.NominalCodes);
+                case MapperType.MigrationOptions:
                     return new MigrationOptionAnswerProvider(false, TargetName);
-                case MapperType.TaxRate:
-                    return _targetPlugin.GetDataProvider(MapperType.TaxRate);
+                case MapperType.TaxRatesForCanada:
+                    return _targetPlugin.GetDataProvider(MapperType.TaxRatesForCanada);
                 default:
                     return _targetPlugin.GetDataProvider(type);
             }
@@ -93,15 +93,15 @@ namespace Sage.Migration.Convert.S50_CA_To_Garnezo_CA
         {
             switch (type)
             {
-                case MapperType.ControlAccount:
+                case MapperType.ControlAccounts:
                     return new ControlAccountMapperMetaData(SourceName, TargetName);
-                case MapperType.DefaultAccount:
+                case MapperType.DefaultAccounts:
                     return new DefaultAccountMapperMetaData(SourceName, TargetName);
-                case MapperType.NominalAccount:
+                case MapperType.NominalCodes:
                     return new NominalAccountMapperMetaData(SourceName, TargetName);
-                case MapperType.MigrationOption:
+                case MapperType.MigrationOptions:
                     return new MigrationOptionMapperMetadata(SourceName, TargetName);
-                case MapperType.TaxRate:
+                case MapperType.TaxRatesForCanada:
                     return new TaxRateMapperMetadata_CA(SourceName, TargetName);
                 default:
                     return null;
@@ -115,15 +115,15 @@ namespace Sage.Migration.Convert.S50_CA_To_Garnezo_CA
         {
             switch (type)
             {
-                case MapperType.ControlAccount:
+                case MapperType.ControlAccounts:
                     return new ControlAccountMappingStrategy();
-                case MapperType.DefaultAccount:
+                case MapperType.DefaultAccounts:
                     return new DefaultAccountMappingStrategy();
-                case MapperType.NominalAccount:
+                case MapperType.NominalCodes:
                     return new NominalAccountMappingStrategy();
-                case MapperType.MigrationOption:
+                case MapperType.MigrationOptions:
                     return new MigrationOptionsMappingStrategy();
-                case MapperType.TaxRate:
+                case MapperType.TaxRatesForCanada:
                     return new TaxProfileMappingStrategy();
                 default:
                     throw new ArgumentException("Invalid Mapper Type");
@@ -140,7 +140,7 @@ namespace Sage.Migration.Convert.S50_CA_To_Garnezo_CA
         /// </summary>
         private bool SwitchFlag(MapperType type)
         {
-            return type == MapperType.ControlAccount || type == MapperType.DefaultAccount;
+            return type == MapperType.ControlAccounts || type == MapperType.DefaultAccounts;
         }
 
         /// <summary>
@@ -149,7 +149,7 @@ namespace Sage.Migration.Convert.S50_CA_To_Garnezo_CA
         /// </summary>
         private bool IncludeCreateNewItem(MapperType type)
         {
-            return type == MapperType.ControlAccount || type == MapperType.DefaultAccount;
+            return type == MapperType.ControlAccounts || type == MapperType.DefaultAccounts;
         }
 
         /// <summary>

@@ -43,24 +43,24 @@ namespace Sage.Migration.Convert.S50_CA_To_Garnezo_CA
             // The record-type key must match one of these cases exactly, including case.
             switch (fixedItem.Key)
             {
-                case ("Account"):
-                    return GetOptionItem(MigrationOptions.NominalLedgerAccountOverwriteAndUpdate, optionList);
+                case ("Accounts"):
+                    return GetOptionItem(MigrationOptions.AllAccounts_Migrate, optionList);
 
 
                 case ("Customer"):
-                    return GetOptionItem(MigrationOptions.CustomerOverwriteAndUpdate, optionList);
+                    return GetOptionItem(MigrationOptions.AllCustomers_Migrate, optionList);
 
 
                 case "Supplier":
-                    return GetOptionItem(MigrationOptions.SupplierOverwriteAndUpdate, optionList);
+                    return GetOptionItem(MigrationOptions.AllSuppliers_Migrate, optionList);
 
 
-                case "Product":
-                    return GetOptionItem(MigrationOptions.ProductOverwriteAndUpdate, optionList);
+                case "Inventory":
+                    return GetOptionItem(MigrationOptions.AllInventoryItems_Migrate, optionList);
 
 
-                case "Employees":
-                    return GetOptionItem(MigrationOptions.EmployeeOverwriteAndUpdate, optionList);
+                case "Employee":
+                    return GetOptionItem(MigrationOptions.AllEmployees_Migrate, optionList);
             }
 
             // Any other record type throws, so a new record type needs a case here.

@@ -1,28 +1,31 @@
 using System;
 using Sage.UK.ZALVADOR.S50.Migration.Common;
 
-/// <summary>
-/// Every member accepts its input and reports success without doing anything, so it can stand
-/// wherever an importer is required but no output is wanted.
-/// </summary>
-public class NullImporterBase : IImporter2
+namespace Sage.Migration.Convert.S50_CA_To_Garnezo_CA
 {
-    #region IImporter2 Members
-
-    public bool Import(ISourceEntity source)
+    /// <summary>
+    /// Every member accepts its input and reports success without doing anything, so it can stand
+    /// wherever an importer is required but no output is wanted.
+    /// </summary>
+    public class NullImporterBase : IImporter2
     {
-        return true;
-    }
+        #region IImporter2 Members
 
-    public bool LogError(object message, string currentRef = "", Exception ex = null)
-    {
-        return true;
-    }
+        public bool Import(ISourceEntity source)
+        {
+            return true;
+        }
 
-    public bool Rollback()
-    {
-        return true;
-    }
+        public bool LogError(object message, string currentRef = "", Exception ex = null)
+        {
+            return true;
+        }
 
-    #endregion
+        public bool Rollback()
+        {
+            return true;
+        }
+
+        #endregion
+    }
 }

@@ -1,4 +1,3 @@
-using Sage.UK.ZALVADOR.S50.Migration.Common.Common;
 using System.Xml;
 using System.Xml.Serialization;
 

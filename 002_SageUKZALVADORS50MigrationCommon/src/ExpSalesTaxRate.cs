@@ -1,7 +1,6 @@
 using System;
 using System.Collections.Generic;
 using System.Globalization;
-using Sage.UK.ZALVADOR.S50.Migration.Common.Common;
 using System.Xml;
 using System.Xml.Serialization;
 

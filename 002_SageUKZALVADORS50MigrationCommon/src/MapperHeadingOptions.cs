@@ -7,6 +7,9 @@ namespace Sage.UK.ZALVADOR.S50.Migration.Common
         /// </summary>
         UseHeadingOnly,
         UseProductNamePrefixes,
-        UseSourceAndTargetPrefixes
+        UseSourceAndTargetPrefixes,
+        WithoutSourceAndTargetPrefixes,
+        Source,
+        Destination
         }
     }

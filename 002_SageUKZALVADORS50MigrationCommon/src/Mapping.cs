@@ -3,8 +3,6 @@ using System.Globalization;
 using System.Xml;
 using System.Xml.Linq;
 using System.Xml.XPath;
-using Sage.UK.ZALVADOR.S50.Migration.Common.CodeMapping;
-using Sage.UK.ZALVADOR.S50.Migration.Common.CodeMapping.Sage50;
 
 // ReSharper disable once CheckNamespace
 namespace Sage.UK.ZALVADOR.S50.Migration.Common
@@ -44,7 +42,18 @@ namespace Sage.UK.ZALVADOR.S50.Migration.Common
             NominalCodes,
             Departments,
             Employees,
-            Transactions
+            Transactions,
+            // Questions the Sage 50 Canadian plugins ask.
+            Accounts,
+            AccountStatus,
+            AccountListMapping,
+            VendorListMapping,
+            Inventory,
+            Employee,
+            ID_CMBX_CUSTCUSTOMERS,
+            ID_CMBX_VENDVENDORS,
+            Q28_Inventory,
+            q1
         }
 
         /// <summary>
@@ -106,7 +115,30 @@ namespace Sage.UK.ZALVADOR.S50.Migration.Common
             Nominal_Partnership,
             Nominal_LimitedCompany,
             Nominal_Charity,
-            Not_Supported
+            Not_Supported,
+            // Answers of the Sage 50 Canadian plugins, after the existing members so that their
+            // numbers stay as they were.
+            AllAccounts_None,
+            AllAccounts_Migrate,
+            AllCustomers_WithTransactionsOnly,
+            AllCustomers_Migrate,
+            AllSuppliers_WithTransactionsOnly,
+            AllSuppliers_Migrate,
+            AllInventoryItems_WithinEndDate,
+            AllInventoryItems_Migrate,
+            AllEmployees_Migrate,
+            ActiveAccounts,
+            Inactive,
+            Customers,
+            Vendors,
+            ImportInactiveCustomers,
+            ImportInactiveVendors,
+            Q28a_Inventory_Items_with_0_qty,
+            NominalLedgerAccountOverwriteAndUpdate,
+            CustomerOverwriteAndUpdate,
+            SupplierOverwriteAndUpdate,
+            ProductOverwriteAndUpdate,
+            EmployeeOverwriteAndUpdate
         }
 
         /// <summary>

@@ -1,11 +1,5 @@
 using System;
 using System.Collections.Generic;
-using Sage.UK.ZALVADOR.S50.Migration.Departments;
-using Sage.UK.ZALVADOR.S50.Migration.CustomersSuppliers;
-using Sage.UK.ZALVADOR.S50.Migration.OpeningBalances;
-using Sage.UK.ZALVADOR.S50.Migration.Transactions;
-using Sage.UK.ZALVADOR.S50.Migration.Employees;
-using Sage.UK.ZALVADOR.S50.Migration.Contracts;
 
 namespace Sage.UK.ZALVADOR.S50.Migration.Common {
   public static class MappingHelper {
@@ -123,7 +117,7 @@ namespace Sage.UK.ZALVADOR.S50.Migration.Common {
       // Each call restarts numbering at the creation start, so the same tax rate gets the same
       // code on every call while the mappings are unchanged.
       var taxCode = Sage50TaxRateCreationStart;
-      var mapper = (MapperType)(SageMigration.IsIrish == true ? MapperType.IrishTaxCodes : MapperType.TaxCodes);
+      var mapper = (MapperType)(SageMigration.IsIrish == true ? MapperType.TaxRatesForIreland : MapperType.TaxRatesForUk);
 
       // auto map any non-mapped tax rates (ie. where code = CREATENEW)
       if (MappedItem(mapper, taxRate).Key == "CREATENEW") {

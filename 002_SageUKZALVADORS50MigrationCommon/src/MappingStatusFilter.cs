@@ -7,6 +7,10 @@ namespace Sage.UK.ZALVADOR.S50.Migration.Common
         /// </summary>
         ShowCompleteOnly,
         ShowIncompleteOnly,
-        ShowAll
+        ShowAll,
+        /// <summary>
+        /// Same filter as ShowCompleteOnly: mappers with every item mapped.
+        /// </summary>
+        ShowAllMapped = ShowCompleteOnly
     }
 }

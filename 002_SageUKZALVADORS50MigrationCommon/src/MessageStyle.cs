@@ -20,7 +20,25 @@ namespace Sage.UK.ZALVADOR.S50.Migration.Common
         INFORMATION,
         WARNING,
         ERROR,
-        SUCCESS
+        SUCCESS,
+        /// <summary>
+        /// Other spellings the pages use for the same four toast kinds.
+        /// </summary>
+        Information = INFORMATION,
+        Info = INFORMATION,
+        Instruction = INFORMATION,
+        Warning = WARNING,
+        Alert = WARNING,
+        Error = ERROR,
+        Fail = ERROR,
+        tError = ERROR,
+        /// <summary>
+        /// Status message numbers (ErrorMessage{0:0000}) the UK import reports under these names.
+        /// </summary>
+        exMigrationFailed = 9999,
+        exMigrationSage50NotInstalled = 9801,
+        exLaunchAccountsFailure = 9802,
+        exProductNotImported = 2000
     }
 }
 

@@ -7,7 +7,7 @@ using System.Text.RegularExpressions;
 using iTextSharp.text;
 using iTextSharp.text.pdf;
 using Sage.UK.ZALVADOR.S50.Migration.Common.Contracts;
-using Sage.UK.ZALVADOR.S50.Migration.Common.Mapping;
+using static Sage.UK.ZALVADOR.S50.Migration.Common.Mapping;
 using Sage.UK.ZALVADOR.S50.Migration.Common.LocalizedObjects;
 
 namespace Sage.UK.ZALVADOR.S50.Migration.Common
@@ -255,9 +255,9 @@ namespace Sage.UK.ZALVADOR.S50.Migration.Common
             // CreateFont throws and the report is abandoned.
             BaseFont basefont = BaseFont.CreateFont(@"C:\windows\fonts\webdings.ttf",
                 BaseFont.CP1252, BaseFont.EMBEDDED);
-            _glyphfontBoldOrange = new Font(basefont, 9, Font.NORMAL, BaseColor.ORANGE);
-            _glyphfontBoldRed = new Font(basefont, 9, Font.NORMAL, BaseColor.RED);
-            _glyphfontBoldBlue = new Font(basefont, 9, Font.NORMAL, BaseColor.BLUE);
+            _glyphfontBoldOrange = new Font(basefont, 9, Font.NORMAL, BaseColor.Orange);
+            _glyphfontBoldRed = new Font(basefont, 9, Font.NORMAL, BaseColor.Red);
+            _glyphfontBoldBlue = new Font(basefont, 9, Font.NORMAL, BaseColor.Blue);
         }
 
         private void OpenPdf(IPluginReportSummary exportplugin)

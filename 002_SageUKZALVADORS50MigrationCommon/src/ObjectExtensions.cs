@@ -14,5 +14,25 @@ namespace Sage.UK.ZALVADOR.S50.Migration.Common
 
 			return result;
 		}
+
+		/// <summary>
+		/// Returns 0 for null and for text that does not parse as an int.
+		/// </summary>
+		public static int ToInt( this object obj )
+		{
+			int result = 0;
+			if ( obj != null )
+				int.TryParse( obj.ToString(), out result );
+
+			return result;
+		}
+
+		/// <summary>
+		/// Invariant text of the value; null gives empty text.
+		/// </summary>
+		public static string ToStr( this object obj )
+		{
+			return System.Convert.ToString( obj, System.Globalization.CultureInfo.InvariantCulture );
+		}
 	}
 }

@@ -19,9 +19,9 @@ namespace Sage.UK.ZALVADOR.S50.Migration.Common
             // constructor throws if the file is absent.
             BaseFont basefont = BaseFont.CreateFont(@"C:\windows\fonts\webdings.ttf",
                 BaseFont.CP1252, BaseFont.EMBEDDED);
-            _glyphfontBoldOrange = new Font(basefont, 9, Font.NORMAL, BaseColor.ORANGE);
-            _glyphfontBoldRed = new Font(basefont, 9, Font.NORMAL, BaseColor.RED);
-            _glyphfontBoldBlue = new Font(basefont, 9, Font.NORMAL, BaseColor.BLUE);
+            _glyphfontBoldOrange = new Font(basefont, 9, Font.NORMAL, BaseColor.Orange);
+            _glyphfontBoldRed = new Font(basefont, 9, Font.NORMAL, BaseColor.Red);
+            _glyphfontBoldBlue = new Font(basefont, 9, Font.NORMAL, BaseColor.Blue);
             _defaultText = defaultText;
         }
 

@@ -30,5 +30,13 @@ namespace Sage.UK.ZALVADOR.S50.Migration.Common
 			PluginName = pluginName;
 			PluginShortName = pluginShortName;
 		}
+
+		/// <summary>
+		/// Constructor for a plugin without a build number: short name, identifier and name
+		/// </summary>
+		public PluginProperties(string pluginShortName, string pluginIdentifier, string pluginName)
+			: this(string.Empty, pluginIdentifier, pluginName, pluginShortName)
+		{
+		}
 	}	
 }

@@ -14,7 +14,7 @@ namespace Sage.UK.ZALVADOR.S50.Migration.Common
         /// <param name="element"></param>
         /// <param name="attributekey"></param>
         /// <returns></returns>
-        public static string AttributeValue(XElement element, string attributekey)
+        public static string AttributeValue(this XElement element, string attributekey)
         {
             var att = element.Attribute(attributekey);
 

@@ -372,7 +372,11 @@ namespace Sage.UK.ZALVADOR.S50.Migration.Common
             CreditCharges = 16,
             ExchangeRateVariance = 17,
             VATLiability = 18,
-            ManualAdjustments = 19
+            ManualAdjustments = 19,
+            /// <summary>
+            /// No control type; never a real account's type.
+            /// </summary>
+            Undefined = -1
         }
 
         /// <summary>

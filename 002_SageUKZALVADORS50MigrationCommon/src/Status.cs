@@ -466,7 +466,7 @@ namespace Sage.UK.ZALVADOR.S50.Migration.Common
             Error(area, errorMessage, errorNumber, code, ex);
         }
 
-        public static void Error(StatusArea area, string errorMessage, int errorNumber, string code = "", Exception ex = null)
+        public static void Error(StatusArea area, string errorMessage, int errorNumber = 0, string code = "", Exception ex = null)
         {
             if (ex != null)
             {
@@ -524,7 +524,7 @@ namespace Sage.UK.ZALVADOR.S50.Migration.Common
             LogWarn(sWarnNum, ex);
         }
 
-        public static void Warn(StatusArea area, string warningMessage, int warnNumber, string code = "", MessageDetailLevel detailLevel = MessageDetailLevel.Summary)
+        public static void Warn(StatusArea area, string warningMessage, int warnNumber = 0, string code = "", MessageDetailLevel detailLevel = MessageDetailLevel.Summary)
         {
             var s = warnNumber == 0
           ? warningMessage

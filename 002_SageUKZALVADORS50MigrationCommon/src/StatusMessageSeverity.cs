@@ -8,6 +8,7 @@ namespace Sage.UK.ZALVADOR.S50.Migration.Common
         Info,
         Warn,
         Error,
-        Text
+        Text,
+        Information = Info
     }
 }

@@ -1,3 +1,4 @@
+using System.IO;
 using System.Xml;
 
 namespace Sage.UK.ZALVADOR.S50.Migration.Common {
@@ -42,6 +43,20 @@ namespace Sage.UK.ZALVADOR.S50.Migration.Common {
 
 		public bool Write(string text) {
             Writer.WriteString(text);
+	        return true;
+		}
+
+		public bool Write(string text, StreamWriter stream) {
+            stream.Write(text);
+	        return true;
+		}
+
+		public bool Write(ExpBase obj, StreamWriter stream) {
+			if (obj != null) {
+				using (var writer = XmlWriter.Create(stream, new XmlWriterSettings { ConformanceLevel = ConformanceLevel.Fragment, CloseOutput = false })) {
+					obj.ToXml(writer);
+				}
+			}
 	        return true;
 		}
 

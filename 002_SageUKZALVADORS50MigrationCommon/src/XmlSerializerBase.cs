@@ -86,7 +86,7 @@ namespace Sage.UK.ZALVADOR.S50.Migration.Common
         /// <param name="obj"></param>
         /// <param name="sPropertyName"></param>
         /// <returns></returns>
-        protected object GetProperty(object obj, string sPropertyName)
+        protected static dynamic GetProperty(object obj, string sPropertyName)
         {
             return obj.GetType().InvokeMember(sPropertyName, System.Reflection.BindingFlags.GetProperty, null, obj, null);
         }
@@ -97,7 +97,7 @@ namespace Sage.UK.ZALVADOR.S50.Migration.Common
         /// <param name="obj"></param>
         /// <param name="sPropertyName"></param>
         /// <param name="value"></param>
-        protected void SetProperty(object obj, string sPropertyName, object value)
+        protected static void SetProperty(object obj, string sPropertyName, object value)
         {
             // The value goes through reflection by name, so the property must be public and accept
             // a string.

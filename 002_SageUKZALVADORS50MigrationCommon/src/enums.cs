@@ -56,7 +56,15 @@ namespace Sage.UK.ZALVADOR.S50.Migration.Common
         ControlAccounts,
         DefaultAccounts,
         SalesTaxes,
-        End
+        End,
+        /// <summary>
+        /// The mapping types of the Sage 50 CA source (ledger accounts, departments, tax rates),
+        /// from NominalAccount up to LastMappingItem.
+        /// </summary>
+        NominalAccount,
+        Department,
+        TaxRates,
+        LastMappingItem
     };
 
     public enum HeaderTypes

@@ -25,7 +25,7 @@ Public Class DBLibrary
     Public Shared Sub Unlock(ByVal Key As String)
         ' This passes the key to RecordBuffer only. It does not change the flag that IsUnlocked
         ' returns; only Login and SetUnlocked do.
-        RecordBuffer.Unlock(Key)
+        RecordBuffer.SetRegistryName(Key)
     End Sub
 
     ''' <summary>
@@ -129,7 +129,7 @@ Public Class DBLibrary
 
         Dim oMTAVER As MTAVER = GetCurrentDataReleaseVersion(sPath)
 
-        LibraryVersionMatchesData = (oMTAVER.sVer = StringLookup.GetString(1401996548))
+        LibraryVersionMatchesData = (oMTAVER.Version = StringLookup.GetString(1401996548))
 
     End Function
 
@@ -137,7 +137,7 @@ Public Class DBLibrary
         ByVal sPath As String) As String
 
         Dim oMTAVER As MTAVER = GetCurrentDataReleaseVersion(sPath)
-        Return oMTAVER.sVer
+        Return oMTAVER.Version
 
     End Function
 

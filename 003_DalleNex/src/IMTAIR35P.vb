@@ -33,7 +33,7 @@ Public Interface IMTAIR35P
     ''' Only DataPath is required; FileName, OpenMode and TrxID fall back to their declared
     ''' defaults.
     ''' </summary>
-    Function Open(ByVal DataPath As String, Optional ByVal FileName As String = "", Optional ByVal OpenMode As DalleNex.btrOpen = DalleNex.btrOpen.Normal, Optional ByVal TrxID As DalleNex.eTrxIDs = DalleNex.eTrxIDs.eTrxNone) As Boolean
+    Function Open(ByVal DataPath As String, Optional ByVal FileName As String = "", Optional ByVal OpenMode As DalleNex.btrOpen = DalleNex.btrOpen.Normal, Optional ByVal TrxID As DalleNex.TransactionIds = DalleNex.TransactionIds.eTrxNone) As Boolean
     Function Close() As Boolean
     Sub SearchByKey0( ByVal sCurrent As String,  ByVal lPmtBatch As Integer,  ByVal iPmtAllocLine As Short)
     ''' <summary>

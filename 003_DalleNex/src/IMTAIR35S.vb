@@ -27,7 +27,7 @@ Public Interface IMTAIR35S
     ReadOnly Property Count As Integer
     ReadOnly Property Length As Integer
     Function ReIndex() As Boolean
-    Function Open(ByVal DataPath As String, Optional ByVal FileName As String = "", Optional ByVal OpenMode As DalleNex.btrOpen = DalleNex.btrOpen.Normal, Optional ByVal TrxID As DalleNex.eTrxIDs = DalleNex.eTrxIDs.eTrxNone) As Boolean
+    Function Open(ByVal DataPath As String, Optional ByVal FileName As String = "", Optional ByVal OpenMode As DalleNex.btrOpen = DalleNex.btrOpen.Normal, Optional ByVal TrxID As DalleNex.TransactionIds = DalleNex.TransactionIds.eTrxNone) As Boolean
     Function Close() As Boolean
     ''' <summary>
     ''' SearchByTaxYear takes the same single argument.

@@ -20,7 +20,7 @@ Public Interface IMTAIR35T
     ReadOnly Property Count As Integer
     ReadOnly Property Length As Integer
     Function ReIndex() As Boolean
-    Function Open(ByVal DataPath As String, Optional ByVal FileName As String = "", Optional ByVal OpenMode As DalleNex.btrOpen = DalleNex.btrOpen.Normal, Optional ByVal TrxID As DalleNex.eTrxIDs = DalleNex.eTrxIDs.eTrxNone) As Boolean
+    Function Open(ByVal DataPath As String, Optional ByVal FileName As String = "", Optional ByVal OpenMode As DalleNex.btrOpen = DalleNex.btrOpen.Normal, Optional ByVal TrxID As DalleNex.TransactionIds = DalleNex.TransactionIds.eTrxNone) As Boolean
     Function Close() As Boolean
     Sub SearchByKey0( ByVal lTaxYear As Integer,  ByVal iPeriod As Short,  ByVal sType As String,  ByVal dDate As Integer)
     Sub SearchByTaxYearPeriodTypeDate( ByVal lTaxYear As Integer,  ByVal iPeriod As Short,  ByVal sType As String,  ByVal dDate As Integer)

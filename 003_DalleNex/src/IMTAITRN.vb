@@ -6,7 +6,7 @@ Public Interface IMTAITRN
 
     Property lBatch As Integer
     Property dCalcDate As Integer
-    Property XXXsInvNum As String
+    Property sInvNum As String
     Property dInvDate As Integer
     Property lInvBatch As Integer
     ''' <summary>
@@ -25,7 +25,6 @@ Public Interface IMTAITRN
     ''' </summary>
     Property iNoDays As Short
     Property iLinum As Short
-    Property sTrxRef As String
     Function RecordLengthIsValid() As Boolean
     Function GetLastError() As Integer
     Function Clone() As IMTAITRN
@@ -34,7 +33,7 @@ Public Interface IMTAITRN
     ReadOnly Property Count As Integer
     ReadOnly Property Length As Integer
     Function ReIndex() As Boolean
-    Function Open(ByVal DataPath As String, Optional ByVal FileName As String = "", Optional ByVal OpenMode As DalleNex.btrOpen = DalleNex.btrOpen.Normal, Optional ByVal TrxID As DalleNex.eTrxIDs = DalleNex.eTrxIDs.eTrxNone) As Boolean
+    Function Open(ByVal DataPath As String, Optional ByVal FileName As String = "", Optional ByVal OpenMode As DalleNex.btrOpen = DalleNex.btrOpen.Normal, Optional ByVal TrxID As DalleNex.TransactionIds = DalleNex.TransactionIds.eTrxNone) As Boolean
     Function Close() As Boolean
     Sub SearchByKey0( ByVal lBatch As Integer,  ByVal iLinum As Short)
     Sub SearchByBatchLinum( ByVal lBatch As Integer,  ByVal iLinum As Short)

@@ -29,7 +29,7 @@ Friend NotInheritable Class BatchLineRecord
         End Set
     End Property
 
-    Public Property sSlsp() As String Implements IMTW242Record.sSlsp
+    Public Property sSlsp() As String Implements IMTW242Record.SalesPersonCode
         Get
             Return oBuf.GetString(8, 4)
         End Get
@@ -167,7 +167,7 @@ Friend NotInheritable Class BatchLineTable
     End Sub
 
     Public Sub SetKeyFromRecord()
-        SetKeyFields(GetRecord().sSlsp, GetRecord().sCustCode, GetRecord().dBatchDate)
+        SetKeyFields(GetRecord().SalesPersonCode, GetRecord().sCustCode, GetRecord().dBatchDate)
     End Sub
 
     Public Function GetRecord() As IMTW242Record

@@ -51,10 +51,10 @@ namespace Sage.CA.ZALVADOR.S50.Migration.S50
         {
             switch (type)
             {
-                case MapperType.Tax: return new TaxProfileProvider();
-                case MapperType.Default: return new DefaultAccountProvider(ActiveAccounts);
-                case MapperType.Control: return new ControlAccountProvider(ActiveAccounts);
-                case MapperType.NominalAccount: return new NominalAccountProvider(ActiveAccounts);
+                case MapperType.TaxRatesForCanada: return new TaxProfileProvider();
+                case MapperType.DefaultAccounts: return new DefaultAccountProvider(ActiveAccounts);
+                case MapperType.ControlAccounts: return new ControlAccountProvider(ActiveAccounts);
+                case MapperType.NominalCodes: return new NominalAccountProvider(ActiveAccounts);
 
             }
             // Any other mapper type throws ArgumentException with "type" as its message.

@@ -43,7 +43,7 @@ namespace Sage.CA.ZALVADOR.S50.Migration.S50
         {
             var bankTransfers = 0;
             IEnumerable<S50BankTransfer> transactions = null;
-            if (GetEntities<S50BankTransfer>(out transactions) == PreScan.NoData)
+            if (GetEntities<S50BankTransfer>(ref transactions) == PreScan.NoData)
             {
                 return 0;
             }

@@ -43,7 +43,7 @@ namespace Sage.CA.ZALVADOR.S50.Migration.S50
         {
             IEnumerable<S50CompanyRecord> allCompanies = null;
             // When there is no company row, nothing is written and 0 is returned.
-            if(GetEntities<S50CompanyRecord>(out allCompanies) == PreScan.NoData)
+            if(GetEntities<S50CompanyRecord>(ref allCompanies) == PreScan.NoData)
             {
                 return 0;
             }
@@ -96,8 +96,8 @@ namespace Sage.CA.ZALVADOR.S50.Migration.S50
         {
             get
             {
-                IEnumerable<S50FileVer> fv;
-                GetEntities<S50FileVer>(out fv);
+                IEnumerable<S50FileVer> fv = null;
+                GetEntities<S50FileVer>(ref fv);
                 return fv.FirstOrDefault();
             }
         }

@@ -50,7 +50,7 @@ namespace Sage.CA.ZALVADOR.S50.Migration.S50
 
             foreach (var mapper in (_pageContent.PageContent(S50PageName.PAGE_OPTION) as MappingModel).Mappers)
             {
-                if (mapper.Type == MapperType.DefAcc)
+                if (mapper.Type == MapperType.DefaultAccounts)
                 {
                     foreach (var key in mapper.Mappings.Keys)
                     {
@@ -67,7 +67,7 @@ namespace Sage.CA.ZALVADOR.S50.Migration.S50
             if (_docMapping != null)
             {
                 IEnumerable<S50NominalAccount> nominalAccounts = null;
-                if (GetEntities<S50NominalAccount>(out nominalAccounts) == PreScan.NoData)
+                if (GetEntities<S50NominalAccount>(ref nominalAccounts) == PreScan.NoData)
                 {
                     // With no data this returns -1, which differs from the other exporters.
                     return -1;

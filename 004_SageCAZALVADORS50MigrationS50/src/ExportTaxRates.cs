@@ -81,7 +81,7 @@ namespace Sage.CA.ZALVADOR.S50.Migration.S50
             if (_docMapping != null)
             {
                 IEnumerable<S50TaxRate> rates = null;
-                if (RecordsScanner.Instance.GetEntities<S50TaxRate>(out rates) == PreScan.NoData)
+                if (RecordsScanner.Instance.GetEntities<S50TaxRate>(ref rates) == PreScan.NoData)
                 {
                     return 0;
                 }

@@ -17,6 +17,14 @@ namespace Sage.CA.ZALVADOR.S50.Migration.S50
             this.SqlQuery = sqlQuery;
         }
 
+        /// <summary>
+        /// The query of the company options record (S50CompanyOth).
+        /// </summary>
+        public static Query GetCompanyOth()
+        {
+            return new Entities.S50CompanyOth().GetDefaultQuery();
+        }
+
         public string SqlQuery { get; set; }
         
         /// <summary>

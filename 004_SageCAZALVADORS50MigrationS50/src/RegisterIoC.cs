@@ -17,7 +17,7 @@ namespace Sage.CA.ZALVADOR.S50.Migration.S50
         private readonly IPageContentHandler _pageContent;
         private readonly string _dataPath;
 
-        public RegisterIoC(string dataPath, XmlDocument docMapping = null, IPageContentHandler pageContent = null)
+        public RegisterIoC(string dataPath = null, XmlDocument docMapping = null, IPageContentHandler pageContent = null)
         {
             _docMapping  = docMapping;
             _pageContent = pageContent;

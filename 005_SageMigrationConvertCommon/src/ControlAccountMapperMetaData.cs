@@ -13,7 +13,7 @@ namespace Sage.Migration.Convert.Common
             MapperHeadingOptions headingOption = MapperHeadingOptions.Destination)
             : base(sourceProduct, targetProduct)
         {
-            Type = MapperType.ControlAccount;
+            Type = MapperType.ControlAccounts;
             HeaderFormat = headingOption;
 
             Name = "#MapperMetadata_ControlAccount_Desc#";

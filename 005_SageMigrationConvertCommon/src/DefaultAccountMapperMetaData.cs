@@ -12,7 +12,7 @@ namespace Sage.Migration.Convert.Common
             MapperHeadingOptions headingOption = MapperHeadingOptions.Source)
             : base(sourceProduct, targetProduct)
         {
-            Type = MapperType.DefaultNominalAccount;
+            Type = MapperType.DefaultAccounts;
             HeaderFormat = headingOption;
 
             Name = "#MapperMetadata_DefaultAccount_Desc#";

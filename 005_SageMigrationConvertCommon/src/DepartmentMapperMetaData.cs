@@ -13,7 +13,7 @@ namespace Sage.Migration.Convert.Common
         public DepartmentMapperMetaData(string sourceProduct, string targetProduct)
             : base(sourceProduct, targetProduct)
         {
-            Type = MapperType.Dept;
+            Type = MapperType.Departments;
             HeaderFormat = MapperHeadingOptions.Destination;
             Name = Resources.DeptMappingDescription;
 

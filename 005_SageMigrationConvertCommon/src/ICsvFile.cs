@@ -5,7 +5,7 @@ namespace Sage.Migration.Convert.Common
 {
     /// <summary>This interface defines a simple class to handle the creation of a CSV
     /// file</summary>
-    public interface ICsvFile
+    public interface ICsvFile : ITargetFileRenderer
     {
         /// <summary>This method creates a CSV header row based on the passed
         /// entity</summary>

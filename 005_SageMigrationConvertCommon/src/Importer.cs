@@ -98,7 +98,7 @@ namespace Sage.Migration.Convert.Common
                 ? string.Format(CultureInfo.InvariantCulture, (Status.GetMessageString(9015)), _entityName, _entitiesImported, _entitiesRead)
                 : string.Format(CultureInfo.InvariantCulture, (Status.GetMessageString(9014)), _entityName, _entitiesImported);
 
-            Status.AddMessage(StatusArea.JournalImported, StatusMessageSeverity.Information, msg);
+            Status.AddMessage(StatusArea.JournalImported, StatusMessageSeverity.Information, msg, "");
         }
 
         protected override void Dispose(bool disposing)

@@ -12,7 +12,7 @@ namespace Sage.Migration.Convert.Common
         public MigrationOptionMapperMetadata(string sourceProduct, string targetProduct)
             : base(sourceProduct, targetProduct)
         {
-            Type = MapperType.MigrationOption;
+            Type = MapperType.MigrationOptions;
             HeaderFormat = MapperHeadingOptions.Source;
 
             Name = "#MapperMetadata_MigrationOption_Desc#";

@@ -13,7 +13,7 @@ namespace Sage.Migration.Convert.Common
             MapperHeadingOptions headingOption = MapperHeadingOptions.Destination)
             : base(sourceProduct, targetProduct)
         {
-            Type = MapperType.NominalAccount;
+            Type = MapperType.NominalCodes;
             HeaderFormat = headingOption;
 
             Name = "#MapperMetadata_NominalAccount_Desc#";

@@ -10,7 +10,7 @@ namespace Sage.Migration.Convert.Common
         public TaxRateMapperMetadata_CA(string sourceProduct, string targetProduct)
             : base(sourceProduct, targetProduct)
         {
-            Type = MapperType.TaxCA;
+            Type = MapperType.TaxRatesForCanada;
             // Set after the base has already built its texts, which HeaderFormat does not affect.
             HeaderFormat = MapperHeadingOptions.Source;
         }

@@ -11,7 +11,7 @@ namespace Sage.Migration.Convert.Common
         public TaxRateMapperMetadata_IE(string sourceProduct, string targetProduct)
             : base(sourceProduct, targetProduct)
         {
-            Type = MapperType.TaxIE;
+            Type = MapperType.TaxRatesForIreland;
         }
     }
 }

@@ -11,7 +11,7 @@ namespace Sage.Migration.Convert.Common
         public TaxRateMapperMetadata_UK(string sourceProduct, string targetProduct)
             : base(sourceProduct, targetProduct)
         {
-            Type = MapperType.TaxUK;
+            Type = MapperType.TaxRatesForUk;
         }
     }
 }

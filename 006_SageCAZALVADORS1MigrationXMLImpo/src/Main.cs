@@ -26,7 +26,7 @@ namespace Sage.CA.ZALVADOR.S1.Migration.XMLImport
     /// matchers, output file names, the pre-migration open-file check, the reports and the
     /// completion screen.
     /// </summary>
-    public class ImportPlugin : BImportPlugin, IImportPlugin, IPluginProperties
+    public class ImportPlugin : BImportPlugin, IImportPlugin, IPluginProperties, ITargetPlugin
     {
         #region Fields
 

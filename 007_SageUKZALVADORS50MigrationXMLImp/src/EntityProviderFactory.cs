@@ -35,22 +35,22 @@ namespace Sage.UK.ZALVADOR.S50.Migration.XMLImport
             // trialBalanceList, and no case reads locator.
             switch (type)
             {
-                case MapperType.ControlAccount:
+                case MapperType.ControlAccounts:
                     return new Sage50ControlAccountProvider();
 
-                case MapperType.Department:
+                case MapperType.Departments:
                     return new Sage50NominalDepartmentProvider ();
 
-                case MapperType.NominalAccount:
+                case MapperType.NominalCodes:
                     return new Sage50NominalAccountProvider ();
 
-                case MapperType.TaxCode:
+                case MapperType.TaxRatesForUk:
                     return new Sage50TaxCodeProvider();
 
-                case MapperType.TaxCodeIrl:
+                case MapperType.TaxRatesForIreland:
                     return new Sage50IrishTaxCodeProvider();
 
-                case MapperType.TrialBalance:
+                case MapperType.TrialBalanceValues:
                     return new TrialBalanceProvider(trialBalanceList);
             }
 

@@ -2,8 +2,6 @@ namespace Sage.UK.ZALVADOR.S50.Migration.XMLImport {
     using System.Security.Permissions;
     using System.Windows.Forms;
     using Sage.UK.ZALVADOR.S50.Migration.Common;
-    using Sage.UK.ZALVADOR.S50.Migration.Common.Import;
-    using Sage.UK.ZALVADOR.S50.Migration.Common.Migrator;
     using FenveTec;
 
     /// <summary>

@@ -52,58 +52,58 @@ namespace Sage.UK.ZALVADOR.S50.Migration.XMLImport
             // cache.
             switch (controlAccountType)
             {
-                case SageMigration.SdoControlTypes.CONTROL_ACTYP_DR:
+                case SageMigration.SdoControlTypes.DebtorsControl:
                     _controlData.DebtorsNo = controlAccountNumber;
                     break;
-                case SageMigration.SdoControlTypes.CONTROL_ACTYP_CR:
+                case SageMigration.SdoControlTypes.CreditorsControl:
                     _controlData.CreditorsNo = controlAccountNumber;
                     break;
-                case SageMigration.SdoControlTypes.CONTROL_ACTYP_BA:
+                case SageMigration.SdoControlTypes.DefaultBank:
                     _controlData.DefbankNo = controlAccountNumber;
                     break;
-                case SageMigration.SdoControlTypes.CONTROL_ACTYP_SX:
+                case SageMigration.SdoControlTypes.VATonSales:
                     _controlData.StaxNo = controlAccountNumber;
                     break;
-                case SageMigration.SdoControlTypes.CONTROL_ACTYP_PX:
+                case SageMigration.SdoControlTypes.VATonPurchase:
                     _controlData.PtaxNo = controlAccountNumber;
                     break;
-                case SageMigration.SdoControlTypes.CONTROL_ACTYP_SD:
+                case SageMigration.SdoControlTypes.SalesDiscount:
                     _controlData.SdiscountNo = controlAccountNumber;
                     break;
-                case SageMigration.SdoControlTypes.CONTROL_ACTYP_PD:
+                case SageMigration.SdoControlTypes.PurchaseDiscount:
                     _controlData.PdiscountNo = controlAccountNumber;
                     break;
-                case SageMigration.SdoControlTypes.CONTROL_ACTYP_PL:
+                case SageMigration.SdoControlTypes.RetainedEarnings:
                     _controlData.PlyearacNo = controlAccountNumber;
                     break;
-                case SageMigration.SdoControlTypes.CONTROL_ACTYP_DS:
+                case SageMigration.SdoControlTypes.DefaultSales:
                     _controlData.DefsalesNo = controlAccountNumber;
                     break;
-                case SageMigration.SdoControlTypes.CONTROL_ACTYP_AC:
+                case SageMigration.SdoControlTypes.Accruals:
                     _controlData.AccrualsNo = controlAccountNumber;
                     break;
-                case SageMigration.SdoControlTypes.CONTROL_ACTYP_PP:
+                case SageMigration.SdoControlTypes.Prepayments:
                     _controlData.PrepaymentsNo = controlAccountNumber;
                     break;
-                case SageMigration.SdoControlTypes.CONTROL_ACTYP_BD:
+                case SageMigration.SdoControlTypes.BadDebts:
                     _controlData.BaddebtsNo = controlAccountNumber;
                     break;
-                case SageMigration.SdoControlTypes.CONTROL_ACTYP_MP:
+                case SageMigration.SdoControlTypes.Mispostings:
                     _controlData.MispostingsNo = controlAccountNumber;
                     break;
-                case SageMigration.SdoControlTypes.CONTROL_ACTYP_SU:
+                case SageMigration.SdoControlTypes.Suspense:
                     _controlData.SuspenseNo = controlAccountNumber;
                     break;
-                case SageMigration.SdoControlTypes.CONTROL_ACTYP_DF:
+                case SageMigration.SdoControlTypes.CreditCharges:
                     _controlData.DeffinanceNo = controlAccountNumber;
                     break;
-                case SageMigration.SdoControlTypes.CONTROL_ACTYP_DV:
+                case SageMigration.SdoControlTypes.ExchangeRateVariance:
                     _controlData.DefrevalueNo = controlAccountNumber;
                     break;
-                case SageMigration.SdoControlTypes.CONTROL_ACTYP_VL:
+                case SageMigration.SdoControlTypes.VATLiability:
                     _controlData.VatliabilityNo = controlAccountNumber;
                     break;
-                case SageMigration.SdoControlTypes.CONTROL_ACTYP_MA:
+                case SageMigration.SdoControlTypes.ManualAdjustments:
                     _controlData.ManualadjustmentsNo = controlAccountNumber;
                     break;
             }
@@ -113,7 +113,7 @@ namespace Sage.UK.ZALVADOR.S50.Migration.XMLImport
             // If two accounts have the same control type, Add may throw on the second one; that
             // surfaces as a logged error for that account.
             MigratedEntityCache.MigratedControlAccounts.Add(controlAccountType, accountReference);
-            Status.Info(StatusArea.ControlAccounts, string.Format(CultureInfo.InvariantCulture, "Added control account {0}, {1} => {2}", accountReference, accountName, controlAccountType.GetName()), logType: MessageDetailLevel.DetailOnly);
+            Status.Info(StatusArea.ControlAccounts, string.Format(CultureInfo.InvariantCulture, "Added control account {0}, {1} => {2}", accountReference, accountName, controlAccountType.GetName()), detailLevel: MessageDetailLevel.DetailOnly);
         }
 
         public bool Import(ISourceEntity source)

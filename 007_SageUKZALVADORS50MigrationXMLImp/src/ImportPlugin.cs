@@ -7,7 +7,9 @@ using Microsoft.Win32;
 using Sage.UK.ZALVADOR.Migration.Wizard.Properties;
 using Sage.UK.ZALVADOR.S50.Migration.Common;
 using Sage.UK.ZALVADOR.S50.Migration.Common.Contracts;
+using Sage.UK.ZALVADOR.S50.Migration.Common.TrialBalanceList;
 using Sage.UK.ZALVADOR.S50.Migration.XMLImport.Helpers;
+using Sage.UK.ZALVADOR.S50.Migration.XMLImport.Importers;
 using Sage.UK.ZALVADOR.S50.Migration.XMLImport.Validators;
 
 namespace Sage.UK.ZALVADOR.S50.Migration.XMLImport
@@ -16,7 +18,7 @@ namespace Sage.UK.ZALVADOR.S50.Migration.XMLImport
 	/// Wizard plug-in that unpacks a new Sage 50cloud company, imports the migration file into it
 	/// and builds the completion screen.
 	/// </summary>
-	public class ImportPlugin : BImportPlugin, IImportPlugin, IPluginProperties
+	public class ImportPlugin : BImportPlugin, IImportPlugin, IPluginProperties, ITargetPlugin
 	{
 		public string PluginIdentifier => @"Sage50Uk";
         
@@ -24,6 +26,7 @@ namespace Sage.UK.ZALVADOR.S50.Migration.XMLImport
 
 		private bool? _sageIsInstalled;
 		private string _sageDataRootPath;
+		private Sage50EntityImporterFactory _importerFactory;
 
 		public ImportPlugin() : base()
 		{
@@ -269,6 +272,7 @@ namespace Sage.UK.ZALVADOR.S50.Migration.XMLImport
 
 						//Connect to the Sage50 company
 						Sage50Companies.ConnectToSageCompany(SDO.TargetFolder, Sage50Companies.DEFAULTUSER, Sage50Companies.DEFAULTPASSWORD);
+						_importerFactory = new Sage50EntityImporterFactory();
 
 						int line = 0;
 						while (xReader.Read())
@@ -283,9 +287,12 @@ namespace Sage.UK.ZALVADOR.S50.Migration.XMLImport
 
 							ImportElement(ref xReader);
 						}
+						_importerFactory.Dispose();
 
 						SetDefaultDelivery.RebuilDefaultDelivery();
 						WriteToMigrationReport();
+						SDO.TrialBalanceList = new TrialBalanceValueList();
+						new ReadTrialBalance().Read(SDO.TrialBalanceList);
 
 						Status.ProgressReporter.Finish(true);
 					}
@@ -389,6 +396,14 @@ namespace Sage.UK.ZALVADOR.S50.Migration.XMLImport
 			var diaryEvent = new SDODiaryEvent();
 			diaryEvent.AddDiaryEvent(warningData, "Settings...Control Accounts");
 			
+		}
+
+		/// <summary>
+		/// Element starts go to the importer factory, which picks the importer by element name.
+		/// </summary>
+		protected override IImporter GetImporter(ref XmlReader reader)
+		{
+			return reader.NodeType == XmlNodeType.Element ? _importerFactory : null;
 		}
 
 		private void CollectCOMGarbage(int line)

@@ -28,8 +28,8 @@ namespace Sage.UK.ZALVADOR.S50.Migration.XMLImport
 
         public void Run()
         {
-            var exportListSource = _sourcePlugin.AsExportPlugin().GetDataProvider(MapperType.TrialBalance);
-            var exportTrialBalanceTarget = _targetPlugin.AsImportPlugin().GetDataProvider(MapperType.TrialBalance);
+            var exportListSource = _sourcePlugin.AsExportPlugin().GetDataProvider(MapperType.TrialBalanceValues);
+            var exportTrialBalanceTarget = _targetPlugin.AsImportPlugin().GetDataProvider(MapperType.TrialBalanceValues);
 
             // The nominal account mapper is optional. It stays null when the "Mappings" page is
             // not a MappingModel or has no mapper named exactly "Nominal Account", and the form

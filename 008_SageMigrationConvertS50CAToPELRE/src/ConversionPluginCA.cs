@@ -42,9 +42,9 @@ namespace Sage.Migration.Convert.S50_CA_To_PELRERA_CA
         {
             get
             {
-                // Builds a fresh factory on each read, which opens or creates the workbook for the
-                // current company and output folder, so read it only once both are set.
-                return new PELRERAEntityImporterFactory(new OutputFileNames(SageMigration.CompanyName, SageMigration.OutputFolder), InputXmlFile);
+                // Builds a fresh factory on each read, which opens or creates the workbook named by
+                // the target's file names, so read it only once SetupImport has set them.
+                return new PELRERAEntityImporterFactory((OutputFileNames)Target.FileNames, InputXmlFile);
             }
         }
 

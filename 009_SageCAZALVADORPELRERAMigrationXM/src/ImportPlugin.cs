@@ -6,7 +6,7 @@ using Sage.UK.ZALVADOR.S50.Migration.Common;
 using Sage.UK.ZALVADOR.S50.Migration.Common.Contracts;
 using Sage.UK.ZALVADOR.S50.Migration.Common.Resources;
 using Sage.UK.ZALVADOR.S50.Migration.Common.XML;
-using Sage.UK.ZALVADOR.S50.Migration.Wizard.Properties;
+using Sage.UK.ZALVADOR.Migration.Wizard.Properties;
 
 namespace Sage.CA.ZALVADOR.PELRERA.Migration.XMLImport
 {
@@ -15,13 +15,18 @@ namespace Sage.CA.ZALVADOR.PELRERA.Migration.XMLImport
     /// the completion screen. Several wizard entry points throw NotImplementedException, so the
     /// wizard must not call them for this product.
     /// </summary>
-    public class ImportPlugin : BImportPlugin, IImportPlugin
+    public class ImportPlugin : BImportPlugin, IImportPlugin, ITargetPlugin
     {
         /// <summary>
         /// Null until SetupImport(companyName) runs. PreMigrationScan dereferences it without a
         /// check, so that call must come first.
         /// </summary>
         OutputFileNames _fileNames;
+
+        /// <summary>
+        /// Company and output folder the current _fileNames were built for.
+        /// </summary>
+        string _fileNamesKey;
 
         public string SageDataRootPath { get; private set; }
 
@@ -188,8 +193,15 @@ namespace Sage.CA.ZALVADOR.PELRERA.Migration.XMLImport
         public bool SetupImport(string companyName)
         {
             // Depends on SetupMigration having set OutputFolder first. Otherwise the files are
-            // placed under whatever folder is current then.
-            _fileNames = new OutputFileNames(companyName, SageMigration.OutputFolder);
+            // placed under whatever folder is current then. The names are kept while company and
+            // folder stay the same, so the files the pre-migration scan checked are the ones the
+            // run writes.
+            var key = SageMigration.OutputFolder + "\\" + companyName;
+            if (_fileNames == null || _fileNamesKey != key)
+            {
+                _fileNames = new OutputFileNames(companyName, SageMigration.OutputFolder);
+                _fileNamesKey = key;
+            }
 
             return true;
         }

@@ -910,7 +910,7 @@ Friend NotInheritable Class SalespersonRecord
 #End Region
 
 #Region "cQuota definition."
-    Public Property cQuota(ByVal Year As DalleNex.tasAccountingYear, ByVal Period As DalleNex.tasAccountingPeriod) As Decimal Implements DalleNex.IMTASLSPRecord.cQuota
+    Public Property cQuota(ByVal Year As DalleNex.dranovanAccountingYear, ByVal Period As DalleNex.dranovanAccountingPeriod) As Decimal Implements DalleNex.IMTASLSPRecord.cQuota
         Get
             ' Each per-period block holds 5 years (0 to 4) by 13 periods (1 to 13), so 65 values
             ' of 8 bytes each, which is 520 bytes. That is why the next block starts at 964, which
@@ -924,7 +924,7 @@ Friend NotInheritable Class SalespersonRecord
 #End Region
 
 #Region "cSales definition."
-    Public Property cSales(ByVal Year As DalleNex.tasAccountingYear, ByVal Period As DalleNex.tasAccountingPeriod) As Decimal Implements DalleNex.IMTASLSPRecord.cSales
+    Public Property cSales(ByVal Year As DalleNex.dranovanAccountingYear, ByVal Period As DalleNex.dranovanAccountingPeriod) As Decimal Implements DalleNex.IMTASLSPRecord.cSales
         Get
             Return _recordBuffer2.ReadDecimalAt(964, CInt(Year), CInt(Period), 5, ResourceStrings.Lookup(1287122273), 0, 4, ResourceStrings.Lookup(1287122292), 1, 13)
         End Get
@@ -935,7 +935,7 @@ Friend NotInheritable Class SalespersonRecord
 #End Region
 
 #Region "cCost definition."
-    Public Property cCost(ByVal Year As DalleNex.tasAccountingYear, ByVal Period As DalleNex.tasAccountingPeriod) As Decimal Implements DalleNex.IMTASLSPRecord.cCost
+    Public Property cCost(ByVal Year As DalleNex.dranovanAccountingYear, ByVal Period As DalleNex.dranovanAccountingPeriod) As Decimal Implements DalleNex.IMTASLSPRecord.cCost
         Get
             Return _recordBuffer2.ReadDecimalAt(1484, CInt(Year), CInt(Period), 5, ResourceStrings.Lookup(1287122273), 0, 4, ResourceStrings.Lookup(1287122292), 1, 13)
         End Get
@@ -946,7 +946,7 @@ Friend NotInheritable Class SalespersonRecord
 #End Region
 
 #Region "cMargin definition."
-    Public Property cMargin(ByVal Year As DalleNex.tasAccountingYear, ByVal Period As DalleNex.tasAccountingPeriod) As Decimal Implements DalleNex.IMTASLSPRecord.cMargin
+    Public Property cMargin(ByVal Year As DalleNex.dranovanAccountingYear, ByVal Period As DalleNex.dranovanAccountingPeriod) As Decimal Implements DalleNex.IMTASLSPRecord.cMargin
         Get
             Return _recordBuffer2.ReadDecimalAt(2004, CInt(Year), CInt(Period), 5, ResourceStrings.Lookup(1287122273), 0, 4, ResourceStrings.Lookup(1287122292), 1, 13)
         End Get
@@ -957,7 +957,7 @@ Friend NotInheritable Class SalespersonRecord
 #End Region
 
 #Region "cComm definition."
-    Public Property cComm(ByVal Year As DalleNex.tasAccountingYear, ByVal Period As DalleNex.tasAccountingPeriod) As Decimal Implements DalleNex.IMTASLSPRecord.cComm
+    Public Property cComm(ByVal Year As DalleNex.dranovanAccountingYear, ByVal Period As DalleNex.dranovanAccountingPeriod) As Decimal Implements DalleNex.IMTASLSPRecord.cComm
         Get
             Return _recordBuffer2.ReadDecimalAt(2524, CInt(Year), CInt(Period), 5, ResourceStrings.Lookup(1287122273), 0, 4, ResourceStrings.Lookup(1287122292), 1, 13)
         End Get
@@ -972,7 +972,7 @@ Friend NotInheritable Class SalespersonRecord
     ''' The Single blocks hold 65 values of 4 bytes each, which is 260 bytes. So sngCommPercMargin
     ''' starts at 3044 + 260 = 3304, and cYTDQuota starts at 3304 + 260 = 3564.
     ''' </summary>
-    Public Property sngCommPercSales(ByVal Year As DalleNex.tasAccountingYear, ByVal Period As DalleNex.tasAccountingPeriod) As Single Implements DalleNex.IMTASLSPRecord.sngCommPercSales
+    Public Property sngCommPercSales(ByVal Year As DalleNex.dranovanAccountingYear, ByVal Period As DalleNex.dranovanAccountingPeriod) As Single Implements DalleNex.IMTASLSPRecord.sngCommPercSales
         Get
             Return _recordBuffer2.ReadSingleAt(3044, CInt(Year), CInt(Period), 5, ResourceStrings.Lookup(1287122273), 0, 4, ResourceStrings.Lookup(1287122292), 1, 13)
         End Get
@@ -983,7 +983,7 @@ Friend NotInheritable Class SalespersonRecord
 #End Region
 
 #Region "sngCommPercMargin definition."
-    Public Property sngCommPercMargin(ByVal Year As DalleNex.tasAccountingYear, ByVal Period As DalleNex.tasAccountingPeriod) As Single Implements DalleNex.IMTASLSPRecord.sngCommPercMargin
+    Public Property sngCommPercMargin(ByVal Year As DalleNex.dranovanAccountingYear, ByVal Period As DalleNex.dranovanAccountingPeriod) As Single Implements DalleNex.IMTASLSPRecord.sngCommPercMargin
         Get
             Return _recordBuffer2.ReadSingleAt(3304, CInt(Year), CInt(Period), 5, ResourceStrings.Lookup(1287122273), 0, 4, ResourceStrings.Lookup(1287122292), 1, 13)
         End Get

@@ -807,7 +807,7 @@ End Class
 ''' <summary>
 ''' Two 4-byte integer indexes: 0 on lPayBatch and 1 on lInvBatch.
 ''' </summary>
-Friend NotInheritable Class PaymentTable : Inherits TableBase
+Friend NotInheritable Class W1PaymentTable : Inherits TableBase
 
 #Region "IMTW1PMT Data members"
 
@@ -881,7 +881,7 @@ Friend NotInheritable Class PaymentTable : Inherits TableBase
         End If
 
         CreateFile(ResourceStrings.Lookup(1287114320))
-        CompactInto(Me, New PaymentTable(GetFolderPath(), ResourceStrings.Lookup(1287114320), _openMode), ResourceStrings.Lookup(1287114320))
+        CompactInto(Me, New W1PaymentTable(GetFolderPath(), ResourceStrings.Lookup(1287114320), _openMode), ResourceStrings.Lookup(1287114320))
     End Function
 
     ''' <summary>

@@ -52,7 +52,7 @@ Friend NotInheritable Class CisRateTable
         m_Data = New CisRateRecord()
         RecordBuffer = m_Data._recordBuffer2
         ' Four bytes is the whole of key 0, the only key this table writes.
-        KeyBuffer = New Global.RecordBuffer(_keyPrefix & CStr(0), 4)
+        KeyBuffer = New Global.DalleNex.RecordBuffer(_keyPrefix & CStr(0), 4)
         SetFolderPath(DataPath)
         _openMode = Mode
     End Sub

@@ -52,7 +52,7 @@ Friend NotInheritable Class CisStatementTable
         m_Data = New CisStatementRecord()
         RecordBuffer = m_Data._recordBuffer2
         ' Four bytes fits keys 0 and 1. Key 2 sets a length of 8.
-        KeyBuffer = New Global.RecordBuffer(_keyPrefix & CStr(0), 4)
+        KeyBuffer = New Global.DalleNex.RecordBuffer(_keyPrefix & CStr(0), 4)
         SetFolderPath(DataPath)
         _openMode = Mode
     End Sub

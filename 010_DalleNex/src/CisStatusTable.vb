@@ -51,7 +51,7 @@ Friend NotInheritable Class CisStatusTable
         m_Data = New CisStatusRecord()
         RecordBuffer = m_Data._recordBuffer2
         ' Eight bytes is key 0: the name id at 0 and the active date at 4.
-        KeyBuffer = New Global.RecordBuffer(_keyPrefix & CStr(0), 8)
+        KeyBuffer = New Global.DalleNex.RecordBuffer(_keyPrefix & CStr(0), 8)
         SetFolderPath(DataPath)
         _openMode = Mode
     End Sub

@@ -486,6 +486,8 @@ Public Interface IMTAPCRESRecord
     Property sNotes() As String
     Property sngQty(ByVal Year As tasAccountingYear, ByVal Period As tasAccountingPeriod) As Single
     Property sUnused() As String
+    Property cAmt(ByVal Year As tasAccountingYear, ByVal Period As tasAccountingPeriod) As Decimal
+    Function RecSize() As Integer
     Function Clone() As IMTAPCRESRecord
 End Interface
 

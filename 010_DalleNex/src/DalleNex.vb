@@ -56,7 +56,7 @@ Friend NotInheritable Class AtradTable
         _keyPrefix = ResourceStrings.Lookup(1287124811)
         B_IMTATRADRecord = New AtrTradeRecord
         RecordBuffer = B_IMTATRADRecord._recordBuffer2
-        KeyBuffer = New Global.RecordBuffer(_keyPrefix & CStr(0), 10)
+        KeyBuffer = New Global.DalleNex.RecordBuffer(_keyPrefix & CStr(0), 10)
 
         SetFolderPath(newFileName)
         _openMode = newOpenMode
@@ -238,7 +238,7 @@ Friend NotInheritable Class TransactionTable2
         _keyPrefix = ResourceStrings.Lookup(1287124744)
         B_IMTATRNRecord = New TransactionRecord
         RecordBuffer = B_IMTATRNRecord._recordBuffer2
-        KeyBuffer = New Global.RecordBuffer(_keyPrefix & CStr(0), 10)
+        KeyBuffer = New Global.DalleNex.RecordBuffer(_keyPrefix & CStr(0), 10)
 
         SetFolderPath(newFileName)
         _openMode = newOpenMode
@@ -451,7 +451,7 @@ Friend NotInheritable Class FontTable
         _keyPrefix = ResourceStrings.Lookup(1287123154)
         B_IMTAUFONTRecord = New FontRecord
         RecordBuffer = B_IMTAUFONTRecord._recordBuffer2
-        KeyBuffer = New Global.RecordBuffer(_keyPrefix & CStr(0), 12)
+        KeyBuffer = New Global.DalleNex.RecordBuffer(_keyPrefix & CStr(0), 12)
 
         SetFolderPath(newFileName)
         _openMode = newOpenMode
@@ -565,7 +565,7 @@ Friend NotInheritable Class DeliveryTable
         _keyPrefix = ResourceStrings.Lookup(1287121200)
         B_IMTADELRecord = New AddressRecord
         RecordBuffer = B_IMTADELRecord._recordBuffer2
-        KeyBuffer = New Global.RecordBuffer(_keyPrefix & CStr(0), 21)
+        KeyBuffer = New Global.DalleNex.RecordBuffer(_keyPrefix & CStr(0), 21)
 
         SetFolderPath(newFileName)
         _openMode = newOpenMode

@@ -12,7 +12,7 @@ Public Class IAllocationLine2
             ' The table object must exist before the record is fetched on the next line. Every
             ' property reads and writes through mMyData, so they can be used before the first
             ' find.
-            mMyDAO = New AllocationTable
+            mMyDAO = New PaymentTransactionFile
             mMyData = mMyDAO.GetRecord
 
         Catch E As Exception
@@ -266,7 +266,7 @@ Public Class IAllocationLine2
         Dim ret As New IAllocationLine2
         ' Fills the new instance's own record buffer from this one. ret.mMyData is left as the
         ' record obtained from the clone's table object.
-        ret.mMyData._recordBuffer2.SetData(mMyData._recordBuffer2)
+        ret.mMyData._recordBuffer2.CopyFrom(mMyData._recordBuffer2)
         Return (ret)
     End Function
 
@@ -497,7 +497,7 @@ Public Class IAllocationLine2
 
 #Region "Public Members"
 
-    Private mMyDAO As AllocationTable
+    Private mMyDAO As PaymentTransactionFile
     ''' <summary>
     ''' Friend, so code elsewhere in the assembly can read or replace the record directly, bypassing
     ''' these properties.

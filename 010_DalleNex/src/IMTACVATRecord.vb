@@ -32,6 +32,7 @@ Public Interface IMTACVATRecord
     Property ChangedBy As String
     Property dChgDate As Integer
     Property cServiceAmt As Decimal
+    Property cNetAmt(ByVal x As Integer) As Decimal
     Property cVATAmt(ByVal x As Integer) As Decimal
     Property sngVatRate(ByVal x As Integer) As Single
     Property lBankAcc As Integer
@@ -41,5 +42,6 @@ Public Interface IMTACVATRecord
     Property cCISLabourAmt As Decimal
     Property cCISMaterialAmt As Decimal
     Property cCISOtherTaxableAmt As Decimal
+    Function RecSize() As Integer
     Function Clone() As IMTACVATRecord
 End Interface

@@ -5,5 +5,6 @@ Public Interface IMTADDFRecord
     Property sSLCode As String
     Property sPCode As String
     Property sngDiscPer As Single
+    Function RecSize() As Integer
     Function Clone() As IMTADDFRecord
 End Interface

@@ -6,6 +6,7 @@ Public Interface IMTADELRecord
     Property sSLCode() As String
     Property sDCode() As String
     Property sName() As String
+    Property sAddr(ByVal x As Integer) As String
     Property sPostCode() As String
     Property sCountry() As String
     Property sContact() As String
@@ -19,5 +20,6 @@ Public Interface IMTADELRecord
     Property sType() As String
     Property lUniqueID() As Integer
 
+    Function RecSize() As Integer
     Function Clone() As IMTADELRecord
 End Interface

@@ -48,6 +48,7 @@ Public Interface IMTWSLINRecord
     Property dInvDate() As Integer
     Property sGSType() As String 'Slip Type ... 
 
+    Function RecSize() As Integer
     Function Clone() As IMTWSLINRecord
 
 End Interface 'IMTWSLINRecord 

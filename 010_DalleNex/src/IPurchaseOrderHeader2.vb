@@ -603,7 +603,7 @@ Public Class IPurchaseOrderHeader2
         Dim ret As New IPurchaseOrderHeader2
         ' Fills the new instance's own record buffer from this one. ret.mMyData stays the record
         ' obtained from the clone's table object.
-        ret.mMyData._recordBuffer2.SetData(mMyData._recordBuffer2)
+        ret.mMyData._recordBuffer2.CopyFrom(mMyData._recordBuffer2)
         Return (ret)
     End Function
 

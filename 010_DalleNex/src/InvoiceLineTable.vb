@@ -62,7 +62,7 @@ Friend NotInheritable Class InvoiceLineTable
         m_Data = New TransactionLineRecord()
         RecordBuffer = m_Data._recordBuffer2
         ' The starting length of 12 matches key 0, the key written right after opening.
-        KeyBuffer = New Global.RecordBuffer(_keyPrefix & CStr(0), 12)
+        KeyBuffer = New Global.DalleNex.RecordBuffer(_keyPrefix & CStr(0), 12)
         SetFolderPath(DataPath)
         _openMode = Mode
     End Sub

@@ -11,12 +11,12 @@ Imports System.Runtime.InteropServices
 ''' </summary>
 Public Class MILANIX1PMT
     Implements IPaymentAllocationTableOne
-    Private ORM As PaymentTable
+    Private ORM As W1PaymentTable
     Friend _paymentRecord As PaymentRecord
 
     Public Sub New()
         Try
-            Me.ORM = New PaymentTable
+            Me.ORM = New W1PaymentTable
             ' The cast requires the table's current record to be a PaymentRecord. Any other
             ' type throws InvalidCastException, and the Catch passes that on.
             Me._paymentRecord = CType(Me.ORM.CurrentRecord(), PaymentRecord)

@@ -2,7 +2,7 @@ Imports BTRCOMLib
 
 #Region " MILANIX242 Class "
 ''' <summary>
-''' Wraps one BatchTable and keeps a single BatchRecord as the current record. Every property reads
+''' Wraps one BatchTable and keeps a single BatchRecord2 as the current record. Every property reads
 ''' or writes that record in memory, not the file, until Update or Insert is called.
 ''' </summary>
 Public Class MILANIX242
@@ -18,7 +18,7 @@ Public Class MILANIX242
             Table = New BatchTable
             ' The record is taken from the table at once, so the properties can be used before the
             ' first find.
-            _batchRecord = CType(Table.CurrentRecord(), BatchRecord)
+            _batchRecord = CType(Table.CurrentRecord(), BatchRecord2)
         Catch ex As Exception
             Throw ex
         End Try
@@ -146,42 +146,42 @@ Public Class MILANIX242
         ' The record is re-read after every find, whether or not the find succeeded. After a
         ' failed find the properties show whatever record the table then holds.
         FindLessOrEqual = Table.FindLessOrEqual(LockType)
-        _batchRecord = CType(Table.CurrentRecord(), BatchRecord)
+        _batchRecord = CType(Table.CurrentRecord(), BatchRecord2)
     End Function
 
     Public Function FindLessThan(Optional ByVal LockType As btrLock = btrLock.None) As Boolean Implements ISalespersonBatchTable.FindLessThan
         FindLessThan = Table.FindLessThan(LockType)
-        _batchRecord = CType(Table.CurrentRecord(), BatchRecord)
+        _batchRecord = CType(Table.CurrentRecord(), BatchRecord2)
     End Function
 
     Public Function FindLast(Optional ByVal LockType As btrLock = btrLock.None) As Boolean Implements ISalespersonBatchTable.FindLast
         FindLast = Table.FindLast(LockType)
-        _batchRecord = CType(Table.CurrentRecord(), BatchRecord)
+        _batchRecord = CType(Table.CurrentRecord(), BatchRecord2)
     End Function
 
     Public Function FindPrevious(Optional ByVal LockType As btrLock = btrLock.None) As Boolean Implements ISalespersonBatchTable.FindPrevious
         FindPrevious = Table.FindPrevious(LockType)
-        _batchRecord = CType(Table.CurrentRecord(), BatchRecord)
+        _batchRecord = CType(Table.CurrentRecord(), BatchRecord2)
     End Function
 
     Public Function FindExact(Optional ByVal LockType As btrLock = btrLock.None) As Boolean Implements ISalespersonBatchTable.FindExact
         FindExact = Table.FindExact(LockType)
-        _batchRecord = CType(Table.CurrentRecord(), BatchRecord)
+        _batchRecord = CType(Table.CurrentRecord(), BatchRecord2)
     End Function
 
     Public Function FindNext(Optional ByVal LockType As btrLock = btrLock.None) As Boolean Implements ISalespersonBatchTable.FindNext
         FindNext = Table.FindNext(LockType)
-        _batchRecord = CType(Table.CurrentRecord(), BatchRecord)
+        _batchRecord = CType(Table.CurrentRecord(), BatchRecord2)
     End Function
 
     Public Function FindFirst(Optional ByVal LockType As btrLock = btrLock.None) As Boolean Implements ISalespersonBatchTable.FindFirst
         FindFirst = Table.FindFirst(LockType)
-        _batchRecord = CType(Table.CurrentRecord(), BatchRecord)
+        _batchRecord = CType(Table.CurrentRecord(), BatchRecord2)
     End Function
 
     Public Function FindNearest(Optional ByVal LockType As btrLock = btrLock.None) As Boolean Implements ISalespersonBatchTable.FindNearest
         FindNearest = Table.FindNearest(LockType)
-        _batchRecord = CType(Table.CurrentRecord(), BatchRecord)
+        _batchRecord = CType(Table.CurrentRecord(), BatchRecord2)
     End Function
 
     'Data Access Functions
@@ -202,7 +202,7 @@ Public Class MILANIX242
         Me.Table.BindRecord(Table._batchRecord.Clone())
         InsertFromSimilarTable = Me.Table.Insert()
         ' Re-read so the field follows the record the table now holds, not the source's.
-        _batchRecord = CType(Me.Table.CurrentRecord(), BatchRecord)
+        _batchRecord = CType(Me.Table.CurrentRecord(), BatchRecord2)
     End Function
 
     Public Function Zap() As Boolean Implements ISalespersonBatchTable.Zap
@@ -217,7 +217,7 @@ Public Class MILANIX242
     ''' Friend, so any code in this assembly can read or replace the record directly, bypassing the
     ''' properties.
     ''' </summary>
-    Friend _batchRecord As BatchRecord
+    Friend _batchRecord As BatchRecord2
 #End Region
 
 End Class

@@ -2,7 +2,7 @@ Imports BTRCOMLib
 
 #Region " MILANIX2PMT Class "
 ''' <summary>
-''' Wraps PaymentTable2 and holds one PaymentRecord2 for payment allocation rows. Amounts are
+''' Wraps W2PaymentTable and holds one W2PaymentRecord for payment allocation rows. Amounts are
 ''' Decimal, while batches and the pay date are Integer.
 ''' </summary>
 Public Class MILANIX2PMT
@@ -14,10 +14,10 @@ Public Class MILANIX2PMT
     ''' </summary>
     Public Sub New()
         Try
-            Table = New PaymentTable2
+            Table = New W2PaymentTable
             ' CType throws InvalidCastException if the table hands back another record type.
             ' Nothing passes through unchanged and would fail on first property access.
-            _paymentRecord = CType(Table.GetRecord(), PaymentRecord2)
+            _paymentRecord = CType(Table.GetRecord(), W2PaymentRecord)
         Catch ex As Exception
             Throw ex
         End Try
@@ -193,42 +193,42 @@ Public Class MILANIX2PMT
         ' The result is kept first, then the record is re-read regardless of success. A failed
         ' find still replaces the field with whatever the table returns, cast as above.
         FindLessOrEqual = Table.FindLessOrEqual(LockType)
-        _paymentRecord = CType(Table.GetRecord(), PaymentRecord2)
+        _paymentRecord = CType(Table.GetRecord(), W2PaymentRecord)
     End Function
 
     Public Function FindLessThan(Optional ByVal LockType As btrLock = btrLock.None) As Boolean Implements IPaymentAllocationTableTwo.FindLessThan
         FindLessThan = Table.FindLessThan(LockType)
-        _paymentRecord = CType(Table.GetRecord(), PaymentRecord2)
+        _paymentRecord = CType(Table.GetRecord(), W2PaymentRecord)
     End Function
 
     Public Function FindLast(Optional ByVal LockType As btrLock = btrLock.None) As Boolean Implements IPaymentAllocationTableTwo.FindLast
         FindLast = Table.FindLast(LockType)
-        _paymentRecord = CType(Table.GetRecord(), PaymentRecord2)
+        _paymentRecord = CType(Table.GetRecord(), W2PaymentRecord)
     End Function
 
     Public Function FindPrevious(Optional ByVal LockType As btrLock = btrLock.None) As Boolean Implements IPaymentAllocationTableTwo.FindPrevious
         FindPrevious = Table.FindPrevious(LockType)
-        _paymentRecord = CType(Table.GetRecord(), PaymentRecord2)
+        _paymentRecord = CType(Table.GetRecord(), W2PaymentRecord)
     End Function
 
     Public Function FindExact(Optional ByVal LockType As btrLock = btrLock.None) As Boolean Implements IPaymentAllocationTableTwo.FindExact
         FindExact = Table.FindExact(LockType)
-        _paymentRecord = CType(Table.GetRecord(), PaymentRecord2)
+        _paymentRecord = CType(Table.GetRecord(), W2PaymentRecord)
     End Function
 
     Public Function FindNext(Optional ByVal LockType As btrLock = btrLock.None) As Boolean Implements IPaymentAllocationTableTwo.FindNext
         FindNext = Table.FindNext(LockType)
-        _paymentRecord = CType(Table.GetRecord(), PaymentRecord2)
+        _paymentRecord = CType(Table.GetRecord(), W2PaymentRecord)
     End Function
 
     Public Function FindFirst(Optional ByVal LockType As btrLock = btrLock.None) As Boolean Implements IPaymentAllocationTableTwo.FindFirst
         FindFirst = Table.FindFirst(LockType)
-        _paymentRecord = CType(Table.GetRecord(), PaymentRecord2)
+        _paymentRecord = CType(Table.GetRecord(), W2PaymentRecord)
     End Function
 
     Public Function FindNearest(Optional ByVal LockType As btrLock = btrLock.None) As Boolean Implements IPaymentAllocationTableTwo.FindNearest
         FindNearest = Table.FindNearest(LockType)
-        _paymentRecord = CType(Table.GetRecord(), PaymentRecord2)
+        _paymentRecord = CType(Table.GetRecord(), W2PaymentRecord)
     End Function
 
     'Data Access Functions
@@ -248,7 +248,7 @@ Public Class MILANIX2PMT
         Me.Table.SetRecord(Table._paymentRecord.Clone())
         InsertFromSimilarTable = Me.Table.Insert()
         ' Re-read so the field tracks the table's record after the insert.
-        _paymentRecord = CType(Me.Table.GetRecord(), PaymentRecord2)
+        _paymentRecord = CType(Me.Table.GetRecord(), W2PaymentRecord)
     End Function
 
     Public Function Zap() As Boolean Implements IPaymentAllocationTableTwo.Zap
@@ -258,11 +258,11 @@ Public Class MILANIX2PMT
 #End Region
 
 #Region " Private Properties "
-    Private Table As PaymentTable2
+    Private Table As W2PaymentTable
     ''' <summary>
     ''' Friend, so assembly code can replace this record directly without the properties.
     ''' </summary>
-    Friend _paymentRecord As PaymentRecord2
+    Friend _paymentRecord As W2PaymentRecord
 #End Region
 
 End Class

@@ -42,12 +42,12 @@ Public Class MTACISSC
     Public Property lNamID() As Integer Implements IMTACISSC.lNamID
         Get
 
-            lNamID = _contractorRecord.lNamID
+            lNamID = _contractorRecord.NamId
 
         End Get
         Set(ByVal Value As Integer)
 
-            _contractorRecord.lNamID = Value
+            _contractorRecord.NamId = Value
 
         End Set
     End Property
@@ -172,12 +172,12 @@ Public Class MTACISSC
     Public Property sUTR() As String Implements IMTACISSC.sUTR
         Get
 
-            sUTR = _contractorRecord.sUTR
+            sUTR = _contractorRecord.Utr
 
         End Get
         Set(ByVal Value As String)
 
-            _contractorRecord.sUTR = Value
+            _contractorRecord.Utr = Value
 
         End Set
     End Property

@@ -14,7 +14,7 @@ Public Class MTACISST
     ''' This field is Friend so that Clone and InsertFromSimilarTable can reach another instance's
     ''' record. That is why InsertFromSimilarTable takes MTACISST rather than the interface.
     ''' </summary>
-    Friend _paymentRecord As PaymentRecord
+    Friend _paymentRecord As CisStatementRecord
 
     Public Sub New()
 

@@ -461,7 +461,7 @@ Public Class MTAFADSP
     ''' </summary>
     Public Function Clone() As IMTAFADSP Implements IMTAFADSP.Clone
         Dim loClone As New MTAFADSP()
-        loClone.AssetRecord._recordBuffer2.ans(AssetRecord._recordBuffer2)
+        loClone.AssetRecord._recordBuffer2.CopyFrom(AssetRecord._recordBuffer2)
         Return loClone
     End Function
     ''' <summary>
@@ -492,7 +492,7 @@ Public Class MTAFADSP
     ''' By default this uses normal open mode and no transaction id.
     ''' </summary>
     Public Function Open(ByVal DataPath As String, Optional ByVal FileName As String = "", Optional ByVal OpenMode As btrOpen = btrOpen.Normal, Optional ByVal TrxID As TransactionIds = TransactionIds.eTrxNone) As Boolean Implements IMTAFADSP.Open
-        m_DE.aqb(DataPath, FileName, OpenMode, TrxID)
+        m_DE.Open(DataPath, FileName, OpenMode, TrxID)
     End Function
     Public Function Close() As Boolean Implements IMTAFADSP.Close
         Return m_DE.Close()

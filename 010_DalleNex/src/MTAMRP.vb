@@ -109,7 +109,7 @@ Public Class MTAMRP
 	Public Function Clone() As IOrderPrintTable Implements IOrderPrintTable.Clone
 		Dim TableCopy As MTAMRP
 		TableCopy = New MTAMRP
-		TableCopy.Record._recordBuffer2.ans(Record._recordBuffer2)
+		TableCopy.Record._recordBuffer2.CopyFrom(Record._recordBuffer2)
 		Return TableCopy
 	End Function
 	Public Function CRC() As Integer Implements IOrderPrintTable.CRC

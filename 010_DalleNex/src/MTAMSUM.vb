@@ -225,12 +225,12 @@ Public Class MTAMSUM
 	End Function
 	''' <summary>
 	''' The copy gets its own SummaryTable, which this method does not open. Only the record buffer
-	''' is carried over, through ans.
+	''' is carried over, through CopyFrom.
 	''' </summary>
 	Public Function Clone() As IMTAMSUM Implements IMTAMSUM.Clone
 		Dim TableCopy As MTAMSUM
 		TableCopy = New MTAMSUM
-		TableCopy.SummaryRecord._recordBuffer2.ans(SummaryRecord._recordBuffer2)
+		TableCopy.SummaryRecord._recordBuffer2.CopyFrom(SummaryRecord._recordBuffer2)
 		Return TableCopy
 	End Function
 	Public Function CRC() As Integer Implements IMTAMSUM.CRC

@@ -137,7 +137,7 @@ Public Class MTAMTRN
 	Public Function Clone() As ITransactionTable Implements ITransactionTable.Clone
 		Dim TableCopy As MTAMTRN
 		TableCopy = New MTAMTRN
-		TableCopy.TransactionRecord._recordBuffer2.ans(TransactionRecord._recordBuffer2)
+		TableCopy.TransactionRecord._recordBuffer2.CopyFrom(TransactionRecord._recordBuffer2)
 		Return TableCopy
 	End Function
 	Public Function CRC() As Integer Implements ITransactionTable.CRC

@@ -160,7 +160,7 @@ Public Class MTANCAT
 
         Dim d As New MTANCAT
 
-        d.CategoryRecord._recordBuffer2.ans(CategoryRecord._recordBuffer2)
+        d.CategoryRecord._recordBuffer2.CopyFrom(CategoryRecord._recordBuffer2)
 
         Return d
 

@@ -110,7 +110,7 @@ Public Class MTANLDEP
 
         Dim d As New MTANLDEP
 
-        d.LedgerDepartmentRecord._recordBuffer2.ans(LedgerDepartmentRecord._recordBuffer2)
+        d.LedgerDepartmentRecord._recordBuffer2.CopyFrom(LedgerDepartmentRecord._recordBuffer2)
 
         Return d
 

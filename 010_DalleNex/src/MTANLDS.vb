@@ -164,7 +164,7 @@ Public Class MTANLDS
 
         Dim d As New MTANLDS
 
-        d.LedgerDetailSetRecord._recordBuffer2.ans(LedgerDetailSetRecord._recordBuffer2)
+        d.LedgerDetailSetRecord._recordBuffer2.CopyFrom(LedgerDetailSetRecord._recordBuffer2)
 
         Return d
 

@@ -166,7 +166,7 @@ Public Class MTANOTES
 
         Dim d As New MTANOTES
 
-        d.NotesRecord._recordBuffer2.ans(NotesRecord._recordBuffer2)
+        d.NotesRecord._recordBuffer2.CopyFrom(NotesRecord._recordBuffer2)
 
         Return d
 

@@ -146,7 +146,7 @@ Public Class MTAODINT
 
         Dim d As New MTAODINT
 
-        d.RateHistoryRecord._recordBuffer2.ans(RateHistoryRecord._recordBuffer2)
+        d.RateHistoryRecord._recordBuffer2.CopyFrom(RateHistoryRecord._recordBuffer2)
 
         Return d
 

@@ -143,7 +143,7 @@ Public Class MTAPART
 
         Dim d As New MTAPART
 
-        d.PartRecord._recordBuffer2.ans(PartRecord._recordBuffer2)
+        d.PartRecord._recordBuffer2.CopyFrom(PartRecord._recordBuffer2)
 
         Return d
 

@@ -372,7 +372,7 @@ Public Class MTAPOBD
         Dim ret As New MTAPOBD
         ' Fills the new instance's own record buffer from this one. ret.mMyData stays the record
         ' obtained from the clone's table object.
-        ret.mMyData._recordBuffer2.SetData(mMyData._recordBuffer2)
+        ret.mMyData._recordBuffer2.CopyFrom(mMyData._recordBuffer2)
         Return (ret)
     End Function
 

@@ -358,7 +358,7 @@ Friend NotInheritable Class ProjectRecord
     ''' Two indexes with bounds 0 to 4 and 1 to 13. That gives 5 * 13 = 65 amounts of 8 bytes, which
     ''' is 520 bytes in 844 to 1363, exactly up to cRevAmt.
     ''' </summary>
-    Public Property cChgAmt(ByVal accountingYear As DalleNex.tasAccountingYear, ByVal accountingPeriod As DalleNex.tasAccountingPeriod) As Decimal Implements DalleNex.IMTAPROJRecord.cChgAmt
+    Public Property cChgAmt(ByVal accountingYear As DalleNex.dranovanAccountingYear, ByVal accountingPeriod As DalleNex.dranovanAccountingPeriod) As Decimal Implements DalleNex.IMTAPROJRecord.cChgAmt
         Get
             cChgAmt = _recordBuffer2.ReadDecimalAt(844, accountingYear, accountingPeriod, 5, ResourceStrings.Lookup(1287122273), 0, 4, ResourceStrings.Lookup(1287122292), 1, 13)
         End Get
@@ -373,7 +373,7 @@ Friend NotInheritable Class ProjectRecord
     ''' Same shape as cChgAmt, starting at 1364 where cChgAmt ends. 1364 + 520 = 1884, which is
     ''' where lDefCostCodeID starts.
     ''' </summary>
-    Public Property cRevAmt(ByVal accountingYear As DalleNex.tasAccountingYear, ByVal accountingPeriod As DalleNex.tasAccountingPeriod) As Decimal Implements DalleNex.IMTAPROJRecord.cRevAmt
+    Public Property cRevAmt(ByVal accountingYear As DalleNex.dranovanAccountingYear, ByVal accountingPeriod As DalleNex.dranovanAccountingPeriod) As Decimal Implements DalleNex.IMTAPROJRecord.cRevAmt
         Get
             cRevAmt = _recordBuffer2.ReadDecimalAt(1364, accountingYear, accountingPeriod, 5, ResourceStrings.Lookup(1287122273), 0, 4, ResourceStrings.Lookup(1287122292), 1, 13)
         End Get

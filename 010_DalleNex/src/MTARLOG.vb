@@ -98,7 +98,7 @@ Public Class MTARLOG
 	''' </summary>
 	Public Function Clone() As IMTARLOG Implements IMTARLOG.Clone
 		Dim tmp As New MTARLOG
-		tmp._logRecord._recordBuffer2.SetBytes(_logRecord._recordBuffer2)
+		tmp._logRecord._recordBuffer2.CopyFrom(_logRecord._recordBuffer2)
 		Clone = tmp
 	End Function
 

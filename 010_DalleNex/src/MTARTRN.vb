@@ -100,7 +100,7 @@ Public Class MTARTRN
 		' The new instance has its own TransactionTable, with Open never called. Only the
 		' record buffer bytes are copied into it.
 		Dim tmp As New MTARTRN
-		tmp._trnRecord._recordBuffer2.SetBytes(_trnRecord._recordBuffer2)
+		tmp._trnRecord._recordBuffer2.CopyFrom(_trnRecord._recordBuffer2)
 		Clone = tmp
 	End Function
 

@@ -27,6 +27,7 @@ Public Interface IMTARVAT  'MTARVAT
 	''' </summary>
 	Property cNetAmt(ByVal x As Integer) As Decimal 'Database Field - Length = 30
 	Property cVATAmt(ByVal x As Integer) As Decimal 'Database Field - Length = 30
+	Property sngVatRate(ByVal x As Integer) As Single
 	''' <summary>
 	''' sIO, sGS, sHasRCSL and sIsCISTransaction are single-character fields.
 	''' </summary>

@@ -209,7 +209,7 @@ Public Class MTARVAT
 		' The copy gets a fresh VatTable that has never been opened. Only the record buffer
 		' bytes are copied.
 		Dim tmp As New MTARVAT
-		tmp._vatRecord._recordBuffer2.SetBytes(_vatRecord._recordBuffer2)
+		tmp._vatRecord._recordBuffer2.CopyFrom(_vatRecord._recordBuffer2)
 		Clone = tmp
 	End Function
 

@@ -97,7 +97,7 @@ Public Class MTASAUD
 		' The new instance opens nothing. It owns an unopened AuditTable and a copy of the
 		' record buffer bytes.
 		Dim tmp As New MTASAUD
-		tmp._audRecord._recordBuffer2.SetBytes(_audRecord._recordBuffer2)
+		tmp._audRecord._recordBuffer2.CopyFrom(_audRecord._recordBuffer2)
 		Clone = tmp
 	End Function
 

@@ -19,6 +19,7 @@ Public Interface IMTASCAT  'MTASCAT
 	''' cYTDPurch is a Decimal declared as a 6-byte field, narrower than a Decimal, so large or
 	''' finely divided amounts may not fit.
 	''' </summary>
+	Property cPurch(ByVal Year As tasAccountingYear, ByVal Period As tasAccountingPeriod) As Decimal
 	Property cYTDPurch() As Decimal 'Database Field - Length = 6
 	Property lSuppliers() As Integer 'Database Field - Length = 4
 	''' <summary>

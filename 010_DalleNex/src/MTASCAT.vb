@@ -101,7 +101,7 @@ Public Class MTASCAT
 		' The copy has a new, unopened CategoryTable2. Only the record buffer bytes are
 		' carried over.
 		Dim tmp As New MTASCAT
-		tmp._catRecord._recordBuffer2.SetBytes(_catRecord._recordBuffer2)
+		tmp._catRecord._recordBuffer2.CopyFrom(_catRecord._recordBuffer2)
 		Clone = tmp
 	End Function
 

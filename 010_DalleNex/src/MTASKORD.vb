@@ -109,7 +109,7 @@ Public Class MTASKORD
 		' The copy builds its own OrderLineTable, which is never opened. Only the record
 		' buffer bytes are copied.
 		Dim tmp As New MTASKORD
-		tmp.RecordObj._recordBuffer2.SetBytes(RecordObj._recordBuffer2)
+		tmp.RecordObj._recordBuffer2.CopyFrom(RecordObj._recordBuffer2)
 		Clone = tmp
 	End Function
 

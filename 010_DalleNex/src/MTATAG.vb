@@ -154,7 +154,7 @@ Public Class MTATAG
         Dim myClone As New MTATAG()
         ' The record is copied as one string value, so the clone's fields match this instance's
         ' without copying each property.
-        myClone.TagBuffer._recordBuffer2.SetStringValue(TagBuffer._recordBuffer2)
+        myClone.TagBuffer._recordBuffer2.CopyFrom(TagBuffer._recordBuffer2)
         Clone = myClone
     End Function
     ''' <summary>Call this method retrieve the records crc value.</summary>

@@ -111,7 +111,7 @@ Public Class MTATODO
         ' record contents come across.
         Dim myClone As New MTATODO()
         ' Copies the record as one string value rather than property by property.
-        myClone.TodoBuffer._recordBuffer2.SetStringValue(TodoBuffer._recordBuffer2)
+        myClone.TodoBuffer._recordBuffer2.CopyFrom(TodoBuffer._recordBuffer2)
         Clone = myClone
     End Function
     ''' <summary>Call this method retrieve the records crc value.</summary>

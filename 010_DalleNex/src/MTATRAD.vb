@@ -465,7 +465,7 @@ Public Class MTATRAD
         ' The clone gets a newly constructed AtradTable that this method never opens.
         Dim myClone As New MTATRAD()
         ' Copies the whole record as one string value rather than property by property.
-        myClone.TradBuffer._recordBuffer2.SetStringValue(TradBuffer._recordBuffer2)
+        myClone.TradBuffer._recordBuffer2.CopyFrom(TradBuffer._recordBuffer2)
         Clone = myClone
     End Function
     ''' <summary>Call this method retrieve the records crc value.</summary>

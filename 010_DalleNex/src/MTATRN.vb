@@ -466,7 +466,7 @@ Public Class MTATRN
         ' The clone gets a newly constructed TransactionTable2 that this method never opens.
         Dim myClone As New MTATRN()
         ' Copies the whole record as one string value rather than property by property.
-        myClone.TrnBuffer._recordBuffer2.SetStringValue(TrnBuffer._recordBuffer2)
+        myClone.TrnBuffer._recordBuffer2.CopyFrom(TrnBuffer._recordBuffer2)
         Clone = myClone
     End Function
     ''' <summary>Call this method retrieve the records crc value.</summary>

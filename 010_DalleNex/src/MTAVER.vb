@@ -72,6 +72,15 @@ Public Class MTAVER
         End Set
     End Property
     ''' <summary>
+    ''' The system identifier that DBLibrary compares with the company record's sGUID. The version
+    ''' record has no field of its own for it, so it is the text held in the record's unused area.
+    ''' </summary>
+    Public ReadOnly Property sGUID() As String
+        Get
+            Return Record.sUnused
+        End Get
+    End Property
+    ''' <summary>
     ''' True only when the table's Length equals the record's GetPosition value.
     ''' </summary>
     Public Function RecordLengthIsValid() As Boolean Implements IMTAVER.RecordLengthIsValid

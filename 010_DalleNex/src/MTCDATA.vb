@@ -3,18 +3,18 @@
 ''' GUID combined with the financial year end.
 ''' </summary>
 Public Class MTCDATA
-   Private tr As DataTableFile
+   Private tr As ControlTable2
    ''' <summary>
    ''' Friend so that Clone and InsertFromSimilarTable can reach another instance's record.
    ''' </summary>
-   Friend fd As DataRecord
+   Friend fd As ControlRecord
 
    '*************************************
    'constructors
    '*************************************
    Public Sub New()
       Try
-         tr = New DataTableFile
+         tr = New ControlTable2
          ' The buffer is taken from CurrentRecord before any Open, so property access works
          ' straight after construction.
          fd = tr.CurrentRecord

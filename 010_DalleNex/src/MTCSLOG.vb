@@ -123,7 +123,7 @@ Public Class MTCSLOG
     Public Function Clone() As ICslLog Implements ICslLog.Clone
         Dim MyRecordClone As New MTCSLOG
         
-        MyRecordClone.LogRecord._recordBuffer2.LoadFromBuffer(Me.LogRecord._recordBuffer2)
+        MyRecordClone.LogRecord._recordBuffer2.CopyFrom(Me.LogRecord._recordBuffer2)
         
         Return MyRecordClone
     End Function

@@ -269,6 +269,7 @@ Public Interface IPurchaseOrderHeader
     Property dLstInv() As Integer
     Property dExpRecDate() As Integer
     Property sSupName() As String
+    Property sSupAddr(ByVal x As Integer) As String
     Property sSupPostCode() As String
     Property sSupCountry() As String
     Property sSupEmail() As String
@@ -494,6 +495,7 @@ Public Interface IMTAPRFRecord
     Property sRemember() As String
     Property lControlType(ByVal x As Integer) As Integer
     Property lControlIndex(ByVal x As Integer) As Integer
+    Property sControlName(ByVal x As Integer) As String
     Property sControlValue(ByVal x As Integer) As String
     Function Clone() As IMTAPRFRecord
 End Interface

@@ -93,7 +93,7 @@ Friend Record As PrintRecord
         ' are carried across.
         Dim X As New MTWPRINT
 
-        X.Record._recordBuffer2.ans(Record._recordBuffer2)
+        X.Record._recordBuffer2.CopyFrom(Record._recordBuffer2)
         Clone = X
     End Function
 

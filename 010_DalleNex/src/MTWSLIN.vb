@@ -374,7 +374,7 @@ Friend Record As SalesLineRecord
         ' The copy gets a fresh, unopened SalesLineTable. Only the field values are copied.
         Dim X As New MTWSLIN
 
-        X.Record._recordBuffer2.ans(Record._recordBuffer2)
+        X.Record._recordBuffer2.CopyFrom(Record._recordBuffer2)
         Clone = X
     End Function
 

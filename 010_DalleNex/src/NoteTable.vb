@@ -51,7 +51,7 @@ Friend NotInheritable Class NoteTable
         m_Data = New NoteRecord()
         RecordBuffer = m_Data._recordBuffer2
         ' Four bytes is key 0. Keys 1 and 2 set lengths of 16 and 20.
-        KeyBuffer = New Global.RecordBuffer(_keyPrefix & CStr(0), 4)
+        KeyBuffer = New Global.DalleNex.RecordBuffer(_keyPrefix & CStr(0), 4)
         SetFolderPath(DataPath)
         _openMode = Mode
     End Sub

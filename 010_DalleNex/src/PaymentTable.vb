@@ -153,7 +153,7 @@ Public Class PaymentTable
     ''' </summary>
     Public Function Clone() As IPaymentTable Implements IPaymentTable.Clone
         Dim loClone As New PaymentTable()
-        loClone.PaymentRecord._recordBuffer2.ans(PaymentRecord._recordBuffer2)
+        loClone.PaymentRecord._recordBuffer2.CopyFrom(PaymentRecord._recordBuffer2)
         Return loClone
     End Function
     ''' <summary>

@@ -1,5 +1,5 @@
 ''' <summary>
-''' Wraps Global.PlayTable and exposes one record at a time through Record. Every property reads or
+''' Wraps PlayTableFile and exposes one record at a time through Record. Every property reads or
 ''' writes Record only, so nothing reaches the file until Insert or Update runs.
 ''' </summary>
 Public Class PlayTable
@@ -10,7 +10,7 @@ Public Class PlayTable
         Try
             ' Record is taken from the new table object straight away, so the properties can be
             ' read and set before any Open or Find.
-            mClass = New Global.PlayTable
+            mClass = New PlayTableFile
             Record = mClass.CurrentRecord()
         Catch e As System.Exception
             Throw e
@@ -18,7 +18,7 @@ Public Class PlayTable
     End Sub
 
     'Members
-    Private mClass As Global.PlayTable
+    Private mClass As PlayTableFile
 Friend Record As PlayRecord
 
 
@@ -107,11 +107,11 @@ Friend Record As PlayRecord
     End Function
 
     Public Function Clone() As IParameterTable Implements IParameterTable.Clone
-        ' The copy gets its own new Global.PlayTable, which is never opened here. Only the record
+        ' The copy gets its own new PlayTableFile, which is never opened here. Only the record
         ' fields carry over, not the open file or the current position.
         Dim X As New PlayTable
 
-        X.Record._recordBuffer2.ans(Record._recordBuffer2)
+        X.Record._recordBuffer2.CopyFrom(Record._recordBuffer2)
         Clone = X
     End Function
 

@@ -3,7 +3,7 @@ Option Explicit On
 ''' <summary>
 ''' Play table with a single 4-byte key made of two Int16 values, instance then item number.
 ''' </summary>
-Friend NotInheritable Class PlayTable
+Friend NotInheritable Class PlayTableFile
     Inherits TableBase
 
     Private mRec1 As PlayRecord
@@ -62,7 +62,7 @@ Friend NotInheritable Class PlayTable
         Me.CreateFile(ResourceStrings.Lookup(1287113406))
         ' The rebuild name is given as the target's JobCode, so when non-empty the target opens
         ' that file with this table's folder and open mode.
-        Me.CompactInto(Me, New PlayTable(GetFolderPath(), ResourceStrings.Lookup(1287113406), _openMode), ResourceStrings.Lookup(1287113406))
+        Me.CompactInto(Me, New PlayTableFile(GetFolderPath(), ResourceStrings.Lookup(1287113406), _openMode), ResourceStrings.Lookup(1287113406))
 
 
     End Function

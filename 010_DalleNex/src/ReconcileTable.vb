@@ -89,7 +89,7 @@ Friend Record As VatBatchRecord
         ' only.
         Dim X As New ReconcileTable
 
-        X.Record._recordBuffer2.ans(Record._recordBuffer2)
+        X.Record._recordBuffer2.CopyFrom(Record._recordBuffer2)
         Clone = X
     End Function
 

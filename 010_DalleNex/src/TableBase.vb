@@ -325,17 +325,17 @@ Friend MustInherit Class TableBase
     Private Function GetRecordCount() As Integer
         Dim Record As PackedRecordBlock = Nothing
         If (Me.ReadRecord(Record, _activeIndex)) Then
-            Return CInt(Record.HeaderBlock.no)
+            Return CInt(Record.HeaderBlock.CountWord)
         End If
     End Function
 
     ''' <summary>
-    ''' Returns HeaderBlock.nk from the same header read, or 0 when the read fails.
+    ''' Returns HeaderBlock.LeadShortA from the same header read, or 0 when the read fails.
     ''' </summary>
     Private Function GetRecordLength() As Integer
         Dim Record As PackedRecordBlock = Nothing
         If (Me.ReadRecord(Record, _activeIndex)) Then
-            Return Record.HeaderBlock.nk
+            Return Record.HeaderBlock.LeadShortA
         End If
     End Function
 

@@ -843,7 +843,7 @@ Friend NotInheritable Class ProductRecord
     ''' indexes. Each Single grid takes 65 × 4 = 260 bytes, which is why sngQtyIn, sngQtyOut and
     ''' sngQtySold start at 484, 744 and 1004.
     ''' </summary>
-    Public Property sngQtyIn(iYear As DalleNex.tasAccountingYear, iPeriod As DalleNex.tasAccountingPeriod) As Single Implements DalleNex.IMTAPRODRecord.sngQtyIn
+    Public Property sngQtyIn(iYear As DalleNex.dranovanAccountingYear, iPeriod As DalleNex.dranovanAccountingPeriod) As Single Implements DalleNex.IMTAPRODRecord.sngQtyIn
         Get
             Return _recordBuffer2.ReadSingleAt(484, CInt(iYear), CInt(iPeriod), 5, ResourceStrings.Lookup(1287122273), 0, 4, ResourceStrings.Lookup(1287122292), 1, 13)
         End Get
@@ -851,7 +851,7 @@ Friend NotInheritable Class ProductRecord
             _recordBuffer2.WriteSingleAt(value, 484, CInt(iYear), CInt(iPeriod), 5, ResourceStrings.Lookup(1287122273), 0, 4, ResourceStrings.Lookup(1287122292), 1, 13)
         End Set
     End Property
-    Public Property sngQtyOut(iYear As DalleNex.tasAccountingYear, iPeriod As DalleNex.tasAccountingPeriod) As Single Implements DalleNex.IMTAPRODRecord.sngQtyOut
+    Public Property sngQtyOut(iYear As DalleNex.dranovanAccountingYear, iPeriod As DalleNex.dranovanAccountingPeriod) As Single Implements DalleNex.IMTAPRODRecord.sngQtyOut
         Get
             Return _recordBuffer2.ReadSingleAt(744, CInt(iYear), CInt(iPeriod), 5, ResourceStrings.Lookup(1287122273), 0, 4, ResourceStrings.Lookup(1287122292), 1, 13)
         End Get
@@ -859,7 +859,7 @@ Friend NotInheritable Class ProductRecord
             _recordBuffer2.WriteSingleAt(value, 744, CInt(iYear), CInt(iPeriod), 5, ResourceStrings.Lookup(1287122273), 0, 4, ResourceStrings.Lookup(1287122292), 1, 13)
         End Set
     End Property
-    Public Property sngQtySold(iYear As DalleNex.tasAccountingYear, iPeriod As DalleNex.tasAccountingPeriod) As Single Implements DalleNex.IMTAPRODRecord.sngQtySold
+    Public Property sngQtySold(iYear As DalleNex.dranovanAccountingYear, iPeriod As DalleNex.dranovanAccountingPeriod) As Single Implements DalleNex.IMTAPRODRecord.sngQtySold
         Get
             Return _recordBuffer2.ReadSingleAt(1004, CInt(iYear), CInt(iPeriod), 5, ResourceStrings.Lookup(1287122273), 0, 4, ResourceStrings.Lookup(1287122292), 1, 13)
         End Get
@@ -872,7 +872,7 @@ Friend NotInheritable Class ProductRecord
     ''' start 520 apart, at 1264, 1784, 2304, 2824 and 3344. The last one ends at 3863, just before
     ''' sngYTDQtyIn at 3864.
     ''' </summary>
-    Public Property cSales(iYear As DalleNex.tasAccountingYear, iPeriod As DalleNex.tasAccountingPeriod) As Decimal Implements DalleNex.IMTAPRODRecord.cSales
+    Public Property cSales(iYear As DalleNex.dranovanAccountingYear, iPeriod As DalleNex.dranovanAccountingPeriod) As Decimal Implements DalleNex.IMTAPRODRecord.cSales
         Get
             Return _recordBuffer2.ReadDecimalAt(1264, CInt(iYear), CInt(iPeriod), 5, ResourceStrings.Lookup(1287122273), 0, 4, ResourceStrings.Lookup(1287122292), 1, 13)
         End Get
@@ -880,7 +880,7 @@ Friend NotInheritable Class ProductRecord
             _recordBuffer2.WriteDecimalAt(value, 1264, CInt(iYear), CInt(iPeriod), 5, ResourceStrings.Lookup(1287122273), 0, 4, ResourceStrings.Lookup(1287122292), 1, 13)
         End Set
     End Property
-    Public Property cCost(iYear As DalleNex.tasAccountingYear, iPeriod As DalleNex.tasAccountingPeriod) As Decimal Implements DalleNex.IMTAPRODRecord.cCost
+    Public Property cCost(iYear As DalleNex.dranovanAccountingYear, iPeriod As DalleNex.dranovanAccountingPeriod) As Decimal Implements DalleNex.IMTAPRODRecord.cCost
         Get
             Return _recordBuffer2.ReadDecimalAt(1784, CInt(iYear), CInt(iPeriod), 5, ResourceStrings.Lookup(1287122273), 0, 4, ResourceStrings.Lookup(1287122292), 1, 13)
         End Get
@@ -888,7 +888,7 @@ Friend NotInheritable Class ProductRecord
             _recordBuffer2.WriteDecimalAt(value, 1784, CInt(iYear), CInt(iPeriod), 5, ResourceStrings.Lookup(1287122273), 0, 4, ResourceStrings.Lookup(1287122292), 1, 13)
         End Set
     End Property
-    Public Property cPurch(iYear As DalleNex.tasAccountingYear, iPeriod As DalleNex.tasAccountingPeriod) As Decimal Implements DalleNex.IMTAPRODRecord.cPurch
+    Public Property cPurch(iYear As DalleNex.dranovanAccountingYear, iPeriod As DalleNex.dranovanAccountingPeriod) As Decimal Implements DalleNex.IMTAPRODRecord.cPurch
         Get
             Return _recordBuffer2.ReadDecimalAt(2304, CInt(iYear), CInt(iPeriod), 5, ResourceStrings.Lookup(1287122273), 0, 4, ResourceStrings.Lookup(1287122292), 1, 13)
         End Get
@@ -896,7 +896,7 @@ Friend NotInheritable Class ProductRecord
             _recordBuffer2.WriteDecimalAt(value, 2304, CInt(iYear), CInt(iPeriod), 5, ResourceStrings.Lookup(1287122273), 0, 4, ResourceStrings.Lookup(1287122292), 1, 13)
         End Set
     End Property
-    Public Property cValIn(iYear As DalleNex.tasAccountingYear, iPeriod As DalleNex.tasAccountingPeriod) As Decimal Implements DalleNex.IMTAPRODRecord.cValIn
+    Public Property cValIn(iYear As DalleNex.dranovanAccountingYear, iPeriod As DalleNex.dranovanAccountingPeriod) As Decimal Implements DalleNex.IMTAPRODRecord.cValIn
         Get
             Return _recordBuffer2.ReadDecimalAt(2824, CInt(iYear), CInt(iPeriod), 5, ResourceStrings.Lookup(1287122273), 0, 4, ResourceStrings.Lookup(1287122292), 1, 13)
         End Get
@@ -904,7 +904,7 @@ Friend NotInheritable Class ProductRecord
             _recordBuffer2.WriteDecimalAt(value, 2824, CInt(iYear), CInt(iPeriod), 5, ResourceStrings.Lookup(1287122273), 0, 4, ResourceStrings.Lookup(1287122292), 1, 13)
         End Set
     End Property
-    Public Property cValOut(iYear As DalleNex.tasAccountingYear, iPeriod As DalleNex.tasAccountingPeriod) As Decimal Implements DalleNex.IMTAPRODRecord.cValOut
+    Public Property cValOut(iYear As DalleNex.dranovanAccountingYear, iPeriod As DalleNex.dranovanAccountingPeriod) As Decimal Implements DalleNex.IMTAPRODRecord.cValOut
         Get
             Return _recordBuffer2.ReadDecimalAt(3344, CInt(iYear), CInt(iPeriod), 5, ResourceStrings.Lookup(1287122273), 0, 4, ResourceStrings.Lookup(1287122292), 1, 13)
         End Get

@@ -51,7 +51,7 @@ Friend NotInheritable Class WageBalanceTable
         m_Data = New WageBalanceRecord()
         RecordBuffer = m_Data._recordBuffer2
         ' Four bytes is key 0, written straight after opening. Key 1 sets a length of 8.
-        KeyBuffer = New Global.RecordBuffer(_keyPrefix & CStr(0), 4)
+        KeyBuffer = New Global.DalleNex.RecordBuffer(_keyPrefix & CStr(0), 4)
         SetFolderPath(DataPath)
         _openMode = Mode
     End Sub

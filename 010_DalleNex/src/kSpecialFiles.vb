@@ -92,7 +92,7 @@ Friend NotInheritable Class PurchaseOrderDetailTable
         Me._openMode = aMode
 
     End Sub
-    Friend Overloads Function OpenWithTransaction(ByVal afilename As String, ByVal aFilePath As String, ByVal aMode As DalleNex.btrOpen, ByVal aClientID As DalleNex.eTrxIDs) As Boolean
+    Friend Overloads Function OpenWithTransaction(ByVal afilename As String, ByVal aFilePath As String, ByVal aMode As DalleNex.btrOpen, ByVal aClientID As DalleNex.TransactionIds) As Boolean
         ' Appends the extension only when it is missing. A Nothing afilename throws here.
         If Not afilename.EndsWith(ResourceStrings.Lookup(1287122108)) Then afilename += ResourceStrings.Lookup(1287122108)
         If aFilePath.Length > 0 Then
@@ -263,7 +263,7 @@ Friend NotInheritable Class PurchaseOrderHeaderTable
     ''' <summary>
     ''' Same steps as PurchaseOrderDetailTable.OpenWithTransaction, ending on index 0 by sCode.
     ''' </summary>
-    Friend Overloads Function OpenWithTransaction(ByVal afilename As String, ByVal aFilePath As String, ByVal aMode As DalleNex.btrOpen, ByVal aClientID As DalleNex.eTrxIDs) As Boolean
+    Friend Overloads Function OpenWithTransaction(ByVal afilename As String, ByVal aFilePath As String, ByVal aMode As DalleNex.btrOpen, ByVal aClientID As DalleNex.TransactionIds) As Boolean
         If Not afilename.EndsWith(ResourceStrings.Lookup(1287122108)) Then afilename += ResourceStrings.Lookup(1287122108)
         If aFilePath.Length > 0 Then
             Me._fileName = aFilePath
@@ -701,7 +701,7 @@ Friend NotInheritable Class VatRateTable
         Me._openMode = aMode
     End Sub
 
-    Friend Overloads Function OpenWithTransaction(ByVal afilename As String, ByVal aFilePath As String, ByVal aMode As DalleNex.btrOpen, ByVal aClientID As DalleNex.eTrxIDs) As Boolean
+    Friend Overloads Function OpenWithTransaction(ByVal afilename As String, ByVal aFilePath As String, ByVal aMode As DalleNex.btrOpen, ByVal aClientID As DalleNex.TransactionIds) As Boolean
         If Not afilename.EndsWith(ResourceStrings.Lookup(1287122108)) Then afilename += ResourceStrings.Lookup(1287122108)
 
         If aFilePath.Length > 0 Then
@@ -1147,7 +1147,7 @@ Friend NotInheritable Class ControlSettingsTable
         Me.SetFolderPath(aFilename)
         Me._openMode = aMode
     End Sub
-    Friend Overloads Function OpenWithTransaction(ByVal afilename As String, ByVal aFilePath As String, ByVal aMode As DalleNex.btrOpen, ByVal aClientID As DalleNex.eTrxIDs) As Boolean
+    Friend Overloads Function OpenWithTransaction(ByVal afilename As String, ByVal aFilePath As String, ByVal aMode As DalleNex.btrOpen, ByVal aClientID As DalleNex.TransactionIds) As Boolean
         If Not afilename.EndsWith(ResourceStrings.Lookup(1287122108)) Then afilename += ResourceStrings.Lookup(1287122108)
 
         If aFilePath.Length > 0 Then
@@ -1316,7 +1316,7 @@ Friend NotInheritable Class AuditTrailTable
         Me._openMode = aMode
     End Sub
 
-    Friend Overloads Function OpenWithTransaction(ByVal afilename As String, ByVal aFilePath As String, ByVal aMode As DalleNex.btrOpen, ByVal aClientID As DalleNex.eTrxIDs) As Boolean
+    Friend Overloads Function OpenWithTransaction(ByVal afilename As String, ByVal aFilePath As String, ByVal aMode As DalleNex.btrOpen, ByVal aClientID As DalleNex.TransactionIds) As Boolean
         If Not afilename.EndsWith(ResourceStrings.Lookup(1287122108)) Then afilename += ResourceStrings.Lookup(1287122108)
 
         If aFilePath.Length > 0 Then
@@ -1583,7 +1583,7 @@ Friend NotInheritable Class FixedAssetTable
         Me.SetFolderPath(aFilename)
         Me._openMode = aMode
     End Sub
-    Friend Overloads Function OpenWithTransaction(ByVal afilename As String, ByVal aFilePath As String, ByVal aMode As DalleNex.btrOpen, ByVal aClientID As DalleNex.eTrxIDs) As Boolean
+    Friend Overloads Function OpenWithTransaction(ByVal afilename As String, ByVal aFilePath As String, ByVal aMode As DalleNex.btrOpen, ByVal aClientID As DalleNex.TransactionIds) As Boolean
         If Not afilename.EndsWith(ResourceStrings.Lookup(1287122108)) Then afilename += ResourceStrings.Lookup(1287122108)
 
         If aFilePath.Length > 0 Then

@@ -8,6 +8,8 @@ namespace Sage.UK.ZALVADOR.Migration.Wizard
     {
         void Add(string title, Chapters num);
         void Clear();
+        List<string> GetTitles();
+        string GetTitle(Chapters chapterNumber);
     }
 
     /// <summary>

@@ -177,7 +177,7 @@ namespace Sage.UK.ZALVADOR.Migration.Wizard
             {
                 var plugins = new List<string>();
                 // A file that matches both patterns is listed twice, so its plugins appear twice.
-                plugins.AddRange(FilesMatching("Sage.*.SSB.*.Migration.*.dll"));
+                plugins.AddRange(FilesMatching("Sage.*.ZALVADOR.*.Migration.*.dll"));
                 plugins.AddRange(FilesMatching("Sage.Migration.*.dll"));
  
                 return plugins;
@@ -186,7 +186,8 @@ namespace Sage.UK.ZALVADOR.Migration.Wizard
 
         private IEnumerable<string> FilesMatching(string matchExpression)
         {
-            // This searches subfolders too. EnumerateFiles throws when the folder does not exist.
+            // This searches subfolders too. EnumerateFiles throws when the folder does not exist;
+            // the build creates Plugins/ beside the exe.
             return Directory.EnumerateFiles(this.pluginPath(), matchExpression, SearchOption.AllDirectories).Select(s => Path.GetFullPath(s));
         }
 

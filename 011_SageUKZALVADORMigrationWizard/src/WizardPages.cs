@@ -19,7 +19,17 @@ namespace Sage.UK.ZALVADOR.Migration.Wizard
         SelectCompany,
         Settings,
         Mappings,
-        Migrate
+        Migrate,
+
+        // Names the converters' page sets use, joined to the five chapters above.
+        Chapter1 = SelectCompany,
+        Chapter2 = Settings,
+        Chapter3 = Mappings,
+        Chapter4 = Migrate,
+        BeforeYouStart = Welcome,
+        SourceData = SelectCompany,
+        Destination = Mappings,
+        Start = Migrate
     }
 		
     public delegate void WizardPageOnUpdateDelegate(object source);

@@ -169,7 +169,7 @@ namespace Sage.Migration.Convert.S50_CA_To_Garnezo_CA.Importers
 
                 // The card lookup is a fallback, tried only when the plain journal search found
                 // nothing and the payment was by credit card.
-                if (string.IsNullOrEmpty(bankAccountNo) && data.PaymentMethod == Sage.CA.ZALVADOR.S50.Migration.S50.S50InvoicePaymentType.CreditCard)
+                if (string.IsNullOrEmpty(bankAccountNo) && data.PaymentMethod == Sage.CA.ZALVADOR.S50.Migration.S50.S50InvoicePaymentType.CREDITCARD)
                 {
                     string creditCardAccount; decimal feeAmount;
                     bankAccountNo = data.BankAccountNo = ConvertHelper.FindCreditCardBankAndFeeInJournalEntries(Entity, data.JournalId.ToString(), data.Date, data.PrepaymentAmount, out creditCardAccount, out feeAmount);

@@ -82,7 +82,7 @@ namespace Sage.Migration.Convert.S50_CA_To_Garnezo_CA.Importers
                 bankaccount = data.BankAccountNo = ConvertHelper.FindBankAccountInJournalEntries(this.Entity, data.JournalId.ToString(), data.Date, data.PrepaymentAmount);
 
                 //for credit cards
-                if (string.IsNullOrEmpty(bankaccount) && data.PaymentMethod == Sage.CA.ZALVADOR.S50.Migration.S50.S50InvoicePaymentType.CreditCard)
+                if (string.IsNullOrEmpty(bankaccount) && data.PaymentMethod == Sage.CA.ZALVADOR.S50.Migration.S50.S50InvoicePaymentType.CREDITCARD)
                 {
                     //try to find the credit card account:
                     string feeAccount;

@@ -280,7 +280,7 @@ namespace Sage.Migration.Convert.S50_CA_To_Garnezo_CA.Importers
 			BelviVanImportHelper.IncreaseContactOpeningBalance(contact, data.Total);
 
 			var discountLines = data.LineItems
-				?.Where(x => x.DetailTransType == S50TranType.StrTranSageJournal.ToString())
+				?.Where(x => x.DetailTransType == S50TranType.DISCOUNT.ToString())
 				.ToList();
 
 			// Throws if LineItems is null, because the null-conditional leaves discountLines null.
@@ -319,7 +319,7 @@ namespace Sage.Migration.Convert.S50_CA_To_Garnezo_CA.Importers
 				bankAccountId = data.BankAccountNo = ConvertHelper.FindBankAccountInJournalEntries(Entity, data.JournalId.ToString(), data.Date, data.Total);
 				// If a credit card receipt still has no bank account, the journal is searched for
 				// a bank-and-fee split. A fee journal is queued only when both accounts are found.
-				if (string.IsNullOrEmpty(bankAccountId) && data.PaymentMethod == S50ReceiptPaymentPaymentType.CreditCard)
+				if (string.IsNullOrEmpty(bankAccountId) && data.PaymentMethod == S50ReceiptPaymentPaymentType.CREDITCARD)
 				{
 					// Try find bank acc from JEs, and find fee amount from JEs
 					string feeAccountId;
@@ -402,8 +402,8 @@ namespace Sage.Migration.Convert.S50_CA_To_Garnezo_CA.Importers
             // Discount lines attached to invoices. Each one is removed once it has been used, so
             // only unused lines are left for HandelRemainingDiscountLines.
             var discountLines = lineItems.Where(x =>
-                   x.HeaderTransType == S50TranType.StrTranInvoice.ToString()
-                && x.DetailTransType == S50TranType.StrTranSageJournal.ToString())
+                   x.HeaderTransType == S50TranType.INVOICE.ToString()
+                && x.DetailTransType == S50TranType.DISCOUNT.ToString())
                 .ToList();
             var first = 1;
             decimal paymentUsed = 0;
@@ -420,9 +420,9 @@ namespace Sage.Migration.Convert.S50_CA_To_Garnezo_CA.Importers
                 #region Refund against payment
                 // A prepayment line that applies another prepayment only raises the payment total
                 // and adds its source to the reference. No allocation is made.
-                if (lineItem.DetailTransType != S50TranType.StrTranSageJournal.ToString()
-                    && lineItem.HeaderTransType == S50TranType.StrTranPrepayment.ToString()
-                    && lineItem.DetailTransType == S50TranType.StrTranPrepayment.ToString())
+                if (lineItem.DetailTransType != S50TranType.DISCOUNT.ToString()
+                    && lineItem.HeaderTransType == S50TranType.DEPOSIT.ToString()
+                    && lineItem.DetailTransType == S50TranType.DEPOSIT.ToString())
                 {
                     contactPayment.total_amount += lineItem.ReceiptPaymentAmount;
                     // refundAmount is negative, deduct them from total_amount
@@ -435,8 +435,8 @@ namespace Sage.Migration.Convert.S50_CA_To_Garnezo_CA.Importers
                 // Processing 'Document Reporting - Check/Cheque'
                 #region RP Discount
                 #region Add invoice to contact's refund/payment
-                else if (lineItem.HeaderTransType == S50TranType.StrTranPrepayment.ToString()
-                    && lineItem.DetailTransType == S50TranType.StrTranReceiptPayment.ToString()
+                else if (lineItem.HeaderTransType == S50TranType.DEPOSIT.ToString()
+                    && lineItem.DetailTransType == S50TranType.PAYMENT_RECEIPT.ToString()
                     && lineItem.ReceiptPaymentAmount < decimal.Zero)
                 {
                     // Total would be negative, so we use abs.
@@ -445,8 +445,8 @@ namespace Sage.Migration.Convert.S50_CA_To_Garnezo_CA.Importers
                 #endregion
 
                 #region Deal with discount where allocated against invoices
-                else if (lineItem.HeaderTransType == S50TranType.StrTranInvoice.ToString()
-                    && lineItem.DetailTransType == S50TranType.StrTranReceiptPayment.ToString())
+                else if (lineItem.HeaderTransType == S50TranType.INVOICE.ToString()
+                    && lineItem.DetailTransType == S50TranType.PAYMENT_RECEIPT.ToString())
                 {
                     // An invoice line that is negative with a negative amount owing is handled as
                     // a credit note. The flag is set on the line itself so GetArtefactType picks
@@ -751,7 +751,7 @@ namespace Sage.Migration.Convert.S50_CA_To_Garnezo_CA.Importers
             // or opening balance fallbacks.
             bool? hasArtefact = false;
 
-            if (lineItem.HeaderTransType == S50TranType.StrTranInvoice.ToString())
+            if (lineItem.HeaderTransType == S50TranType.INVOICE.ToString())
             {
                 artefactId = lineItem.IsHeaderCreditNote ? GetCreditNoteId(lineItem.InvoiceNo, venCusId) : GetInvoiceId(lineItem.InvoiceNo, venCusId);
 
@@ -893,7 +893,7 @@ namespace Sage.Migration.Convert.S50_CA_To_Garnezo_CA.Importers
             // if more than 0, it need to create a compensate invoice
             foreach (ReceiptPaymentLineItem discountLine in discountLines)
             {
-                if (discountLine.DetailTransType == S50TranType.StrTranSageJournal.ToString())
+                if (discountLine.DetailTransType == S50TranType.DISCOUNT.ToString())
                 {
                     if (discountLine.ReceiptPaymentAmount < 0)
                     {

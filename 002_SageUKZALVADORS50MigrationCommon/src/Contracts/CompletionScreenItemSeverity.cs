@@ -10,6 +10,10 @@ namespace Sage.UK.ZALVADOR.S50.Migration.Common.Contracts
         /// </summary>
         Warning,
         Info,
-        Error
+        Error,
+        Success,
+        OptionalCompletion,
+        Notification,
+        Critical = Error
     }
 }

@@ -2,7 +2,7 @@ using System.Collections.Generic;
 using System.Xml;
 using Sage.UK.ZALVADOR.S50.Migration.Common.Contracts;
 
-namespace Sage.UK.ZALVADOR.S50.Migration.Common.Mapping
+namespace Sage.UK.ZALVADOR.S50.Migration.Common
 {
     /// <summary>
     /// Mapping that does nothing: it has type End, maps nothing, and allows every option.

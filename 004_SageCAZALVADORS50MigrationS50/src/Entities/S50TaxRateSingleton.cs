@@ -17,7 +17,7 @@ namespace Sage.CA.ZALVADOR.S50.Migration.S50.Entities
         /// </summary>
         private S50TaxRateSingleton()
         {
-            RecordsScanner.Instance.GetEntities<S50TaxRate>(out _taxRates);
+            RecordsScanner.Instance.GetEntities<S50TaxRate>(ref _taxRates);
         }
 
         /// <summary>

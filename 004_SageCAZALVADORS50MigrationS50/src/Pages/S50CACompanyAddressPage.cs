@@ -6,6 +6,7 @@ using System.Windows.Forms;
 using Sage.UK.ZALVADOR.S50.Migration.Common;
 using Sage.UK.ZALVADOR.S50.Migration.Common.Contracts;
 using Sage.UK.ZALVADOR.Migration.Wizard;
+using ButtonState = Sage.UK.ZALVADOR.Migration.Wizard.ButtonState;
 using Sage.UK.ZALVADOR.S50.Migration.S50.Core.Entities.Contract;
 using Sage.UK.ZALVADOR.S50.Migration.S50.Core.Contracts;
 using Sage.UK.ZALVADOR.S50.Migration.S50.Core;
@@ -366,7 +367,7 @@ namespace Sage.CA.ZALVADOR.S50.Migration.S50.Pages
              && lblProvinceValue?.Text?.Length > 0)
             {
                 mcError.Visible = false;
-                this.NextButtonEnabled = ButtonState.Inherit;
+                this.NextButtonEnabled = ButtonState.Enabled;
             }
             else
             {

@@ -5,9 +5,11 @@ using System.ComponentModel;
 using System.Drawing;
 using System.Windows.Forms;
 using Sage.UK.ZALVADOR.Migration.Wizard;
+using ButtonState = Sage.UK.ZALVADOR.Migration.Wizard.ButtonState;
 using Sage.UK.ZALVADOR.S50.Migration.Common;
 using Sage.UK.ZALVADOR.S50.Migration.Common.Contracts;
 using Sage.CA.ZALVADOR.S50.Migration.S50.UserControls;
+using S50CAMappingResultControl = Sage.CA.ZALVADOR.S50.Migration.S50.UserControls.S50CAMappingResultControl;
 namespace Sage.CA.ZALVADOR.S50.Migration.S50.Pages
 {
     public class S50CAMappingPage : MigrationPage
@@ -118,7 +120,7 @@ namespace Sage.CA.ZALVADOR.S50.Migration.S50.Pages
         private void UpdateNextButton()
         {
             // With no mappers, All() returns true, so Next is enabled.
-            NextButtonEnabled = AllMappersFullyMapped ? ButtonState.Active : ButtonState.Inactive;
+            NextButtonEnabled = AllMappersFullyMapped ? ButtonState.Enabled : ButtonState.Disabled;
             // The wizard is told the same validity as the Next button state so the two never
             // disagree.
             var eventArgs = new ValidInfoEventArgs(AllMappersFullyMapped);
@@ -142,7 +144,7 @@ namespace Sage.CA.ZALVADOR.S50.Migration.S50.Pages
         /// </summary>
         protected virtual bool IncludeMapper(IGenericMapper mapper)
         {
-            return mapper.Type != MapperType.CustomerSite;
+            return mapper.Type != MapperType.CustomerCodes;
         }
 
         protected virtual bool AllMappersFullyMapped => Content.Mappers.All(mapper => mapper.HasAllItemsMapped);

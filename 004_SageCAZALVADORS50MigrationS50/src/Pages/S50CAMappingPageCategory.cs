@@ -15,14 +15,14 @@ namespace Sage.CA.ZALVADOR.S50.Migration.S50.Pages
 
         protected override bool IncludeMapper(Sage.UK.ZALVADOR.S50.Migration.Common.IGenericMapper mapper)
         {
-            return mapper.Type == MapperType.CategoryMapper;
+            return mapper.Type == MapperType.NominalCodes;
         }
 
         public override void OnPageBegin()
         {
             // A new category mapper is requested on every visit and compared with the one held in
             // the content.
-            var gm = this.PluginManager.GetNewMapper(MapperType.CategoryMapper);
+            var gm = this.PluginManager.GetNewMapper(MapperType.NominalCodes);
             if (MapperLoaded)
             {
                 // If the held mapper is the same instance, the page was already set up and the

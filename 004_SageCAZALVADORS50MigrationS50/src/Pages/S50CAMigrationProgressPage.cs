@@ -8,6 +8,7 @@ using System.Windows.Forms;
 using Sage.UK.ZALVADOR.S50.Migration.Common;
 
 using Sage.UK.ZALVADOR.Migration.Wizard;
+using ButtonState = Sage.UK.ZALVADOR.Migration.Wizard.ButtonState;
 using Sage.UK.ZALVADOR.Migration.Wizard.Contracts;
 using Sage.UK.ZALVADOR.Migration.Wizard.Progress;
 using Sage.UK.ZALVADOR.S50.Migration.Common.Resources;

@@ -1,3 +1,5 @@
+using Sage.UK.ZALVADOR.S50.Migration.Common;
+
 namespace Sage.CA.ZALVADOR.S50.Migration.S50.Pages
 {
     partial class S50CAOptionsPage

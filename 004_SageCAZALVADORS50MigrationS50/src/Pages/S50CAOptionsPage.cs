@@ -68,7 +68,7 @@ namespace Sage.CA.ZALVADOR.S50.Migration.S50.Pages
                 return;
             }
             
-            var mapper = PluginManager.GetMapper(MapperType.OPTIONS);
+            var mapper = PluginManager.GetMapper(MapperType.MigrationOptions);
             Content.Mappers.Add(mapper);
 
             mapper.ApplyDefaultMapping();
@@ -80,8 +80,8 @@ namespace Sage.CA.ZALVADOR.S50.Migration.S50.Pages
             RecordsScanner.Instance.GetSingleEntity<S50CompanyOth>(ref compOth);
             // -1 marks a company record that was not found; it is passed to GetShortDateFormat as
             // it stands.
-            int DateFormatIndex = (compOth != null) ? compOth.ShortDateFormatIndex : -1;
-            int DateSeperatorIndex = (compOth != null) ? compOth.ShortSeparatorIndex : -1;
+            int DateFormatIndex = (compOth != null) ? compOth.ShortDateFormatIndex ?? -1 : -1;
+            int DateSeperatorIndex = (compOth != null) ? compOth.ShortSeparatorIndex ?? -1 : -1;
 
             dtpOBDate.CustomFormat = Utility.GetShortDateFormat(DateFormatIndex, DateSeperatorIndex);
             DateTime? earliestTxnDate = RecordsScanner.Instance.ScanEarliestTxnDate();
@@ -166,7 +166,7 @@ namespace Sage.CA.ZALVADOR.S50.Migration.S50.Pages
         {
             MappingGrid.Columns.Clear();
 
-            var mapper = PluginManager.GetMapper(MapperType.OPTIONS);
+            var mapper = PluginManager.GetMapper(MapperType.MigrationOptions);
             MappingGrid.Columns.Add("fixed", mapper.FixedHeading);
             MappingGrid.Columns[0].Width = 250;
             MappingGrid.Columns[0].ReadOnly = true;
@@ -245,7 +245,7 @@ namespace Sage.CA.ZALVADOR.S50.Migration.S50.Pages
             else
                 SageMigration.NumberYearToExport = cbExportYear.SelectedIndex + 1;
 
-            var mapper = PluginManager.GetMapper(MapperType.OPTIONS);
+            var mapper = PluginManager.GetMapper(MapperType.MigrationOptions);
             if (mapper.Mappings == null)
             {
                 mapper.ApplyDefaultMapping();

@@ -1,4 +1,5 @@
 using Sage.UK.ZALVADOR.Migration.Wizard;
+using Sage.UK.ZALVADOR.S50.Migration.Common;
 using System;
 using System.ComponentModel;
 using System.Drawing;

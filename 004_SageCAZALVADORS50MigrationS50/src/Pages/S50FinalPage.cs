@@ -81,7 +81,7 @@ namespace Sage.CA.ZALVADOR.S50.Migration.S50.Pages
 			this.lblLnk1 = new System.Windows.Forms.LinkLabel();
 			this.lblLnk2 = new System.Windows.Forms.LinkLabel();
 			this.lblYouCan = new System.Windows.Forms.Label();
-			this.messageToast = new Sage.CA.ZALVADOR.S50.Migration.S50.Pages.MessageToast();
+			this.messageToast = new MessageToast();
 			this.actionLink = new Sage.UK.ZALVADOR.S50.Migration.Common.ActionLink();
 			this.messageToast.SuspendLayout();
 			this.SuspendLayout();

@@ -19,7 +19,7 @@ namespace Sage.CA.ZALVADOR.S50.Migration.S50.Pages
 
         protected override bool IncludeMapper(IGenericMapper mapper)
         {
-            return mapper.Type == MapperType.Tax;
+            return mapper.Type == MapperType.TaxRatesForCanada;
         }
         public override void OnPageBegin()
         {
@@ -33,7 +33,7 @@ namespace Sage.CA.ZALVADOR.S50.Migration.S50.Pages
             // build the tax mapper.
             PluginManager.Converter.Contents = Handler.Contents;
 
-            IGenericMapper mapper = PluginManager.GetMapper(MapperType.Tax);
+            IGenericMapper mapper = PluginManager.GetMapper(MapperType.TaxRatesForCanada);
             Content.Mappers.Add(mapper);
 
             // Defaults are applied once when the mapper is loaded, before the base page shows it.

@@ -2,6 +2,7 @@ using System;
 using System.ComponentModel;
 using System.Windows.Forms;
 using Sage.CA.ZALVADOR.S50.Migration.S50.Properties;
+using Sage.UK.ZALVADOR.S50.Migration.Common;
 using System.Drawing;
 
 namespace Sage.CA.ZALVADOR.S50.Migration.S50.UserControls

@@ -30,7 +30,7 @@ namespace Sage.Migration.Convert.Common.PageBranchingStrategies
 
         private bool RelevantMapper(IGenericMapper mapper)
         {
-            return mapper.Type != MapperType.MigrationOption;
+            return mapper.Type != MapperType.MigrationOptions;
         }
 
     }

@@ -21,12 +21,20 @@ namespace Sage.CA.ZALVADOR.S1.Migration.XMLImport.Attributes
         /// <summary>
         /// 构造函数
         /// </summary>
-        public SchemaArrayValueAttribute(bool isRequired = false, int minItems = 0, int maxItems = Int32.MaxValue)
-            : base(isRequired)
+        public SchemaArrayValueAttribute(bool isRequired = false, int minItems = 0, int maxItems = Int32.MaxValue, bool documentedRequired = false)
+            : base(isRequired || documentedRequired)
         {
             // No check is made here that minItems is at most maxItems.
             this.MinItems = minItems;
             this.MaxItems = maxItems;
+        }
+
+        /// <summary>
+        /// minLength is the name other schema files give the least item count.
+        /// </summary>
+        public SchemaArrayValueAttribute(int minLength)
+            : this(false, minLength)
+        {
         }
     }
 }

@@ -17,7 +17,7 @@ namespace Sage.CA.ZALVADOR.S1.Migration.XMLImport.Attributes
         /// <summary>
         /// 构造函数
         /// </summary>
-        public SchemaEnumValueAttribute(bool isRequired = false, String [] validValues = null) : base(isRequired)
+        public SchemaEnumValueAttribute(bool isRequired = false, params String [] validValues) : base(isRequired)
         {
             this.ValidValues = validValues;
             if (this.ValidValues == null)
@@ -26,6 +26,14 @@ namespace Sage.CA.ZALVADOR.S1.Migration.XMLImport.Attributes
                 // null check.
                 this.ValidValues = new String [] { };
             }
+        }
+
+        /// <summary>
+        /// The same list under the names other schema files use.
+        /// </summary>
+        public SchemaEnumValueAttribute(String [] enumValues = null, String [] values = null, bool isMandatory = false, bool documentedRequired = false)
+            : this(isMandatory || documentedRequired, enumValues ?? values)
+        {
         }
     }
 }

@@ -67,5 +67,13 @@ namespace Sage.CA.ZALVADOR.S1.Migration.XMLImport.Attributes
             this.MultipleOf = multipleOf;
             this.ExclusiveMinimum = exclusiveMinimum;
         }
+
+        /// <summary>
+        /// The same limits under the names other schema files use: decimalAccuracy is the step.
+        /// </summary>
+        public SchemaNumberValueAttribute(double minNumber, double maxNumber, double decimalAccuracy, bool isMandatory)
+            : this(isMandatory, minNumber, maxNumber, decimalAccuracy)
+        {
+        }
     }
 }

@@ -25,8 +25,11 @@ namespace Sage.CA.ZALVADOR.S1.Migration.XMLImport.Attributes
         /// <summary>
         /// 构造函数
         /// </summary>
-        public SchemaStringValueAttribute(bool isRequired = false, int minLength = 0, int maxLength = Int32.MaxValue, string pattern = null) : base(isRequired)
+        public SchemaStringValueAttribute(bool isRequired = false, int minLength = 0, int maxLength = Int32.MaxValue, string pattern = null,
+            bool isMandatory = false, bool documentedRequired = false, string regex = null, string stringPattern = null) : base(isRequired || isMandatory || documentedRequired)
         {
+            // regex and stringPattern are the names other schema files give the pattern.
+            pattern = pattern ?? regex ?? stringPattern;
             this.MinLength = minLength;
             this.MaxLength = maxLength;
             

@@ -16,10 +16,11 @@ namespace Sage.CA.ZALVADOR.S1.Migration.XMLImport.Attributes
         /// <summary>
         /// 构造函数
         /// </summary>
-        public SchemaValueAttribute(bool isRequired = false)
+        public SchemaValueAttribute(bool isRequired = false, bool isMandatory = false, bool documentedRequired = false)
         {
             // Callers treat a required value that is empty as needing the "N/A" placeholder.
-            this.IsRequired = isRequired;
+            // isMandatory and documentedRequired are the names other schema files give the flag.
+            this.IsRequired = isRequired || isMandatory || documentedRequired;
         }
     }
 }

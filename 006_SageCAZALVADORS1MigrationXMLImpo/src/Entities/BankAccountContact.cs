@@ -3,7 +3,7 @@ using Sage.CA.ZALVADOR.S1.Migration.XMLImport.Attributes;
 namespace Sage.CA.ZALVADOR.S1.Migration.XMLImport.Entities
 {
     [SchemaObject()]
-    public partial class BankAccountContact : ITargetEntity
+    public partial class BankAccountContact : TargetEntityBase, ITargetEntity
     {
         /// <summary>
         /// All six contact fields are optional, and each uses the same lookahead pattern. It

@@ -3,7 +3,7 @@ using Sage.CA.ZALVADOR.S1.Migration.XMLImport.Attributes;
 namespace Sage.CA.ZALVADOR.S1.Migration.XMLImport.Entities
 {
     [SchemaObject()]
-    public partial class BankAccountDetails : ITargetEntity
+    public partial class BankAccountDetails : TargetEntityBase, ITargetEntity
     {
         /// <summary>
         /// Account name is the only required field here and may be up to 50 characters. Because the

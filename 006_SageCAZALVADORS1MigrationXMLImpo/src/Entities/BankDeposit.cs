@@ -3,7 +3,7 @@ using Sage.CA.ZALVADOR.S1.Migration.XMLImport.Attributes;
 namespace Sage.CA.ZALVADOR.S1.Migration.XMLImport.Entities
 {
     [SchemaObject()]
-    public partial class BankDeposit : ITargetEntity
+    public partial class BankDeposit : TargetEntityBase, ITargetEntity
     {
         /// <summary>
         /// This amount is required and must be non-negative, with a step of 0.01, so 12.345 breaks

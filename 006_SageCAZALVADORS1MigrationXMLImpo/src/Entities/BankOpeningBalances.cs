@@ -3,7 +3,7 @@ using Sage.CA.ZALVADOR.S1.Migration.XMLImport.Attributes;
 namespace Sage.CA.ZALVADOR.S1.Migration.XMLImport.Entities
 {
     [SchemaObject()]
-    public partial class BankOpeningBalances : ITargetEntity
+    public partial class BankOpeningBalances : TargetEntityBase, ITargetEntity
     {
         [SchemaStringValue(true, 1, 32, null)]
         public string bank_account_id { get; set; }

@@ -3,7 +3,7 @@ using Sage.CA.ZALVADOR.S1.Migration.XMLImport.Attributes;
 namespace Sage.CA.ZALVADOR.S1.Migration.XMLImport.Entities
 {
     [SchemaObject()]
-    public partial class BankTransfer : ITargetEntity
+    public partial class BankTransfer : TargetEntityBase, ITargetEntity
     {
         /// <summary>
         /// The transfer amount must be non-negative with 0.01 precision. Direction comes from the

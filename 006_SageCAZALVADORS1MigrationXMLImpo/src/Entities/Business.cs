@@ -5,7 +5,7 @@ using Sage.UK.ZALVADOR.S50.Migration.Common;
 namespace Sage.CA.ZALVADOR.S1.Migration.XMLImport.Entities
 {
 	[SchemaObject]
-	public partial class Business : ITargetEntity
+	public partial class Business : TargetEntityBase, ITargetEntity
 	{
 		/// <summary>
 		/// Only ledger_accounts (line 50) and business_settings (line 29) are required here. Every

@@ -4,7 +4,7 @@ using Sage.UK.ZALVADOR.S50.Migration.Common;
 namespace Sage.CA.ZALVADOR.S1.Migration.XMLImport.Entities
 {
 	[SchemaObject]
-	public partial class BusinessAddress : ITargetEntity
+	public partial class BusinessAddress : TargetEntityBase, ITargetEntity
 
 	{
 		/// <summary>

@@ -5,7 +5,7 @@ using Sage.UK.ZALVADOR.S50.Migration.Common;
 namespace Sage.CA.ZALVADOR.S1.Migration.XMLImport.Entities
 {
     [SchemaObject]
-    public partial class BusinessOwner : ITargetEntity
+    public partial class BusinessOwner : TargetEntityBase, ITargetEntity
     {
         /// <summary>
         /// Names take 1 to 24 characters; whitespace alone is rejected along with markup and

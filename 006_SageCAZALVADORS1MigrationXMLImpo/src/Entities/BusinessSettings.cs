@@ -5,7 +5,7 @@ using Sage.UK.ZALVADOR.S50.Migration.Common;
 namespace Sage.CA.ZALVADOR.S1.Migration.XMLImport.Entities
 {
 	[SchemaObject]
-	public partial class BusinessSettings : ITargetEntity
+	public partial class BusinessSettings : TargetEntityBase, ITargetEntity
 	{
 		/// <summary>
 		/// The pattern is not anchored. Four digits, a dash, two digits, a dash and two digits make

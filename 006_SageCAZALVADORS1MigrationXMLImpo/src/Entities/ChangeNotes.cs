@@ -6,7 +6,7 @@ using Sage.UK.ZALVADOR.S50.Migration.Common;
 namespace Sage.CA.ZALVADOR.S1.Migration.XMLImport.Entities
 {
     [SchemaObject]
-    public partial class ChangeNotes : ITargetEntity
+    public partial class ChangeNotes : TargetEntityBase, ITargetEntity
     {
         /// <summary>
         /// The list may be empty; there is no effective upper limit on its size.

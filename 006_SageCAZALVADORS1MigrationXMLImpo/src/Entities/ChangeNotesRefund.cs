@@ -5,7 +5,7 @@ using Sage.UK.ZALVADOR.S50.Migration.Common;
 namespace Sage.CA.ZALVADOR.S1.Migration.XMLImport.Entities
 {
     [SchemaObject]
-    public partial class ChangeNotesRefund : ITargetEntity
+    public partial class ChangeNotesRefund : TargetEntityBase, ITargetEntity
     {
         [SchemaValue(true)]
         public CnContactAllocation contact_allocations { get; set; }

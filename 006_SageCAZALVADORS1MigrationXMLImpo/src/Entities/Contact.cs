@@ -5,7 +5,7 @@ using Sage.UK.ZALVADOR.S50.Migration.Common;
 namespace Sage.CA.ZALVADOR.S1.Migration.XMLImport.Entities
 {
 	[SchemaObject]
-	public partial class Contact : ITargetEntity
+	public partial class Contact : TargetEntityBase, ITargetEntity
 	{
 		/// <summary>
 		/// These strings are the only values accepted in contact_type_ids (line 238).

@@ -10,7 +10,7 @@ namespace Sage.CA.ZALVADOR.S1.Migration.XMLImport.Entities
 #region ContactAllocation
 
     [SchemaObject]
-    public partial class ContactAllocation : ITargetEntity
+    public partial class ContactAllocation : TargetEntityBase, ITargetEntity
     {
         public ContactAllocation()
         {
@@ -61,7 +61,7 @@ namespace Sage.CA.ZALVADOR.S1.Migration.XMLImport.Entities
 #region ContactBank
 
     [SchemaObject]
-    public partial class ContactBank : ITargetEntity
+    public partial class ContactBank : TargetEntityBase, ITargetEntity
     {
         public ContactBank()
         {
@@ -99,7 +99,7 @@ namespace Sage.CA.ZALVADOR.S1.Migration.XMLImport.Entities
 #region ContactOpeningBalances
 
     [SchemaObject,]
-    public partial class ContactOpeningBalances : ITargetEntity
+    public partial class ContactOpeningBalances : TargetEntityBase, ITargetEntity
     {
         [SchemaNumberValue(false, Double.MinValue, Double.MaxValue, 0.01, false)]
         public decimal? base_currency_net_amount { get; set; }
@@ -236,7 +236,7 @@ namespace Sage.CA.ZALVADOR.S1.Migration.XMLImport.Entities
 
 #region ContactPayment
     [SchemaObject,]
-    public partial class ContactPayment : ITargetEntity
+    public partial class ContactPayment : TargetEntityBase, ITargetEntity
     {
         /// <summary>
         /// Payments may carry no allocations at all (minItems 0), unlike refunds and allocations.
@@ -384,7 +384,7 @@ namespace Sage.CA.ZALVADOR.S1.Migration.XMLImport.Entities
 #region ContactPerson
 
     [SchemaObject]
-    public partial class ContactPerson : ITargetEntity
+    public partial class ContactPerson : TargetEntityBase, ITargetEntity
     {
         /// <summary>
         /// The enum attribute is placed on a list of strings. Its allowed values are the three
@@ -443,7 +443,7 @@ namespace Sage.CA.ZALVADOR.S1.Migration.XMLImport.Entities
 #region ContactRefund
 
     [SchemaObject]
-    public partial class ContactRefund : ITargetEntity
+    public partial class ContactRefund : TargetEntityBase, ITargetEntity
     {
         /// <summary>
         /// A refund must allocate to at least one artefact.

@@ -5,7 +5,7 @@ using Sage.UK.ZALVADOR.S50.Migration.Common;
 namespace Sage.CA.ZALVADOR.S1.Migration.XMLImport.Entities
 {
     [SchemaObject]
-    public partial class AllocatedArtefact : ITargetEntity
+    public partial class AllocatedArtefact : TargetEntityBase, ITargetEntity
     {
         /// <summary>
         /// The amount range runs from Double.MinValue, so negative allocations are not excluded by
@@ -38,7 +38,7 @@ namespace Sage.CA.ZALVADOR.S1.Migration.XMLImport.Entities
         public string id { get; set; }
     }
     [SchemaObject]
-    public partial class AllocatedArtefactPayment : ITargetEntity
+    public partial class AllocatedArtefactPayment : TargetEntityBase, ITargetEntity
     {
         [SchemaNumberValue(true, Double.MinValue, Double.MaxValue, .01, false)]
         public decimal? amount { get; set; }
@@ -70,7 +70,7 @@ namespace Sage.CA.ZALVADOR.S1.Migration.XMLImport.Entities
         public string id { get; set; }
     }
     [SchemaObject]
-    public partial class AllocatedArtefactRefund : ITargetEntity
+    public partial class AllocatedArtefactRefund : TargetEntityBase, ITargetEntity
     {
         /// <summary>
         /// The amount range starts at 0, unlike the other allocation types, so negative refund
@@ -100,7 +100,7 @@ namespace Sage.CA.ZALVADOR.S1.Migration.XMLImport.Entities
         public string id { get; set; }
     }
     [SchemaObject]
-    public partial class BankAccount : ITargetEntity
+    public partial class BankAccount : TargetEntityBase, ITargetEntity
     {
         [SchemaValue(false)]
         public BankAccountDetails bank_account_details { get; set; }

@@ -8,7 +8,7 @@ namespace Sage.CA.ZALVADOR.S1.Migration.XMLImport.Entities
     /// Create a journal to record debit and credit transactions.
     /// </summary>
     [SchemaObject]
-    public class Journal : ITargetEntity
+    public class Journal : TargetEntityBase, ITargetEntity
     {
         /// <summary>
         /// The journal date. Must be in YYYY-MM-DD format and be inside a fiscal year. Must be dated on or after the business activity date.

@@ -8,7 +8,7 @@ namespace Sage.CA.ZALVADOR.S1.Migration.XMLImport.Entities
     /// Create a journal line to record debit and credit transactions against a specific ledger account.
     /// </summary>
     [SchemaObject]
-    public class JournalLine : ITargetEntity
+    public class JournalLine : TargetEntityBase, ITargetEntity
     {
         /// <summary>
         /// The identifier for the bank account reconciliation that the transaction has been reconciled on.

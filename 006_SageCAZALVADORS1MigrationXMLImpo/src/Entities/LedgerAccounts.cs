@@ -9,7 +9,7 @@ namespace Sage.CA.ZALVADOR.S1.Migration.XMLImport.Entities
     /// </summary>
 
     [SchemaObject]
-    public class LedgerAccounts : ITargetEntity
+    public class LedgerAccounts : TargetEntityBase, ITargetEntity
     {
         /// <summary>
         /// Each constant's value is the same text as its name, and these strings are what the

@@ -8,7 +8,7 @@ namespace Sage.CA.ZALVADOR.S1.Migration.XMLImport.Entities
     /// Main contact person details.
     /// </summary>
     [SchemaObject]
-    public class MainContactPerson : ITargetEntity
+    public class MainContactPerson : TargetEntityBase, ITargetEntity
     {
         /// <summary>
         /// These three strings are the only values allowed in contact_person_type_ids. That

@@ -8,7 +8,7 @@ namespace Sage.CA.ZALVADOR.S1.Migration.XMLImport.Entities
     /// Create opening balances.
     /// </summary>
     [SchemaObject]
-    public class NominalOpeningBalances : ITargetEntity
+    public class NominalOpeningBalances : TargetEntityBase, ITargetEntity
     {
         /// <summary>
         /// The date for the opening balance transactions. Must be in YYYY-MM-DD format and be inside a fiscal year. Defaults to the system date.

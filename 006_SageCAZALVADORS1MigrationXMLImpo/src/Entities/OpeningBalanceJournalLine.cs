@@ -8,7 +8,7 @@ namespace Sage.CA.ZALVADOR.S1.Migration.XMLImport.Entities
     /// Opening Balance Journal Lines.
     /// </summary>
     [SchemaObject]
-    public class OpeningBalanceJournalLine : ITargetEntity
+    public class OpeningBalanceJournalLine : TargetEntityBase, ITargetEntity
     {
         /// <summary>
         /// The transaction amount to be posted to the specified ledger account as a credit.

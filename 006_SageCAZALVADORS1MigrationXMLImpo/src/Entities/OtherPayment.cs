@@ -9,7 +9,7 @@ namespace Sage.CA.ZALVADOR.S1.Migration.XMLImport.Entities
     /// Other Payment
     /// </summary>
     [SchemaObject]
-    public class OtherPayment : ITargetEntity
+    public class OtherPayment : TargetEntityBase, ITargetEntity
     {
         /// <summary>
         /// These are Canadian province and territory codes in the form "CA-XX" with a hyphen. A

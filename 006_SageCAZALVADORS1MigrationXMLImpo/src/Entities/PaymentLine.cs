@@ -5,7 +5,7 @@ using System;
 namespace Sage.CA.ZALVADOR.S1.Migration.XMLImport.Entities
 {
     [SchemaObject]
-    public partial class PaymentLine : ITargetEntity
+    public partial class PaymentLine : TargetEntityBase, ITargetEntity
     {
         /// <summary>
         /// Optional and may be empty, up to 50 characters. The pattern is a negative lookahead

@@ -4,7 +4,7 @@ using Sage.UK.ZALVADOR.S50.Migration.Common;
 namespace Sage.CA.ZALVADOR.S1.Migration.XMLImport.Entities
 {
     [SchemaObject]
-    public partial class Provision : ITargetEntity
+    public partial class Provision : TargetEntityBase, ITargetEntity
     {
         /// <summary>
         /// Optional nested object, unlike the address and owner objects, which are required.

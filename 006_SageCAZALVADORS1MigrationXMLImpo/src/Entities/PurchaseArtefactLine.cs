@@ -5,7 +5,7 @@ using System;
 namespace Sage.CA.ZALVADOR.S1.Migration.XMLImport.Entities
 {
     [SchemaObject]
-    public partial class PurchaseArtefactLine : ITargetEntity
+    public partial class PurchaseArtefactLine : TargetEntityBase, ITargetEntity
     {
         /// <summary>
         /// Required, 1 to 255 characters. Whitespace alone fails the leading lookahead, and so does

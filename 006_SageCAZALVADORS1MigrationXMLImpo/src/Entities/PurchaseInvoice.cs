@@ -6,7 +6,7 @@ using System.Collections.Generic;
 namespace Sage.CA.ZALVADOR.S1.Migration.XMLImport.Entities
 {
     [SchemaObject]
-    public partial class PurchaseInvoice : ITargetEntity
+    public partial class PurchaseInvoice : TargetEntityBase, ITargetEntity
     {
         /// <summary>
         /// Required supplier reference, 1 to 32 characters.

@@ -14,16 +14,16 @@ namespace Sage.CA.ZALVADOR.S1.Migration.XMLImport.EntityProviders
             // Each call creates a new provider instance.
             switch (type)
             {
-                case MapperType.AccountEntity:
+                case MapperType.ControlAccounts:
                     return new Sage1ControlAcctProvider();
 
-                case MapperType.GeneralLedgerEntity:
+                case MapperType.DefaultAccounts:
                     return new Sage1DefaultAcctProvider();
 
-                case MapperType.TaxAuthority:
+                case MapperType.NominalCodes:
                     return new BelviVanCoaProvider();
 
-                case MapperType.TaxProfile:
+                case MapperType.TaxRatesForCanada:
                     return new Sage1TaxProfileProvider();
 
                 default:

@@ -13,7 +13,7 @@ using Sage.UK.ZALVADOR.S50.Migration.Common.Resources;
 
 namespace Sage.CA.ZALVADOR.S1.Migration.XMLImport.Helper
 {
-    public class BelviVanImportHelper
+    public static class BelviVanImportHelper
     {
         /// <summary>
         /// This keeps one specific culture per LCID, so each region is built only once for each
@@ -37,7 +37,13 @@ namespace Sage.CA.ZALVADOR.S1.Migration.XMLImport.Helper
             SALE,
             EXPENSE,
             OTHER_RECEIPT,
-            OTHER_PAYMENT
+            OTHER_PAYMENT,
+            // Callers' names: the hidden and do-nothing kinds turn on no flag.
+            Hidden,
+            Do_Nothing,
+            Sale = SALE,
+            Sales = SALE,
+            Purchase = EXPENSE
         }
 
         public enum ContactType
@@ -126,7 +132,35 @@ namespace Sage.CA.ZALVADOR.S1.Migration.XMLImport.Helper
             [Description("PP")]
             PRODUCT_PRICE,
             [Description("SR")]
-            SERVICE_RATE
+            SERVICE_RATE,
+
+            // Callers' names for the prefixes above; each repeats the description of the member it
+            // stands for, so the id is the same whichever name ToString gives back.
+            [Description("ADDR")]
+            Address = ADDRESS,
+            [Description("CPP")]
+            ContactPerson = CONTACT_PERSON,
+            [Description("COB")]
+            ContactOpeningBalance = CONTACT_OPENING_BALANCE,
+            [Description("LA")]
+            LedgerAccount = LEDGER_ACCOUNT,
+            [Description("LA")]
+            Account = LEDGER_ACCOUNT,
+            [Description("BOB")]
+            BNK = BANK_OPENING_BALANCE,
+            [Description("NOB")]
+            JNL = NOMINAL_OPENING_BALANCE,
+            [Description("J")]
+            OpeningBalance = JOURNAL,
+            [Description("BT")]
+            FundsTransfer = BANK_TRANSFER,
+            [Description("BD")]
+            FundsTransferToBD = BANK_DEPOSIT,
+            /// <summary>
+            /// Price list types: this one for products, the next value (SERVICE_RATE) for services.
+            /// </summary>
+            [Description("PP")]
+            OtherListType = PRODUCT_PRICE
         }
 
         public static String DefaultProvince { get; set; }
@@ -215,7 +249,7 @@ namespace Sage.CA.ZALVADOR.S1.Migration.XMLImport.Helper
                    string.Equals(twoLetterCountryCode, "CA", StringComparison.OrdinalIgnoreCase);
         }
 
-        public static string GetNonEmpty(string value)
+        public static string GetNonEmpty(this string value)
         {
             if (string.IsNullOrWhiteSpace(value))
             {
@@ -227,7 +261,7 @@ namespace Sage.CA.ZALVADOR.S1.Migration.XMLImport.Helper
         /// <summary>
         /// A blank value is replaced by the localised "not applicable" text, not by null.
         /// </summary>
-        public static string GetNonEmptyOrNull(string value)
+        public static string GetNonEmptyOrNull(this string value)
         {
             if (string.IsNullOrWhiteSpace(value))
             {

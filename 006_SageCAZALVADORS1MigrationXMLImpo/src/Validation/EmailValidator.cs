@@ -1,4 +1,5 @@
 using System.Text.RegularExpressions;
+using System.Reflection;
 using Sage.CA.ZALVADOR.S1.Migration.XMLImport.Attributes;
 using Sage.UK.ZALVADOR.S50.Migration.Common;
 

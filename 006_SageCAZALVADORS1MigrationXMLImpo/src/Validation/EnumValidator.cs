@@ -4,6 +4,7 @@ using Sage.CA.ZALVADOR.S1.Migration.XMLImport;
 using Sage.CA.ZALVADOR.S1.Migration.XMLImport.Attributes;
 using Sage.UK.ZALVADOR.S50.Migration.Common;
 using System;
+using System.Reflection;
 
 namespace Sage.CA.ZALVADOR.S1.Migration.XMLImport.Validation
 {

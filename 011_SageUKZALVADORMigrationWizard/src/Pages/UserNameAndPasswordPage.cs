@@ -109,7 +109,7 @@ namespace Sage.UK.ZALVADOR.Migration.Wizard.Pages
 
         private string ReadCompanyFileName(IWizardHandler wizardHandler)
         {
-            return wizardHandler.Contents.PageContent("CompanySelection") is SelectCompanyModel selectCompanyModel ?
+            return wizardHandler.Contents.PageContent("S50CompanySelectionPage") is SelectCompanyModel selectCompanyModel ?
                 selectCompanyModel.CompanyPath : string.Empty;
         }
 

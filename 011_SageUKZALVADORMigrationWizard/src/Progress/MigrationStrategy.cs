@@ -132,9 +132,11 @@ namespace Sage.UK.ZALVADOR.Migration.Wizard.Progress
         /// </summary>
         private void WriteMappingsToStatus()
         {
-            // Report all mappings and options as status 
-            WriteMappingsFor("Options", ToSummaryReport);
-            WriteMappingsFor("Mappings", ToDetailedReport);
+            // Report all mappings and options as status; the keys are those the converters' page
+            // sets register the options and mapping pages under (S50PageName).
+            WriteMappingsFor("S50CAOptionsPage", ToSummaryReport);
+            foreach (var mappingPage in new[] { "S50CAMappingTAX", "S50CAMappingAccountCategory", "S50CAMappingControlAccount", "S50CAMappingDefaultAccount" })
+                WriteMappingsFor(mappingPage, ToDetailedReport);
         }
 
         private void WriteMappingsFor(string contentKey, MessageDetailLevel level)

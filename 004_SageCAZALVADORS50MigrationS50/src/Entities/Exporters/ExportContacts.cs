@@ -8,7 +8,7 @@ using Sage.CA.ZALVADOR.S50.Migration.S50.Pages;
 using Sage.UK.ZALVADOR.S50.Migration.Common;
 using Sage.UK.ZALVADOR.S50.Migration.Common.Contracts;
 using Sage.UK.ZALVADOR.S50.Migration.Common.Core.Mapping;
-using Sage.UK.ZALVADOR.S50.Migration.Common.Mapping;
+using static Sage.UK.ZALVADOR.S50.Migration.Common.Mapping;
 using Sage.UK.ZALVADOR.S50.Migration.Common.Pages;
 using Sage.UK.ZALVADOR.S50.Migration.Common.Reporting;
 using Sage.UK.ZALVADOR.S50.Migration.Common.Resources;
@@ -70,7 +70,7 @@ namespace Sage.CA.ZALVADOR.S50.Migration.S50.Entities.Exporters
             var model = _pageContent.PageContent(S50PageName.PAGE_OPTION) as MappingModel;
             foreach (IGenericMapper mapper in model.Mappers)
             {
-                if (mapper.Type == MapperType.Options)
+                if (mapper.Type == MapperType.MigrationOptions)
                 {
                     foreach (IIndexItem item in mapper.Mappings.Keys)
                     {
@@ -92,7 +92,7 @@ namespace Sage.CA.ZALVADOR.S50.Migration.S50.Entities.Exporters
             }
 
             IEnumerable<S50Customer> customers = null;
-            RecordsScanner.Instance.GetEntities(out customers);
+            RecordsScanner.Instance.GetEntities(ref customers);
             // When the flag is set, an inactive record is still kept if it has a non-zero open
             // balance or any transactions. For example, an inactive customer with balance 0 and 3
             // transactions is kept.
@@ -102,7 +102,7 @@ namespace Sage.CA.ZALVADOR.S50.Migration.S50.Entities.Exporters
             cntItem += MapEntitiesToXml<S50Customer, CustomerContact>(ref customers);
 
             IEnumerable<S50Vendor> vendors = null;
-            RecordsScanner.Instance.GetEntities(out vendors);
+            RecordsScanner.Instance.GetEntities(ref vendors);
             // Vendors use the same rule as customers: inactive records are kept only if they have
             // a balance or transactions.
             if (importInactiveVendors)

@@ -102,11 +102,11 @@ namespace Sage.CA.ZALVADOR.S50.Migration.S50.Entities.Exporters
             int cntItem = 0; 
 
             // Get company dates like start date and fiscal end date.
-            GetEntities(out s50CompanyDates);
+            GetEntities(ref s50CompanyDates);
 
             //load company historic dates for s50CompanyDates
-            IEnumerable<S50CompanyHistDate> s50CompanyHistDates;
-            GetEntities(out s50CompanyHistDates);
+            IEnumerable<S50CompanyHistDate> s50CompanyHistDates = null;
+            GetEntities(ref s50CompanyHistDates);
             // The historic dates are attached only when a company-date row exists. A null historic
             // result is stored as null, not as an empty list.
             if (S50CompanyDate != null)
@@ -116,7 +116,7 @@ namespace Sage.CA.ZALVADOR.S50.Migration.S50.Entities.Exporters
 
 
             // Get all company linked accounts
-            GetEntities(out _s50LinkedAccount);
+            GetEntities(ref _s50LinkedAccount);
             // Passed by ref, so the mapping call may replace the sequence. Any change it makes is
             // then seen by the S50LinkedAccount property.
             cntItem += MapEntitiesToXml<S50LinkedAccount, LinkedAccounts>(ref _s50LinkedAccount);
@@ -134,10 +134,10 @@ namespace Sage.CA.ZALVADOR.S50.Migration.S50.Entities.Exporters
                 Status.Error(StatusArea, ResourceUtil.GetString("Message_DataInconsistency_Found"));
             }
 
-            IEnumerable<S50TaxAuth> taxAuths;
+            IEnumerable<S50TaxAuth> taxAuths = null;
             // A cancelled prescan ends the export here. The items counted so far are still
             // returned.
-            if(GetEntities(out taxAuths) == PreScan.Cancel)
+            if(GetEntities(ref taxAuths) == PreScan.Cancel)
                 return cntItem;
 
             var model = _pageContent.PageContent(S50PageName.PAGE_MAPPING_TAX) as S50MappingModel;
@@ -161,11 +161,11 @@ namespace Sage.CA.ZALVADOR.S50.Migration.S50.Entities.Exporters
             // The static field is reset first, so a cancelled load cannot leave codes from an
             // earlier run in place.
             _s50CompanyTaxes = null;
-            if (GetEntities(out _s50CompanyTaxes) == PreScan.Cancel)
+            if (GetEntities(ref _s50CompanyTaxes) == PreScan.Cancel)
                 return cntItem;
 
-            IEnumerable<S50CompanyTaxDetail> taxDetails;
-            GetEntities(out taxDetails);
+            IEnumerable<S50CompanyTaxDetail> taxDetails = null;
+            GetEntities(ref taxDetails);
             // This loops over _s50CompanyTaxes directly, so it depends on a load that did not
             // cancel having given a non-null sequence.
             foreach (var tax in _s50CompanyTaxes)

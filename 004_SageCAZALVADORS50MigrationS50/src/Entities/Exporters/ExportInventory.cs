@@ -1,7 +1,7 @@
 using Sage.CA.ZALVADOR.S50.Migration.S50.Entities.XmlObjects;
 using Sage.UK.ZALVADOR.S50.Migration.Common;
 using Sage.UK.ZALVADOR.S50.Migration.Common.Contracts;
-using Sage.UK.ZALVADOR.S50.Migration.Common.Mapping;
+using static Sage.UK.ZALVADOR.S50.Migration.Common.Mapping;
 using Sage.UK.ZALVADOR.Migration.Wizard;
 using System;
 using System.Collections.Generic;
@@ -50,7 +50,7 @@ namespace Sage.CA.ZALVADOR.S50.Migration.S50.Entities.Exporters
             // page. A missing options model throws here.
             foreach (IGenericMapper mapping in mappingModel.Mappers)
             {
-                if (mapping.Type == MapperType.S50Option)
+                if (mapping.Type == MapperType.MigrationOptions)
                 {
                     foreach (IIndexItem Iindex in mapping.Mappings.Keys)
                     {

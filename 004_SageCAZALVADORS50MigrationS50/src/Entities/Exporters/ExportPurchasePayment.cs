@@ -42,7 +42,7 @@ namespace Sage.CA.ZALVADOR.S50.Migration.S50.Entities.Exporters
             get
             {
                 IEnumerable<S50PurchasePayment> unpaidInvoices = null;
-                GetEntities(out unpaidInvoices);
+                GetEntities(ref unpaidInvoices);
                 return unpaidInvoices;
             }
         }
@@ -56,7 +56,7 @@ namespace Sage.CA.ZALVADOR.S50.Migration.S50.Entities.Exporters
             get
             {
                 IEnumerable<S50ReceiptPaymentLineItemBase> invoiceLineItems = null;
-                GetEntities(out invoiceLineItems, GetDetailQuery());
+                GetEntities(ref invoiceLineItems, GetDetailQuery());
                 return invoiceLineItems;
             }
         }

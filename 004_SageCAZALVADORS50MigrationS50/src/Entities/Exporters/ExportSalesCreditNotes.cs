@@ -38,7 +38,7 @@ namespace Sage.CA.ZALVADOR.S50.Migration.S50.Entities.Exporters
             get
             {
                 IEnumerable<S50SalesCreditNote> unpaidSalesCreditNote = null;
-                GetEntities(out unpaidSalesCreditNote);
+                GetEntities(ref unpaidSalesCreditNote);
                 return unpaidSalesCreditNote;
             }
         }
@@ -48,7 +48,7 @@ namespace Sage.CA.ZALVADOR.S50.Migration.S50.Entities.Exporters
             get
             {
                 IEnumerable<S50SalesCreditNoteLineItem> invoiceLineItems = null;
-                GetEntities(out invoiceLineItems);
+                GetEntities(ref invoiceLineItems);
                 return invoiceLineItems;
             }
         }

@@ -94,7 +94,7 @@ namespace Sage.CA.ZALVADOR.S50.Migration.S50.Entities.Exporters
             var minimumFiscalDate = ExportGlobals.S50CompanyDate.FiscalEndDate;
 
             IEnumerable<S50Journal> prepaymentChanged = null;
-            if (GetEntities(out prepaymentChanged, QUERY_UNPAID_INVOICE_JOURNALS_PREP_CHANGE) == PreScan.Pass)
+            if (GetEntities(ref prepaymentChanged, QUERY_UNPAID_INVOICE_JOURNALS_PREP_CHANGE) == PreScan.Pass)
             {
                 // Journals whose prepayment linked account has changed cause a warning but are
                 // still exported.
@@ -106,8 +106,8 @@ namespace Sage.CA.ZALVADOR.S50.Migration.S50.Entities.Exporters
 
             // Both the journals and their lines must pass the prescan. If either does not, nothing
             // is mapped and the count stays 0.
-            if (GetEntities(out sourceJournal, QUERY_UNPAID_INVOICE_JOURNALS) == PreScan.Pass &&
-                GetEntities(out sourceJournalLines, QUERY_UNPAID_INVOICE_JOURNALS_LINES) == PreScan.Pass)
+            if (GetEntities(ref sourceJournal, QUERY_UNPAID_INVOICE_JOURNALS) == PreScan.Pass &&
+                GetEntities(ref sourceJournalLines, QUERY_UNPAID_INVOICE_JOURNALS_LINES) == PreScan.Pass)
             {
                 foreach (var sourceData in sourceJournal)
                 {

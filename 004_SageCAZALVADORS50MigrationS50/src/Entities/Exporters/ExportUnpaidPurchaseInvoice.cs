@@ -40,7 +40,7 @@ namespace Sage.CA.ZALVADOR.S50.Migration.S50.Entities.Exporters
         {
             get {
                 IEnumerable<S50PurchaseInvoice> unpaidInvoices = null;
-                GetEntities(out unpaidInvoices, GetUnpaidPurchaseInvoicesQuery());
+                GetEntities(ref unpaidInvoices, GetUnpaidPurchaseInvoicesQuery());
                 return unpaidInvoices;
             }
         }
@@ -50,7 +50,7 @@ namespace Sage.CA.ZALVADOR.S50.Migration.S50.Entities.Exporters
             get
             {
                 IEnumerable<S50PurchaseInvoiceLineItem> invoiceLineItems = null;
-                GetEntities(out invoiceLineItems, GetUnpaidPurchaseInvoiceLineItemsQuery());
+                GetEntities(ref invoiceLineItems, GetUnpaidPurchaseInvoiceLineItemsQuery());
                 return invoiceLineItems;
             }
         }
@@ -60,7 +60,7 @@ namespace Sage.CA.ZALVADOR.S50.Migration.S50.Entities.Exporters
             get
             {
                 IEnumerable<S50ReceiptPaymentLineItemBase> prepayment = null;
-                GetEntities(out prepayment, GetPrepaymentQuery());
+                GetEntities(ref prepayment, GetPrepaymentQuery());
                 return prepayment;
             }
         }

@@ -41,7 +41,7 @@ namespace Sage.CA.ZALVADOR.S50.Migration.S50.Entities.Exporters
             get
             {
                 IEnumerable<S50SalesInvoice> unpaidSalesInvoices = null;
-                GetEntities(out unpaidSalesInvoices, GetUnpaidSalesInvoicesQuery());
+                GetEntities(ref unpaidSalesInvoices, GetUnpaidSalesInvoicesQuery());
                 return unpaidSalesInvoices;
             }
         }
@@ -51,7 +51,7 @@ namespace Sage.CA.ZALVADOR.S50.Migration.S50.Entities.Exporters
             get
             {
                 IEnumerable<S50SalesInvoiceLineItem> invoiceLineItems = null;
-                GetEntities(out invoiceLineItems, GetUnpaidSalesInvoiceLineItemsQuery());
+                GetEntities(ref invoiceLineItems, GetUnpaidSalesInvoiceLineItemsQuery());
                 return invoiceLineItems;
             }
         }
@@ -61,7 +61,7 @@ namespace Sage.CA.ZALVADOR.S50.Migration.S50.Entities.Exporters
             get
             {
                 IEnumerable<S50ReceiptPaymentLineItemBase> prepayment = null;
-                GetEntities(out prepayment, GetPrepaymentQuery());
+                GetEntities(ref prepayment, GetPrepaymentQuery());
                 return prepayment;
             }
         }

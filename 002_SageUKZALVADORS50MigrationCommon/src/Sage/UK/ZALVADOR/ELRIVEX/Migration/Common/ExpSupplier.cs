@@ -1,4 +1,4 @@
-namespace Sage.UK.ZALVADOR.ELRIVEX.Migration.Common
+namespace Sage.UK.ZALVADOR.S50.Migration.Common
 {
     using System;
     using System.ComponentModel;

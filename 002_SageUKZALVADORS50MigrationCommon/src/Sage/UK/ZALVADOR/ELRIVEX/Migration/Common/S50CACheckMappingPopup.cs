@@ -1,4 +1,4 @@
-using Sage.UK.ZALVADOR.ELRIVEX.Migration.Common.Resources;
+using Sage.UK.ZALVADOR.S50.Migration.Common.Resources;
 using System;
 using System.Collections.Generic;
 using System.Drawing;
@@ -6,7 +6,7 @@ using System.Linq;
 using System.Text;
 using System.Windows.Forms;
 
-namespace Sage.UK.ZALVADOR.ELRIVEX.Migration.Common
+namespace Sage.UK.ZALVADOR.S50.Migration.Common
 {
     /// <summary>
     /// Popup form that lets the user map records in a grid and blocks OK while a Control Account is
@@ -231,7 +231,7 @@ namespace Sage.UK.ZALVADOR.ELRIVEX.Migration.Common
             this.nextButton = new System.Windows.Forms.Button();
             this.closeButton = new System.Windows.Forms.Button();
             this.Panel = new System.Windows.Forms.Panel();
-            this.messageToast = new Sage.UK.ZALVADOR.ELRIVEX.Migration.Common.MessageToast();
+            this.messageToast = new Sage.UK.ZALVADOR.S50.Migration.Common.MessageToast();
             this.panel1 = new System.Windows.Forms.Panel();
             this.rbNotMapped = new System.Windows.Forms.RadioButton();
             this.rbAll = new System.Windows.Forms.RadioButton();
@@ -293,7 +293,7 @@ namespace Sage.UK.ZALVADOR.ELRIVEX.Migration.Common
             this.messageToast.BackColor = System.Drawing.Color.FromArgb(255, 249, 240);
             this.messageToast.CausesValidation = false;
             this.messageToast.Font = new System.Drawing.Font("Segoe UI", 9F, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, ((byte)(0)));
-            this.messageToast.InfoType = Sage.UK.ZALVADOR.ELRIVEX.Migration.Common.MessageType.WARNING;
+            this.messageToast.InfoType = Sage.UK.ZALVADOR.S50.Migration.Common.MessageType.WARNING;
             this.messageToast.Location = new System.Drawing.Point(8, 293);
             this.messageToast.Margin = new System.Windows.Forms.Padding(3, 4, 3, 4);
             this.messageToast.MaximumSize = new System.Drawing.Size(800, 148);

@@ -3,7 +3,7 @@ using System.Windows.Forms;
 using System.Diagnostics;
 using System.Xml.Linq;
 
-namespace Sage.UK.ZALVADOR.ELRIVEX.Migration.Common
+namespace Sage.UK.ZALVADOR.S50.Migration.Common
 {
     /// <summary>
     /// This control makes a hyperlink from a <a href="">Label</a> tag in your application’s resource file

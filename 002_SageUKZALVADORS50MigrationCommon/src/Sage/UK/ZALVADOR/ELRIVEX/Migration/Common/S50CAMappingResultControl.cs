@@ -5,11 +5,10 @@ using System.Drawing;
 using System.Linq;
 using System.Windows.Forms;
 using System.Xml.Linq;
-using Sage.UK.ZALVADOR.ELRIVEX.Migration.Common.Messages;
-using Sage.UK.ZALVADOR.ELRIVEX.Migration.Common.Resources;
+using Sage.UK.ZALVADOR.S50.Migration.Common.Resources;
 
 
-namespace Sage.UK.ZALVADOR.ELRIVEX.Migration.Common
+namespace Sage.UK.ZALVADOR.S50.Migration.Common
 {
     /// <summary>
     /// User-control version of the mapping grid, embedded in a page; it updates the mapper on every
@@ -195,7 +194,7 @@ namespace Sage.UK.ZALVADOR.ELRIVEX.Migration.Common
             this.rbNotMapped = new System.Windows.Forms.RadioButton();
             this.MappingGrid = new System.Windows.Forms.DataGridView();
             this.ibBannerDesc = new InfoBubble();
-            this.messageToast = new Sage.UK.ZALVADOR.ELRIVEX.Migration.Common.MessageToast();
+            this.messageToast = new Sage.UK.ZALVADOR.S50.Migration.Common.MessageToast();
             ((System.ComponentModel.ISupportInitialize)(this.MappingGrid)).BeginInit();
             this.SuspendLayout();
             // 
@@ -281,7 +280,7 @@ namespace Sage.UK.ZALVADOR.ELRIVEX.Migration.Common
             this.messageToast.BackColor = System.Drawing.Color.FromArgb(255, 249, 240);
             this.messageToast.CausesValidation = false;
             this.messageToast.Font = new System.Drawing.Font("Segoe UI", 9F);
-            this.messageToast.InfoType = Sage.UK.ZALVADOR.ELRIVEX.Migration.Common.MessageType.WARNING;
+            this.messageToast.InfoType = Sage.UK.ZALVADOR.S50.Migration.Common.MessageType.WARNING;
             this.messageToast.Location = new System.Drawing.Point(16, 284);
             this.messageToast.Margin = new System.Windows.Forms.Padding(3, 5, 3, 5);
             this.messageToast.Name = "messageToast";

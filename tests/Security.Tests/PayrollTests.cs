@@ -1,0 +1,137 @@
+using System;
+using System.IO;
+using System.Linq;
+using System.Threading;
+using DocumentFormat.OpenXml.Packaging;
+using DocumentFormat.OpenXml.Spreadsheet;
+using Sage.CA.ZALVADOR.PELRERA.Migration.XMLImport;
+using Sage.CA.ZALVADOR.PELRERA.Migration.XMLImport.Entities;
+using Sage.CA.ZALVADOR.S50.Migration.S50;
+using Sage.CA.ZALVADOR.S50.Migration.S50.Entities.XmlObjects;
+using Sage.CA.ZALVADOR.S50.Migration.S50.Pages;
+using Sage.Migration.Convert.S50_CA_To_PELRERA_CA;
+using Sage.UK.ZALVADOR.Migration.Wizard;
+using Sage.UK.ZALVADOR.S50.Migration.Common;
+using Sage.UK.ZALVADOR.S50.Migration.Common.Contracts;
+using Xunit;
+
+namespace Security.Tests
+{
+    /// <summary>
+    /// The "Sage50CA:SBC Payroll" path: converter 008 and target 009 as found in Plugins/, the
+    /// employee conversion rules, the workbook written from a middle-ground file and the branch for
+    /// a company without employees.
+    /// </summary>
+    [Collection("Status")]
+    public class PayrollTests
+    {
+        private static readonly string Data = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Data", "Payroll");
+
+        private static PELRERACsvEmployee Convert(Employee source)
+        {
+            return (PELRERACsvEmployee)new S50ToPELRERACsvEmployee(new PELRERACsvEmployee()).Convert(source);
+        }
+
+        [Fact]
+        public void PluginManager_PairsSage50CAWithSBCPayroll_AndLoadsThePagesInThePageSetsOrder()
+        {
+            var plugins = new PluginManager();
+            Assert.True(plugins.ConverterExists("Sage50CA", "SBC Payroll"));
+
+            plugins.Attach("Sage50CA", "SBC Payroll");
+            Assert.IsType<ImportPlugin>(plugins.Target.AsImportPlugin());
+            Assert.Equal(new[]
+            {
+                S50PageName.PAGE_PELRERA_INSTRUCTION, S50PageName.PAGE_COMPANY_SELECTION, S50PageName.PAGE_LOGIN,
+                S50PageName.PAGE_SETTING1, S50PageName.PAGE_PELRERA_EMPLOYEE, S50PageName.PAGE_OUTPUT_FOLDER,
+                S50PageName.PAGE_CONFIRMATION, S50PageName.PAGE_MIGRATION_PROGRESS, S50PageName.PAGE_FINAL,
+                S50PageName.PAGE_NOTSUPPORTED
+            }, plugins.Converter.PageSet.Keys);
+        }
+
+        [Theory]
+        [InlineData("Smith, John", "John", "Smith")]
+        [InlineData(" John Smith ", "John", "Smith")]
+        [InlineData("Mary Ann Lee", "Mary", "Ann Lee")]
+        [InlineData("Cher", "Cher", "")]
+        public void Employee_NameForms_SplitIntoFirstAndLastName(string name, string first, string last)
+        {
+            var target = Convert(new Employee { Name = name });
+
+            Assert.Equal(first, target.FirstName);
+            Assert.Equal(last, target.LastName);
+        }
+
+        [Fact]
+        public void Employee_StatusTimeProvinceAndPhone_FollowTheSourceCodes()
+        {
+            var terminated = Convert(new Employee { Name = "A B", EmployeementStatus = 2, ProvNum = 8, Phone1 = "", Phone2 = "555-0102", TerminationDate = new DateTime(2021, 12, 31) });
+            Assert.Equal(new[] { "Terminated", "Part-time", "Ontario", "555-0102" }, new[] { terminated.Status, terminated.EmploymentStatus, terminated.Location, terminated.MobilePhone });
+
+            var inactive = Convert(new Employee { Name = "C D", EmployeementStatus = 1, ProvNum = 13, Phone1 = "555-0101", Phone2 = "555-0199", Inactive = true });
+            Assert.Equal(new[] { "Active", "Full-time", null, "555-0101" }, new[] { inactive.Status, inactive.EmploymentStatus, inactive.Location, inactive.MobilePhone });
+        }
+
+        [Fact]
+        public void Workbook_HasTheHiddenApiRow_TheHeaderRow_AndOneRowPerEmployee()
+        {
+            var folder = Path.Combine(Path.GetTempPath(), "PayrollTests");
+            if (Directory.Exists(folder))
+                Directory.Delete(folder, true);
+            Directory.CreateDirectory(folder);
+            var xml = Path.Combine(folder, "Maple Co.xml");
+            File.Copy(Path.Combine(Data, "Employees.xml"), xml);
+            SageMigration.DestinationProductName = "SBC Payroll";
+            var names = new OutputFileNames("Maple Co", folder);
+
+            Assert.True(new SBCPayrollImporter(new PELRERAEntityImporterFactory(names, xml)).Import(xml, folder, null, new CancellationTokenSource()));
+
+            using (var document = SpreadsheetDocument.Open(names.WorkbookFile, false))
+            {
+                var workbook = document.WorkbookPart;
+                var sheet = workbook.Workbook.Descendants<Sheet>().Single();
+                var strings = workbook.SharedStringTablePart.SharedStringTable.Elements<SharedStringItem>().Select(s => s.InnerText).ToList();
+                var rows = ((WorksheetPart)workbook.GetPartById(sheet.Id)).Worksheet.Descendants<Row>().ToList();
+                Func<Row, string[]> text = row => row.Elements<Cell>().Select(c => c.DataType?.Value == CellValues.SharedString ? strings[int.Parse(c.CellValue.Text)] : c.CellValue.Text).ToArray();
+
+                Assert.Equal("Empoyee", sheet.Name.Value);
+                Assert.Equal(4, rows.Count);
+                Assert.True(rows[0].Hidden.Value);
+                Assert.Equal(new[] { "Employee.FirstName", "Employee.LastName", "Employee.WorkEmail" }, text(rows[0]).Take(3));
+                Assert.Equal(new[] { "First Name", "Last Name", "Work email" }, text(rows[1]).Take(3));
+
+                var john = text(rows[2]);
+                Assert.Equal(new[] { "John", "Smith", "john.smith@example.com", "", new DateTime(2015, 3, 2).ToOADate().ToString(), "Full-time", "Clerk" }, john.Take(7));
+                Assert.Equal(new[] { "Ontario", new DateTime(1980, 5, 17).ToOADate().ToString(), "Male" }, john.Skip(10).Take(3));
+                Assert.Equal(new[] { "555-0101", "Canada", "Active", "" }, new[] { john[15], john[20], john[25], john[26] });
+
+                var mary = text(rows[3]);
+                Assert.Equal(new[] { "Mary", "Ann Lee", "", "Part-time", "British Columbia", "555-0202", "Terminated", new DateTime(2021, 12, 31).ToOADate().ToString() },
+                    new[] { mary[0], mary[1], mary[6], mary[5], mary[10], mary[15], mary[25], mary[26] });
+            }
+            Assert.False(File.Exists(xml));
+        }
+
+        [Fact]
+        public void CompanyWithoutEmployees_GoesToTheNotSupportedPage()
+        {
+            var companies = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "stubs", "db", "companies"));
+            var strategy = new NotSupportedErrorStrategy(S50PageName.PAGE_SETTING1, null);
+            try
+            {
+                Assert.True(new DatabaseUtil().OpenConnectionAync(Path.Combine(companies, "Sample Company.SAI"), "sysadmin", "Sample50"));
+                Assert.Equal(S50PageName.PAGE_SETTING1, strategy.NextPage);
+
+                Status.ClearMessages();
+                new DatabaseUtil().Disconnect();
+                Assert.True(new DatabaseUtil().OpenConnectionAync(Path.Combine(companies, "Cash Company.SAI"), "sysadmin", "Sample50"));
+                Assert.Equal(S50PageName.PAGE_NOTSUPPORTED, strategy.NextPage);
+                Assert.Contains(Status.GetErrorArray(), m => m.Description.Contains("employee"));
+            }
+            finally
+            {
+                new DatabaseUtil().Disconnect();
+            }
+        }
+    }
+}
