@@ -1,4 +1,4 @@
-#!/bin/sh
+#!/bin/bash
 # Starts the built wizard (out/run/Sage.UK.ZALVADOR.Migration.Wizard.exe) under Mono. Builds nothing.
 # On $DISPLAY when it is set; otherwise on a new Xvfb display ($XVFB_DISPLAY, default :99),
 # which stops when the wizard closes. The WPF stand-ins (stubs/Wpf/) are built into out/run.
@@ -25,5 +25,6 @@ if [ -z "$DISPLAY" ]; then
 	echo "wizard on Xvfb display $DISPLAY (look: import -window root -display $DISPLAY shot.png)"
 fi
 
+source "$ROOT/stubs/prepare-run.sh"
 cd "$RUN"
 mono "$EXE" "$@"

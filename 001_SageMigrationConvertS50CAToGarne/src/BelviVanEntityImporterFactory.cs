@@ -67,6 +67,15 @@ namespace Sage.Migration.Convert.S50_CA_To_Garnezo_CA
         }
 
         /// <summary>
+        /// Imports the element the reader is on with the importer registered for its tag.
+        /// </summary>
+        /// <param name="reader">input XmlReader</param>
+        public void Import(ref XmlReader reader)
+        {
+            GetImporter(ref reader).Import(GetEntity(ref reader));
+        }
+
+        /// <summary>
         /// Returns a collection of available importers.
         /// </summary>
         /// <returns>IEnumerable<IImporter></returns>

@@ -110,5 +110,13 @@ namespace Sage.Migration.Convert.S50_CA_To_Garnezo_CA
             }
             return true;
         }
+
+        /// <summary>
+        /// The output is a file written at the end of Import, so there is nothing to roll back.
+        /// </summary>
+        public bool Rollback(string targetPath)
+        {
+            return false;
+        }
     }
 }

@@ -5,7 +5,7 @@ using System.Linq;
 using Sage.Migration.Convert.Common;
 using Sage.UK.ZALVADOR.S50.Migration.Common;
 using Sage.UK.ZALVADOR.S50.Migration.Common.Contracts;
-using Sage.UK.ZALVADOR.S50.Migration.Common.Mapping;
+using static Sage.UK.ZALVADOR.S50.Migration.Common.Mapping;
 using System.Threading;
 using Sage.CA.ZALVADOR.S50.Migration.S50;
 using Sage.CA.ZALVADOR.S50.Migration.S50.Pages;

@@ -11,6 +11,8 @@ using Sage.Migration.Convert.S50_CA_To_Garnezo_CA.Importers;
 using Sage.UK.ZALVADOR.S50.Migration.Common;
 using Sage.UK.ZALVADOR.S50.Migration.Common.Resources;
 using BankDeposit=Sage.CA.ZALVADOR.S1.Migration.XMLImport.Entities.BankDeposit;
+using Journal = Sage.CA.ZALVADOR.S1.Migration.XMLImport.Entities.Journal;
+using JournalLine = Sage.CA.ZALVADOR.S1.Migration.XMLImport.Entities.JournalLine;
 
 #endregion
 

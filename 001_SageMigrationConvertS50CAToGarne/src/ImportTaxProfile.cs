@@ -67,7 +67,7 @@ namespace Sage.Migration.Convert.S50_CA_To_Garnezo_CA
 			}
 		}
 
-		protected override bool ProcessEntity(Common.ISourceEntity source)
+		protected override bool ProcessEntity(ISourceEntity source)
 		{
 			return false;
 		}
@@ -173,7 +173,7 @@ namespace Sage.Migration.Convert.S50_CA_To_Garnezo_CA
 		{
 		}
 
-		protected override void SaveEntity(Common.ISourceEntity source)
+		protected override void SaveEntity(ISourceEntity source)
 		{
 		}
 	}

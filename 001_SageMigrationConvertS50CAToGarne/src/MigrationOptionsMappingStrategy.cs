@@ -1,6 +1,6 @@
 using Sage.UK.ZALVADOR.S50.Migration.Common;
 using Sage.UK.ZALVADOR.S50.Migration.Common.Contracts;
-using Sage.UK.ZALVADOR.S50.Migration.Common.Mapping;
+using static Sage.UK.ZALVADOR.S50.Migration.Common.Mapping;
 using System;
 using System.Collections.Generic;
 using System.Linq;

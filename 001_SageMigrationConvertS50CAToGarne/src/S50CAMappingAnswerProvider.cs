@@ -1,7 +1,7 @@
 using System.Collections.Generic;
 using System.Linq;
 using Sage.UK.ZALVADOR.S50.Migration.Common;
-using Sage.UK.ZALVADOR.S50.Migration.Common.Mapping;
+using static Sage.UK.ZALVADOR.S50.Migration.Common.Mapping;
 
 namespace Sage.Migration.Convert.S50_CA_To_Garnezo_CA
 {

@@ -9,6 +9,9 @@ namespace Sage.UK.ZALVADOR.S50.Migration.Common
 		public static short ToShort( this object obj )
 		{
 			short result = 0;
+			// An enum member gives its number; its ToString is the member name, which never parses.
+			if ( obj is System.Enum )
+				return System.Convert.ToInt16( obj );
 			if ( obj != null )
 				short.TryParse( obj.ToString(), out result );
 

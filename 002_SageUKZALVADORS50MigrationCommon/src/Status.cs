@@ -534,6 +534,15 @@ namespace Sage.UK.ZALVADOR.S50.Migration.Common
         	LogWarn(s);
         }
 
+        /// <summary>
+        /// A warning about a record the migration added to the upgraded company that the source
+        /// did not have.
+        /// </summary>
+        public static void WarnIfUpgrading(StatusArea area, string warningMessage)
+        {
+            Warn(area, warningMessage);
+        }
+
         public static void Debug(object sender, string msg)
         {
             var s = string.Format(CultureInfo.InvariantCulture, "{0}: {1}", sender, msg);

@@ -102,6 +102,37 @@ namespace Sage.CA.ZALVADOR.S50.Migration.S50
         }
 
         /// <summary>
+        /// The id, as text, of the account the company links to a role ("ACCOUNT_RECEIVABLE",
+        /// "SALES", ...) in its linked accounts; "0" when nothing is linked, null for an unknown role
+        /// or when the linked accounts cannot be read.
+        /// </summary>
+        public static string GetDefaultAccount(string roleKey)
+        {
+            Entities.DataRecords.S50LinkedAccount linked = null;
+            RecordsScanner.Instance.GetSingleEntity(ref linked);
+            if (linked == null)
+            {
+                return null;
+            }
+            switch (roleKey)
+            {
+                case "ACCOUNT_RECEIVABLE": return linked.DefaultAccountReceivable.ToString();
+                case "ACCOUNT_PAYABLE": return linked.DefaultAccountPayable.ToString();
+                case "RECEIVABLE_DEPOSITS_AND_PREPAID": return linked.DefaultReceivableDepositsAndPrepaid.ToString();
+                case "PAYABLE_PREPAYMENT_AND_PREPAID": return linked.DefaultPayablePrepaymentAndPrepaid.ToString();
+                case "BANK_CHARGES": return linked.DefaultBankCharges.ToString();
+                case "BANK_INTEREST_REV": return linked.DefaultBankIntereset.ToString();
+                case "RETAINED_EARNING": return linked.DefaultRetainedEarnings.ToString();
+                case "SALES": return linked.DefaultSalesRevenue.ToString();
+                case "SALES_DISCOUNT": return linked.DefaultSalesDiscount.ToString();
+                case "PURCHASE_DISCOUNT": return linked.DefaultPurchaseDiscount.ToString();
+                case "CURRENCY_EXCHANGE": return linked.DefaultCurrencyExchange.ToString();
+                case "FREIGHT_REVENUE": return linked.DefaultFreightRevenue.ToString();
+                default: return null;
+            }
+        }
+
+        /// <summary>
         /// The name of the province numbered provNum; null for a number out of range.
         /// </summary>
         public static string GetProvinceName(int provNum)

@@ -11,7 +11,7 @@ namespace Sage.Migration.Convert.Common
     /// Default plugin. Most members throw until a subclass overrides them; Source and Target must
     /// be set before PreMigrationScan.
     /// </summary>
-    public class BaseConversionPlugin : IConversionPlugin
+    public abstract class BaseConversionPlugin : IConversionPlugin
     {
         public ISourcePlugin Source { get; set; }
         public ITargetPlugin Target { get; set; }

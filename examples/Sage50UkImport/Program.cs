@@ -51,6 +51,7 @@ namespace Sage50UkImport
             }
 
             var source = new XmlFileSource(middleGroundFile);
+            var before = Status.Messages.ToList();
             try
             {
                 import.OutputReport().CreateReport(middleGroundFile, source.ReportSummaryInfo);
@@ -58,6 +59,10 @@ namespace Sage50UkImport
             catch (Exception ex)
             {
                 Console.WriteLine("OutputReport ended with {0}: {1}", ex.GetType().Name, ex.Message);
+            }
+            foreach (var message in Status.Messages.Except(before).Where(m => m.Severity == StatusMessageSeverity.Error || m.Severity == StatusMessageSeverity.Warn))
+            {
+                Console.WriteLine("  OutputReport {0}: {1}", message.Severity, message.Description);
             }
 
             Console.WriteLine();

@@ -5,6 +5,7 @@ using System.Linq;
 using Newtonsoft.Json.Linq;
 using Sage.CA.ZALVADOR.S1.Migration.XMLImport;
 using Sage.CA.ZALVADOR.S1.Migration.XMLImport.Entities;
+using Sage.CA.ZALVADOR.S1.Migration.XMLImport.Helper;
 using Sage.CA.ZALVADOR.S1.Migration.XMLImport.Modifier;
 using Sage.CA.ZALVADOR.S1.Migration.XMLImport.Validation;
 using Sage.UK.ZALVADOR.Migration.Wizard;
@@ -123,6 +124,16 @@ namespace Security.Tests
         }
 
         [Fact]
+        public void ItemIds_TakeTheSamePrefixUnderTheCallersNames()
+        {
+            Assert.Equal("LA_4020", BelviVanImportHelper.GetItemId(BelviVanImportHelper.DataPrefix.LEDGER_ACCOUNT, "4020"));
+            Assert.Equal("LA_4020", BelviVanImportHelper.GetItemId(BelviVanImportHelper.DataPrefix.Account, "4020"));
+            Assert.Equal("PP_2", BelviVanImportHelper.GetItemId(BelviVanImportHelper.DataPrefix.OtherListType, "2"));
+            Assert.Equal("SR_2", BelviVanImportHelper.GetItemId(BelviVanImportHelper.DataPrefix.OtherListType + 1, "2"));
+            Assert.Equal("BOB_1060", BelviVanImportHelper.GetItemId(BelviVanImportHelper.DataPrefix.BNK, "1060"));
+        }
+
+        [Fact]
         public void ToJson_WritesTheSchemaNames_AndLeavesOutNulls()
         {
             var business = new Business
@@ -161,7 +172,7 @@ namespace Security.Tests
             Status.Warn(StatusArea.General, "A warning for the errors report");
             plugin.OutputReport().CreateReport("MAPLE.SAI", new ReportSummary());
 
-            var names = plugin.FileNames;
+            var names = (OutputFileNames)plugin.FileNames;
             Assert.StartsWith("MapleCo - ", Path.GetFileName(names.PdfSummary));
             Assert.True(File.Exists(names.PdfSummary));
             Assert.True(File.Exists(names.PdfErrors));

@@ -2,6 +2,7 @@ using System;
 using System.IO;
 using System.Linq;
 using System.Threading;
+using System.Windows.Forms;
 using DocumentFormat.OpenXml.Packaging;
 using DocumentFormat.OpenXml.Spreadsheet;
 using Sage.CA.ZALVADOR.PELRERA.Migration.XMLImport;
@@ -111,27 +112,45 @@ namespace Security.Tests
             }
             Assert.False(File.Exists(xml));
         }
+    }
+
+    /// <summary>
+    /// The payroll page set's branch after the login page, on the database stand-in's companies.
+    /// </summary>
+    [Collection("Sage50CA source")]
+    public class PayrollSourceTests
+    {
+        private readonly SourceFixture _fx;
+
+        public PayrollSourceTests(SourceFixture fixture)
+        {
+            _fx = fixture;
+        }
+
+        /// <summary>Logs in on the login page of the payroll page set; gives the title of the page the wizard moves to.</summary>
+        private string AfterLogin(string company, out WizardHandler wizard)
+        {
+            wizard = _fx.Wizard("SBC Payroll", Path.Combine(_fx.Companies, company + ".SAI"), out _);
+            wizard.FillPageContainer(new Panel());
+            wizard.SetWizardPage(S50PageName.PAGE_LOGIN);
+            _fx.Page(wizard, S50PageName.PAGE_LOGIN).Controls.Find("txtPassword", true)[0].Text = SourceFixture.Password;
+            wizard.OnNextClick();
+            return wizard.PageTitle;
+        }
 
         [Fact]
-        public void CompanyWithoutEmployees_GoesToTheNotSupportedPage()
+        public void CompanyWithoutEmployees_GoesToTheNotSupportedPage_WhichSaysWhy()
         {
-            var companies = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "stubs", "db", "companies"));
-            var strategy = new NotSupportedErrorStrategy(S50PageName.PAGE_SETTING1, null);
-            try
-            {
-                Assert.True(new DatabaseUtil().OpenConnectionAync(Path.Combine(companies, "Sample Company.SAI"), "sysadmin", "Sample50"));
-                Assert.Equal(S50PageName.PAGE_SETTING1, strategy.NextPage);
+            WizardHandler wizard;
+            Status.ClearMessages();
+            var title = AfterLogin("Sample Company", out wizard);
+            Assert.Equal(_fx.Page(wizard, S50PageName.PAGE_SETTING1).PageTitle, title);
 
-                Status.ClearMessages();
-                new DatabaseUtil().Disconnect();
-                Assert.True(new DatabaseUtil().OpenConnectionAync(Path.Combine(companies, "Cash Company.SAI"), "sysadmin", "Sample50"));
-                Assert.Equal(S50PageName.PAGE_NOTSUPPORTED, strategy.NextPage);
-                Assert.Contains(Status.GetErrorArray(), m => m.Description.Contains("employee"));
-            }
-            finally
-            {
-                new DatabaseUtil().Disconnect();
-            }
+            title = AfterLogin("Cash Company", out wizard);
+            var page = _fx.Page(wizard, S50PageName.PAGE_NOTSUPPORTED);
+            Assert.IsType<S50CASBCPNotSupportedPage>(page);
+            Assert.Equal(page.PageTitle, title);
+            Assert.Contains("The company has no employees to migrate.", ((MessageToast)page.Controls.Find("mtErrorMsg", true)[0]).Message);
         }
     }
 }

@@ -3,6 +3,7 @@ using System.IO;
 using System.Linq;
 using System.Text;
 using FenveTec;
+using Sage.UK.ZALVADOR.Migration.Wizard;
 using Sage.UK.ZALVADOR.S50.Migration.Common;
 using Sage.UK.ZALVADOR.S50.Migration.Common.Contracts;
 using Sage.UK.ZALVADOR.S50.Migration.Common.TrialBalanceList;
@@ -16,10 +17,12 @@ namespace Security.Tests
     /// The Sage50Uk target plug-in (007) importing a middle-ground file into a company of the
     /// data-objects stand-in (stubs/FenveTec), and its providers.
     /// </summary>
+    [Collection("Status")]
     public class Sage50UkTests : IClassFixture<Sage50UkTests.ImportedCompany>
     {
         /// <summary>
-        /// One import of Data/Sage50Uk/Sage50UkOneOfEach.xml, as the wizard drives a target plug-in.
+        /// One import of Data/Sage50Uk/Sage50UkOneOfEach.xml by the plug-in the plug-in manager finds
+        /// in Plugins/, as the wizard drives a target plug-in.
         /// Under Mono the import stops where a data object is released (see the README); what was
         /// imported before that stays in the company.
         /// </summary>
@@ -32,14 +35,15 @@ namespace Security.Tests
                 Directory.CreateDirectory(root);
                 SageMigration.SageDataRootPath = root;
 
-                Plugin = new ImportPlugin();
-                ((ITargetPlugin)Plugin).SetupImport("Test Company");
+                var target = new PluginManager().AvailablePlugins<ITargetPlugin>().Single(p => p.Properties.PluginIdentifier == "Sage50Uk");
+                Plugin = target.AsImportPlugin();
+                target.SetupImport("Test Company");
                 DataFolder = SDO.TargetFolder;
                 var file = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Data", "Sage50Uk", "Sage50UkOneOfEach.xml");
                 Record.Exception(() => Plugin.Import(file, DataFolder));
             }
 
-            public ImportPlugin Plugin { get; }
+            public IImportPlugin Plugin { get; }
             public string DataFolder { get; }
 
             /// <summary>

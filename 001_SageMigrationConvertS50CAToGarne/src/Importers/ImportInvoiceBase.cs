@@ -10,6 +10,7 @@ using Sage.CA.ZALVADOR.S1.Migration.XMLImport.Entities;
 using Sage.CA.ZALVADOR.S1.Migration.XMLImport.Helper;
 using Sage.CA.ZALVADOR.S50.Migration.S50;
 using Sage.CA.ZALVADOR.S50.Migration.S50.Entities.XmlObjects;
+using Resources = Sage.UK.ZALVADOR.S50.Migration.Common.Resources;
 
 
 namespace Sage.Migration.Convert.S50_CA_To_Garnezo_CA.Importers

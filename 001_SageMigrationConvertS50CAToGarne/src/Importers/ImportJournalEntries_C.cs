@@ -2,6 +2,7 @@ using Sage.CA.ZALVADOR.S1.Migration.XMLImport.Entities;
 using Sage.CA.ZALVADOR.S50.Migration.S50.Entities.XmlObjects;
 using Sage.UK.ZALVADOR.S50.Migration.Common;
 using System.Linq;
+using Journal = Sage.CA.ZALVADOR.S1.Migration.XMLImport.Entities.Journal;
 
 namespace Sage.Migration.Convert.S50_CA_To_Garnezo_CA.Importers
 {

@@ -8,6 +8,7 @@ using Sage.CA.ZALVADOR.S1.Migration.XMLImport;
 using Sage.CA.ZALVADOR.S1.Migration.XMLImport.Entities;
 using Sage.CA.ZALVADOR.S1.Migration.XMLImport.Helper;
 using Sage.CA.ZALVADOR.S50.Migration.S50.Entities.XmlObjects;
+using Journal = Sage.CA.ZALVADOR.S1.Migration.XMLImport.Entities.Journal;
 
 
 namespace Sage.Migration.Convert.S50_CA_To_Garnezo_CA.Importers

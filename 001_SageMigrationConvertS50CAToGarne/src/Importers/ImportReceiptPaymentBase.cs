@@ -10,6 +10,7 @@ using Sage.CA.ZALVADOR.S50.Migration.S50.Helper;
 using Sage.UK.ZALVADOR.S50.Migration.Common;
 using Sage.UK.ZALVADOR.S50.Migration.Common.Resources;
 using Journal = Sage.CA.ZALVADOR.S1.Migration.XMLImport.Entities.Journal;
+using JournalLine = Sage.CA.ZALVADOR.S1.Migration.XMLImport.Entities.JournalLine;
 
 /// <summary>
 /// The <see cref="Importers"/> namespace define all importers which import data from Sage 50 1.x to BelviVan Canada  

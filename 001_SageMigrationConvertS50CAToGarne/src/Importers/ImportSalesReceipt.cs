@@ -6,6 +6,8 @@ using Sage.CA.ZALVADOR.S1.Migration.XMLImport.Entities;
 using Sage.CA.ZALVADOR.S50.Migration.S50.Entities.XmlObjects;
 using Sage.UK.ZALVADOR.S50.Migration.Common;
 using Sage.UK.ZALVADOR.S50.Migration.Common.Resources;
+using SalesCreditNote = Sage.CA.ZALVADOR.S1.Migration.XMLImport.Entities.SalesCreditNote;
+using SalesInvoice = Sage.CA.ZALVADOR.S1.Migration.XMLImport.Entities.SalesInvoice;
 
 namespace Sage.Migration.Convert.S50_CA_To_Garnezo_CA.Importers
 {

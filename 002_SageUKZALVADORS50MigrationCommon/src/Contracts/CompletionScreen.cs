@@ -1,5 +1,6 @@
 using System.Collections.Generic;
 using System.Drawing;
+using Sage.UK.ZALVADOR.S50.Migration.Common.Resources;
 
 namespace Sage.UK.ZALVADOR.S50.Migration.Common.Contracts
     {
@@ -30,7 +31,8 @@ namespace Sage.UK.ZALVADOR.S50.Migration.Common.Contracts
 
         public void AddScreenItem(Image icon, string text, ICompletionAction action, CompletionScreenItemSeverity severity)
             {
-            AddScreenItem(new CompletionScreenItem { Icon = icon, Text = text, Action = action, Severity = severity });
+            // The text may hold #Key# tokens; the final page shows it as given, so they are replaced here.
+            AddScreenItem(new CompletionScreenItem { Icon = icon, Text = ResourceUtil.ReplaceString(text), Action = action, Severity = severity });
             }
         }
     }

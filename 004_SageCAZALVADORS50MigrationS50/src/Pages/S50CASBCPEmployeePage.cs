@@ -278,7 +278,7 @@ namespace Sage.CA.ZALVADOR.S50.Migration.S50.Pages
             {
                 if ((bool)(MappingGrid.Rows[e.RowIndex].Cells[0].Value) == true)
                 {
-                    MappingGrid.Rows[e.RowIndex].Cells[0].Value = 0;
+                    MappingGrid.Rows[e.RowIndex].Cells[0].Value = false;
                 }
                 else
                 {
@@ -286,7 +286,7 @@ namespace Sage.CA.ZALVADOR.S50.Migration.S50.Pages
                     // always allowed.
                     if (ValidateRow(MappingGrid.Rows[e.RowIndex]))
                     {
-                        MappingGrid.Rows[e.RowIndex].Cells[0].Value = 1;
+                        MappingGrid.Rows[e.RowIndex].Cells[0].Value = true;
                     }
                 }
                 MappingGrid.RefreshEdit(); 

@@ -24,7 +24,7 @@ namespace Sage.CA.ZALVADOR.S1.Migration.XMLImport.Entities
         [SchemaStringValue(false, 0, 2, @"^[A-Z]{2}$")]
         public string country_id { get; set; }
 
-        [SchemaStringValue(false, 0, 50, @"\A(?!(.*)(&[a-zA-Z0-9]+;|<|(?i)%3C|\{|\}|(?i)&lt|&#|(?i)u003c|"";|eval\(|\wedirect\s3|\(?i)x3c)(.*))")]
+        [SchemaStringValue(false, 0, 50, @"\A(?!(.*)(&[a-zA-Z0-9]+;|<|(?i)%3C|\{|\}|(?i)&lt|&#|(?i)u003c|\"";|eval\(|\wedirect\s3|\\(?i)x3c)(.*))")]
         public string name { get; set; }
 
         [SchemaStringValue(false, 0, 20, @"\A(?!(.*)(&[a-zA-Z0-9]+;|<|(?i)%3C|\{|\}|(?i)&lt|&#|(?i)u003c|\"";|eval\(|\wedirect\s3|\\(?i)x3c)(.*))")]

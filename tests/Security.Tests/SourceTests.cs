@@ -1,0 +1,286 @@
+using System;
+using System.Collections.Generic;
+using System.Diagnostics;
+using System.IO;
+using System.Linq;
+using System.Net.Sockets;
+using System.Threading;
+using System.Windows.Forms;
+using System.Xml;
+using Sage.CA.ZALVADOR.S50.Migration.S50;
+using Sage.CA.ZALVADOR.S50.Migration.S50.Model;
+using Sage.CA.ZALVADOR.S50.Migration.S50.Pages;
+using Sage.UK.ZALVADOR.Migration.Wizard;
+using Sage.UK.ZALVADOR.S50.Migration.Common;
+using Sage.UK.ZALVADOR.S50.Migration.Common.Contracts;
+using Sage.UK.ZALVADOR.S50.Migration.Common.Resources;
+using Xunit;
+
+namespace Security.Tests
+{
+    /// <summary>
+    /// The "Sage50CA" source plug-in (004) against the database stand-in: starts it with
+    /// stubs/db/start-db.sh unless its servers answer, and runs the plug-in's pages in the wizard
+    /// as the converters' page sets join them.
+    /// </summary>
+    public class SourceFixture
+    {
+        public const string Password = "Sample50";
+
+        public SourceFixture()
+        {
+            var root = new DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory);
+            while (!File.Exists(Path.Combine(root.FullName, "stubs", "db", "start-db.sh")))
+                root = root.Parent;
+            Companies = Path.Combine(root.FullName, "stubs", "db", "companies");
+
+            if (!DatabaseIsUp())
+            {
+                var start = Process.Start(new ProcessStartInfo("sh", "\"" + Path.Combine(root.FullName, "stubs", "db", "start-db.sh") + "\"") { UseShellExecute = false });
+                start.WaitForExit();
+                Assert.Equal(0, start.ExitCode);
+            }
+
+            Plugins = new PluginManager();
+            Plugins.Attach("Sage50CA", "BelviVan");
+        }
+
+        public string Companies { get; }
+
+        public string SampleCompany => Path.Combine(Companies, "Sample Company.SAI");
+
+        /// <summary>
+        /// The plug-in manager with the Sage50CA plug-in attached to the BelviVan converter.
+        /// </summary>
+        public PluginManager Plugins { get; }
+
+        public ISourcePlugin Source => Plugins.Source;
+
+        /// <summary>
+        /// The wizard after its welcome page, with the Sage50CA plug-in attached to the converter for
+        /// the target and the converter's pages loaded: the company file is chosen on the company
+        /// selection page and its content stored, as the wizard does on Next.
+        /// </summary>
+        public WizardHandler Wizard(string target, string company, out PluginManager plugins)
+        {
+            plugins = new PluginManager();
+            plugins.Attach("Sage50CA", target);
+            var wizard = new WizardHandler(plugins);
+            wizard.LoadPageSet();
+            plugins.Converter.SetCulture();
+            wizard.Contents.AddContent(new WelcomeModel { PageName = S50PageName.PAGE_WELCOME, SourcePluginShortName = plugins.Source.Properties.PluginShortName, TargetPluginShortName = plugins.Target.Properties.PluginShortName });
+            var selection = Page(wizard, S50PageName.PAGE_COMPANY_SELECTION);
+            selection.Controls.Find("txtCompanyBrowse", true)[0].Text = company;
+            wizard.Contents.AddContent(selection.GetContent());
+            return wizard;
+        }
+
+        public MigrationPage Page(WizardHandler wizard, string key)
+        {
+            return (MigrationPage)wizard.GetPage(key);
+        }
+
+        /// <summary>
+        /// Begins the page and stores its content, as the wizard does when it moves on from it.
+        /// </summary>
+        public void Visit(WizardHandler wizard, string key)
+        {
+            var page = Page(wizard, key);
+            page.OnPageBegin();
+            wizard.Contents.AddContent(page.GetContent());
+        }
+
+        /// <summary>
+        /// Opens the company as the login page does, with a fresh scanner.
+        /// </summary>
+        public void Open(string company)
+        {
+            RecordsScanner.PurgeInstance();
+            Assert.True(new DatabaseUtil().OpenConnectionAync(company, "sysadmin", Password));
+        }
+
+        /// <summary>
+        /// Exports the sample company to the target as the wizard's migration strategy does, after
+        /// the pages that come before it (address, settings, options, mappings, output folder), and
+        /// reads the middle-ground file back; once per target.
+        /// </summary>
+        public XmlDocument Exported(string target, params string[] pages)
+        {
+            XmlDocument exported;
+            if (_exported.TryGetValue(target, out exported))
+                return exported;
+
+            PluginManager plugins;
+            var wizard = Wizard(target, SampleCompany, out plugins);
+            Open(SampleCompany);
+            foreach (var key in pages)
+            {
+                Visit(wizard, key);
+                Assert.True(Page(wizard, key).OnNextClick());
+            }
+            var output = Path.Combine(Path.GetTempPath(), "sage50ca-export-" + Guid.NewGuid().ToString("N"));
+            Page(wizard, S50PageName.PAGE_OUTPUT_FOLDER).Controls.Find("txtOutputFolder", true)[0].Text = output;
+            wizard.Contents.AddContent(Page(wizard, S50PageName.PAGE_OUTPUT_FOLDER).GetContent());
+            var progress = new UpdateProgress();
+            progress.PrepareControls(new ProgressBar(), new Label());
+
+            Assert.True(plugins.Source.Export(wizard.Contents, progress, new CancellationTokenSource()));
+
+            var file = Path.Combine(output, "Sample Company.xml");
+            Assert.True(File.Exists(file));
+            _exported[target] = new ExportXMLHelper().LoadContent(file);
+            Directory.Delete(output, true);
+            return _exported[target];
+        }
+
+        private readonly Dictionary<string, XmlDocument> _exported = new Dictionary<string, XmlDocument>();
+
+        private static bool DatabaseIsUp()
+        {
+            var dir = Environment.GetEnvironmentVariable("SIMPLY_DB_DIR");
+            var conf = Path.Combine(string.IsNullOrEmpty(dir) ? "/tmp/simply-db" : dir, "connection-manager.conf");
+            if (!File.Exists(conf))
+                return false;
+            var port = File.ReadAllLines(conf).FirstOrDefault(l => l.StartsWith("Sample Company="));
+            try
+            {
+                using (var client = new TcpClient("127.0.0.1", int.Parse(port.Substring(port.IndexOf('=') + 1))))
+                    return true;
+            }
+            catch (Exception)
+            {
+                return false;
+            }
+        }
+    }
+
+    [CollectionDefinition("Sage50CA source")]
+    public class SourceCollection : ICollectionFixture<SourceFixture>
+    {
+    }
+
+    [Collection("Sage50CA source")]
+    public class SourceTests
+    {
+        private const string BelviVan = "BelviVan";
+        private const string Payroll = "SBC Payroll";
+
+        private readonly SourceFixture _fx;
+
+        public SourceTests(SourceFixture fixture)
+        {
+            _fx = fixture;
+        }
+
+        [Fact]
+        public void CompanyList_ListsTheCompanyFilesOfTheFolder()
+        {
+            var companies = Utility.GetCompanies(_fx.Companies).ToList();
+
+            Assert.Equal(new[] { "Cash Company", "Sample Company" }, companies.Select(c => c.Name));
+            Assert.Equal(_fx.SampleCompany, companies[1].Path);
+        }
+
+        [Fact]
+        public void Login_AdmitsSysadmin_RefusesAWrongPasswordAndAUserWithoutFullAccess()
+        {
+            var wizard = _fx.Wizard(BelviVan, _fx.SampleCompany, out _);
+            var page = _fx.Page(wizard, S50PageName.PAGE_LOGIN);
+            var toast = (MessageToast)page.Controls.Find("messageToast", true)[0];
+            var user = page.Controls.Find("txtUserName", true)[0];
+            var password = page.Controls.Find("txtPassword", true)[0];
+            page.OnPageBegin();
+            Assert.Equal("sysadmin", user.Text);
+
+            password.Text = "wrong";
+            Assert.False(page.OnNextClick());
+            Assert.True(toast.Visible);
+            Assert.Equal("#Message_FailedToConnectDatabase#", toast.Message);
+
+            user.Text = "clerk";
+            password.Text = "Clerk50";
+            Assert.False(page.OnNextClick());
+            Assert.Equal("#Message_UserNotFullRights#", toast.Message);
+
+            user.Text = "sysadmin";
+            password.Text = SourceFixture.Password;
+            Assert.True(page.OnNextClick());
+            Assert.False(toast.Visible);
+            Assert.True(ConnectionManager.Instance.IsConnectionOpen);
+        }
+
+        [Fact]
+        public void Settings_ShowTheCompanyDatesAndItsActiveAndAllRecordCounts()
+        {
+            var wizard = _fx.Wizard(BelviVan, _fx.SampleCompany, out _);
+            _fx.Open(_fx.SampleCompany);
+            _fx.Visit(wizard, S50PageName.PAGE_SETTING1);
+            var page = _fx.Page(wizard, S50PageName.PAGE_SETTING2);
+
+            page.OnPageBegin();
+
+            Func<string, string> label = name => page.Controls.Find(name, true)[0].Text;
+            Assert.StartsWith("CAD", label("lblBaseCurrValue"));
+            Assert.Equal(new DateTime(2024, 1, 1).ToString("MM'/'dd'/'yyyy"), label("lblFinancialYrStDtValue"));
+            Assert.Equal("2 / 3", label("lblCustomersValue"));
+            Assert.Equal("3 / 4", label("lblSuppliersValue"));
+            Assert.Equal("24 / 25", label("lblAccountsValue"));
+            Assert.Equal("3 / 4", label("lblInventoryValue"));
+            Assert.Equal("3 / 4", label("lblEmployeesValue"));
+        }
+
+        [Fact]
+        public void PluginSelectionScan_ReportsNothingWhenTheConnectionManagerIsInstalledAndTheToolIsCurrent()
+        {
+            PluginManager plugins;
+            _fx.Wizard(BelviVan, _fx.SampleCompany, out plugins);
+
+            Assert.Null(plugins.Source.PluginSelectionScan);
+        }
+
+        [Theory]
+        [InlineData("CompanyDetails", "Company", 1, "Name", "Sample Company")]
+        [InlineData("Globals", "TaxAuthority", 2, "TaxAuthorityName", "GST")]
+        [InlineData("PriceLists", "PriceList", 3, "Description", "Regular")]
+        [InlineData("GLAccounts", "NominalAccount", 25, "Name", "Chequing Bank Account")]
+        [InlineData("Journals", "Journal", 3, "Reference", "JE-0")]
+        [InlineData("TaxRates", "TaxRate", 3, "TaxCode", "GST @ 5%")]
+        [InlineData("InventoryDetails", "Inventory", 4, "Code", "WID-100")]
+        [InlineData("ContactDetails", "CustomerContact", 3, "BusinessName", "Maple Leaf Traders")]
+        [InlineData("ContactDetails", "VendorContact", 4, "BusinessName", "Great Lakes Supply")]
+        [InlineData("SalesOrderPrepayments", "SalesOrderPrepayment", 1, "OrderNo", "SO-11")]
+        [InlineData("PurchaseOrderPrepayments", "PurchaseOrderPrepayment", 1, "OrderNo", "PO-7")]
+        [InlineData("SalesInvoices", "SalesInvoice", 3, "InvoiceNo", "SI-1001")]
+        [InlineData("PurchaseInvoices", "PurchaseInvoice", 2, "InvoiceNo", "PI-501")]
+        [InlineData("SalesCreditNotes", "SalesCreditNote", 1, "InvoiceNo", "SC-2001")]
+        [InlineData("SalesDebitNotes", "SalesDebitNote", 1, "InvoiceNo", "SD-3001")]
+        [InlineData("PurchaseCreditNotes", "PurchaseCreditNote", 1, "InvoiceNo", "PC-601")]
+        [InlineData("PurchaseDebitNotes", "PurchaseDebitNote", 1, "InvoiceNo", "PD-701")]
+        [InlineData("SalesDeliveryOrders", "SalesDeliveryOrder", 1, "InvoiceNo", "DO-4001")]
+        [InlineData("PurchaseGoodsReceivedNotes", "PurchaseGoodsReceivedNote", 1, "InvoiceNo", "GRN-801")]
+        [InlineData("SalesReceipts", "SalesReceipt", 2, "ReceiptPaymentNo", "R-1")]
+        [InlineData("PurchasePayments", "PurchasePayment", 1, "ReceiptPaymentNo", "P-1")]
+        [InlineData("Remittances", "Remittance", 2, "Reference", "RM-1")]
+        [InlineData("OtherPayments", "OtherPayment", 1, "PaymentNo", "OP-901")]
+        [InlineData("Projects", "Project", 2, "Name", "Downtown Fit-out")]
+        [InlineData("TaxProfiles", "TaxProfile", 2, "Name", "GST")]
+        public void Export_WritesEachEntityKindOfTheSampleCompany(string section, string entity, int count, string attribute, string first)
+        {
+            var exported = _fx.Exported(BelviVan, S50PageName.PAGE_SETTING1, S50PageName.PAGE_SETTING2, S50PageName.PAGE_OPTION,
+                S50PageName.PAGE_MAPPING_TAX, S50PageName.PAGE_MAPPING_ACT_CATEGORY, S50PageName.PAGE_MAPPING_CONTROL_ACT, S50PageName.PAGE_MAPPING_DEFAULT_ACT);
+            var entities = exported.SelectNodes("/CompanyMigration/" + section + "/" + entity);
+
+            Assert.Equal(count, entities.Count);
+            Assert.Equal(first, entities[0].Attributes[attribute]?.Value ?? entities[0][attribute]?.InnerText);
+        }
+
+        [Fact]
+        public void Export_ToThePayrollTarget_WritesOnlyTheSelectedEmployees()
+        {
+            var exported = _fx.Exported(Payroll, S50PageName.PAGE_SETTING1, S50PageName.PAGE_PELRERA_EMPLOYEE);
+
+            Assert.Equal(new[] { "Fiona Gallagher", "George Patel", "Hannah Lee" }, exported.SelectNodes("/CompanyMigration/Employees/Employee").Cast<XmlElement>().Select(e => e.GetAttribute("Name")));
+            Assert.Null(exported.SelectSingleNode("/CompanyMigration/GLAccounts"));
+        }
+    }
+}
