@@ -33,3 +33,5 @@ for _a in Simply.ConnectionManagerService Simply.ConnectionManagerServiceClient;
   gacutil -i -f "$_root/out/gac/$_a.dll" >/dev/null
 done
 sh "$_root/stubs/db/start-db.sh"
+# 4) The Windows shell's explorer.exe, which the final page's "open folder" link runs.
+export PATH="$_root/stubs/desktop:$PATH"

@@ -74,7 +74,7 @@ namespace Security.Tests
         }
 
         [Fact]
-        public void Workbook_HasTheHiddenApiRow_TheHeaderRow_AndOneRowPerEmployee()
+        public void Workbook_IsTheFileTheScanChecks_AndHasTheHiddenApiRow_TheHeaderRow_AndOneRowPerEmployee()
         {
             var folder = Path.Combine(Path.GetTempPath(), "PayrollTests");
             if (Directory.Exists(folder))
@@ -83,7 +83,13 @@ namespace Security.Tests
             var xml = Path.Combine(folder, "Maple Co.xml");
             File.Copy(Path.Combine(Data, "Employees.xml"), xml);
             SageMigration.DestinationProductName = "SBC Payroll";
-            var names = new OutputFileNames("Maple Co", folder);
+            var target = new ImportPlugin();
+            target.SetupMigration("Maple Co", folder);
+            target.SetupImport("Maple Co");
+            var names = (OutputFileNames)target.FileNames;
+            Assert.True(target.SetupImport("Maple Co"));
+            Assert.Same(names, target.FileNames);
+            Assert.Contains(names.WorkbookFile, target.FileNames.FilesToCheck());
 
             Assert.True(new SBCPayrollImporter(new PELRERAEntityImporterFactory(names, xml)).Import(xml, folder, null, new CancellationTokenSource()));
 

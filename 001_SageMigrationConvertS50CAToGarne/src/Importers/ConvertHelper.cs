@@ -1136,11 +1136,12 @@ namespace Sage.Migration.Convert.S50_CA_To_Garnezo_CA.Importers
                 decimal available = openingBalance != null && openingBalance.contact_opening_balance_type_id == openingBalanceType
                     ? openingBalance.total_amount.GetValueOrDefault() : decimal.Zero;
                 used.TryGetValue((string)line.artefact_id, out decimal alreadyUsed);
-                decimal amount = Math.Min((decimal)line.amount.GetValueOrDefault(), Math.Max(available - alreadyUsed, decimal.Zero));
+                decimal lineAmount = (decimal?)line.amount ?? decimal.Zero;
+                decimal amount = Math.Min(lineAmount, Math.Max(available - alreadyUsed, decimal.Zero));
 
-                if (amount != (decimal)line.amount.GetValueOrDefault())
+                if (amount != lineAmount)
                 {
-                    Status.Warn(StatusArea.Validation, string.Format(ResourceUtil.GetString("ErrorReport_OpeningBalanceAllocationChanged"), reference, (decimal?)line.amount, amount), 0);
+                    Status.Warn(StatusArea.Validation, string.Format(ResourceUtil.GetString("ErrorReport_OpeningBalanceAllocationChanged"), reference, lineAmount, amount), 0);
                 }
 
                 if (amount > decimal.Zero)
