@@ -2,9 +2,10 @@ using System;
 using System.Collections.Generic;
 using System.IO;
 using System.Linq;
+using System.Security.Cryptography;
 using System.Threading;
 using System.Windows.Forms;
-using Sage.CA.ZALVADOR.S50.Migration.S50;
+using Newtonsoft.Json.Linq;
 using Sage.CA.ZALVADOR.S50.Migration.S50.Model;
 using Sage.CA.ZALVADOR.S50.Migration.S50.Pages;
 using Sage.UK.ZALVADOR.Migration.Wizard;
@@ -14,67 +15,187 @@ using Xunit;
 
 namespace Security.Tests
 {
-    [Collection("Sage50CA source")]
+    /// <summary>
+    /// The converter runs alone: it shares the source database with the source tests and reads the
+    /// status log that every part writes to.
+    /// </summary>
+    [CollectionDefinition("BelviVan converter", DisableParallelization = true)]
+    public class BelviVanConverterCollection : ICollectionFixture<SourceFixture>
+    {
+    }
+
+    /// <summary>
+    /// The "Sage50CA:BelviVan" converter (001) as the wizard joins it: the mapping pages on the
+    /// sample company of the database stand-in, then its import of a small middle-ground file
+    /// (Data/BelviVan/SmallCompany.xml) into the JSON file whose business part only the service's
+    /// private key (Data/BelviVan/PrivateKey.xml, the pair of the shipped public key) opens.
+    /// </summary>
+    [Collection("BelviVan converter")]
     public class BelviVanConverterTests
     {
-        private readonly SourceFixture _source;
-        public BelviVanConverterTests(SourceFixture source) { _source = source; }
+        private static readonly string Data = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Data", "BelviVan");
+        private static readonly object Lock = new object();
+        private static WizardHandler _wizard;
+        private static PluginManager _plugins;
+        private static readonly Dictionary<string, IGenericMapper> Mappers = new Dictionary<string, IGenericMapper>();
+        private static string _output;
+        private static string _json;
 
-        [Fact]
-        public void Explore()
+        private readonly SourceFixture _source;
+
+        public BelviVanConverterTests(SourceFixture source)
         {
-            var Plugins = _source.Plugins;
-            _source.Open(_source.SampleCompany);
-            var output = "/tmp/explore/out";
-            var contents = new PageContentHandler();
-            contents.AddContent(new WelcomeModel { PageName = S50PageName.PAGE_WELCOME, SourcePluginShortName = _source.Source.Properties.PluginShortName, TargetPluginShortName = "BelviVan" });
-            contents.AddContent(new SelectCompanyModel { PageName = S50PageName.PAGE_COMPANY_SELECTION, CompanyPath = _source.SampleCompany });
-            contents.AddContent(new S50CACompanySettingsModel
+            _source = source;
+            lock (Lock)
             {
-                PageName = S50PageName.PAGE_SETTING1, CompanyName = "Sample Company", Address1 = "100 King Street West", City = "Toronto",
-                Province = "Ontario", PostCode = "M5X 1A9", Phone = "416-555-0100", ISOCountry = "CA", ISOBaseCurrency = "CAD",
-                FiscalStartDate = new DateTime(2024, 1, 1), ExportStartDate = new DateTime(2024, 1, 1)
-            });
-            contents.AddContent(new OutputFolderModel { PageName = S50PageName.PAGE_OUTPUT_FOLDER, OutputFolder = output });
-            Plugins.Converter.Contents = contents;
-            var options = Plugins.GetMapper(MapperType.MigrationOptions);
-            options.ApplyDefaultMapping();
-            contents.AddContent(new MappingModel { PageName = S50PageName.PAGE_OPTION, Mappers = new List<IGenericMapper> { options } });
-            var tax = Plugins.GetMapper(MapperType.TaxRatesForCanada);
-            tax.ApplyDefaultMapping();
-            contents.AddContent(new S50MappingModel { PageName = S50PageName.PAGE_MAPPING_TAX, Mappers = new List<IGenericMapper> { tax } });
-            var log = new List<string>();
-            foreach (var m in new[] { options, tax }) Dump(m, log);
-            foreach (var mapping in new[] { Tuple.Create(S50PageName.PAGE_MAPPING_ACT_CATEGORY, MapperType.NominalCodes), Tuple.Create(S50PageName.PAGE_MAPPING_CONTROL_ACT, MapperType.ControlAccounts), Tuple.Create(S50PageName.PAGE_MAPPING_DEFAULT_ACT, MapperType.DefaultAccounts) })
-            {
-                var mapper = Plugins.GetNewMapper(mapping.Item2);
-                mapper.ApplyDefaultMapping();
-                Dump(mapper, log);
-                contents.AddContent(new S50MappingModel { PageName = mapping.Item1, Mappers = new List<IGenericMapper> { mapper } });
+                if (_wizard == null)
+                {
+                    VisitMappingPages();
+                }
             }
-            File.WriteAllLines("/tmp/explore/mappers.txt", log);
-            contents.AddContent(new S50CAEmployeeModel { PageName = S50PageName.PAGE_PELRERA_EMPLOYEE });
-            var progress = new UpdateProgress();
-            progress.PrepareControls(new ProgressBar(), new Label());
-            var ok = _source.Source.Export(contents, progress, new CancellationTokenSource());
-            File.WriteAllLines("/tmp/explore/status-export.txt", Status.Messages.Select(m => m.Severity + " " + m.Area + " " + m.Description));
-            Assert.True(ok);
-            File.Copy(Path.Combine(output, "Sample Company.xml"), "/tmp/explore/exported.xml", true);
-            System.Security.Cryptography.CryptoConfig.AddAlgorithm(typeof(System.Security.Cryptography.RijndaelManaged), "http://www.w3.org/2001/04/xmlenc#aes256-cbc");
-            var doc = new ExportXMLHelper().LoadContent(Path.Combine(output, "Sample Company.xml"));
-            File.WriteAllLines("/tmp/explore/status-load.txt", Status.Messages.Select(m => m.Severity + " " + m.Area + " " + m.Description));
-            doc.Save("/tmp/explore/exported-plain.xml");
-            Status.ClearMessages();
-            Assert.True(Plugins.Converter.SetupImport(contents));
-            var ok2 = Plugins.Converter.Import(progress, new CancellationTokenSource());
-            File.WriteAllLines("/tmp/explore/status-import.txt", Status.Messages.Select(m => m.Severity + " " + m.Area + " " + m.Description));
-            Assert.True(ok2);
         }
 
-        private static void Dump(IGenericMapper m, List<string> log)
+        /// <summary>
+        /// Walks the wizard from the settings page to the default accounts page on the sample
+        /// company, keeping each page's content as the wizard does on Next.
+        /// </summary>
+        private void VisitMappingPages()
         {
-            log.Add("== " + m.Type + " fixed " + m.FixedList.Count() + " options " + m.OptionList.Count());
-            foreach (var kv in m.Mappings) log.Add(kv.Key.Key + " " + kv.Key.Description + " => " + (kv.Value == null ? "null" : kv.Value.Key + " " + kv.Value.Description));
+            _plugins = new PluginManager();
+            _plugins.Attach("Sage50CA", "BelviVan");
+            _wizard = new WizardHandler(_plugins);
+            _wizard.LoadPageSet();
+            _wizard.Contents.AddContent(new WelcomeModel { PageName = S50PageName.PAGE_WELCOME, SourcePluginShortName = "Sage50CA", TargetPluginShortName = "BelviVan" });
+            _source.Open(_source.SampleCompany);
+            foreach (var key in new[] { S50PageName.PAGE_SETTING1, S50PageName.PAGE_OPTION, S50PageName.PAGE_MAPPING_TAX, S50PageName.PAGE_MAPPING_ACT_CATEGORY, S50PageName.PAGE_MAPPING_CONTROL_ACT, S50PageName.PAGE_MAPPING_DEFAULT_ACT })
+            {
+                var page = (MigrationPage)_wizard.GetPage(key);
+                page.OnPageBegin();
+                var content = page.GetContent();
+                _wizard.Contents.AddContent(content);
+                if (content is MappingModel mapping)
+                {
+                    Mappers[key] = mapping.Mappers.Single();
+                }
+            }
+        }
+
+        [Theory]
+        [InlineData(S50PageName.PAGE_OPTION, "Accounts", "Include all records")]
+        [InlineData(S50PageName.PAGE_MAPPING_TAX, "1", "GST HST")]
+        [InlineData(S50PageName.PAGE_MAPPING_ACT_CATEGORY, "1060", "BANK")]
+        [InlineData(S50PageName.PAGE_MAPPING_ACT_CATEGORY, "4020", "SALES")]
+        [InlineData(S50PageName.PAGE_MAPPING_CONTROL_ACT, "14", "2310")]
+        [InlineData(S50PageName.PAGE_MAPPING_CONTROL_ACT, "19", "CREATENEW")]
+        [InlineData(S50PageName.PAGE_MAPPING_DEFAULT_ACT, "8", "4020")]
+        public void MappingPage_ShowsTheSourceItems_TheTargetChoices_AndTheDefaultChoice(string page, string item, string choice)
+        {
+            var mapper = Mappers[page];
+
+            Assert.True(mapper.FixedList.Count() > 1);
+            Assert.True(mapper.OptionList.Count() > 2);
+            var mapped = mapper.Mappings.Single(m => m.Key.Key == item).Value;
+            Assert.Contains(choice, new[] { mapped.Key, mapped.Description, mapped.TagValue("Code") });
+        }
+
+        [Fact]
+        public void Run_WritesTheJsonFile_WithTheBusinessEncryptedForTheService()
+        {
+            var file = Run(File.ReadAllText(Path.Combine(Data, "SmallCompany.xml")));
+
+            Assert.StartsWith("Sample Company - ", Path.GetFileName(file));
+            var provision = JObject.Parse(File.ReadAllText(file));
+            Assert.Null(provision["business"]);
+            Assert.Equal("Small Company", (string)provision["business_name"]);
+            var header = Jose.JWT.Headers((string)provision["encrypted_business"]);
+            Assert.Equal("RSA-OAEP", header["alg"]);
+            Assert.Equal("A256CBC-HS512", header["enc"]);
+            Assert.NotEmpty(Business()["ledger_accounts"]);
+        }
+
+        [Theory]
+        [InlineData("LinkedAccount", "ledger_accounts[?(@.id=='LA_1200')].control_name", "TRADE_DEBTORS")]
+        [InlineData("CompanyOther", "ledger_accounts[?(@.control_name=='SUSPENSE_CORRECTIONS')].nominal_code.length", "4")]
+        [InlineData("TaxAuthority, CompanyTax", "sales_invoices[0].invoice_lines[0].tax_rate_id", "HST_NB_NL_NS_ON_PE")]
+        [InlineData("Company", "business_settings.sales_ledger_account_id", "LA_4020")]
+        [InlineData("NominalAccount", "bank_accounts[0].id", "BA_1060")]
+        [InlineData("CustomerContact", "contacts[?(@.id=='CUS_1')].name", "Maple Leaf Traders")]
+        [InlineData("VendorContact", "contacts[?(@.id=='VEN_1')].name", "Great Lakes Supply")]
+        [InlineData("SalesInvoice", "sales_invoices[?(@.id=='SI_SI-1001_1')].total_amount", "105")]
+        [InlineData("SalesCreditNote", "sales_credit_notes[0].total_amount", "21")]
+        [InlineData("SalesDebitNote", "sales_invoices[?(@.id=='SI_SD-3001_1')].total_amount", "21")]
+        [InlineData("SalesReceipt", "contact_payments[?(@.id=='CP_CUS_R-1.1_1')].total_amount", "105")]
+        [InlineData("PurchaseInvoice", "purchase_invoices[?(@.id=='PI_PI-502_1')].total_amount", "42")]
+        [InlineData("PurchaseCreditNote", "purchase_credit_notes[0].total_amount", "10.5")]
+        [InlineData("PurchaseDebitNote", "purchase_invoices[?(@.id=='PI_PD-701_1')].total_amount", "10.5")]
+        [InlineData("PurchasePayment", "contact_payments[?(@.id=='CP_VEN_P-1.1002_1')].total_amount", "42")]
+        [InlineData("Remittance", "supplier_opening_balances[?(@.contact_id=='VEN_1')].total_amount", "40")]
+        [InlineData("OtherPayment", "other_payments[0].total_amount", "21")]
+        [InlineData("BankTransfer", "journals[?(@.id=='J_300')].journal_lines.length", "2")]
+        [InlineData("Journal", "journals[?(@.id=='J_1_2024.1')].reference", "J1, JE-1")]
+        [InlineData("SalesOrderPrepayment", "contact_payments[?(@.id=='CP_CUS_D_SO-11_1')].total_amount", "40")]
+        [InlineData("PurchaseOrderPrepayment", "contact_payments[?(@.id=='CP_VEN_D_PO-7_1')].total_amount", "30")]
+        [InlineData("PriceList", "business_settings.product_price_types[0].id", "PP_1")]
+        [InlineData("Inventory", "services[0].id", "SVC_3")]
+        public void Run_ConvertsEachTag(string tag, string path, string expected)
+        {
+            var token = Business().SelectToken(path.Replace(".length", ""));
+
+            Assert.True(token != null, tag + ": nothing at " + path);
+            Assert.Equal(expected, path.EndsWith(".length") ? (token is JArray array ? array.Count : ((string)token).Length).ToString() : ((JValue)token).ToString(System.Globalization.CultureInfo.InvariantCulture));
+        }
+
+        [Fact]
+        public void Run_StopsAtAMultiCurrencyJournal_WithAnErrorAndNoFile()
+        {
+            var xml = File.ReadAllText(Path.Combine(Data, "SmallCompany.xml")).Replace("Reference=\"JE-1\"", "Reference=\"JE-1\" UseMultiCurrency=\"true\"");
+
+            Assert.Null(Run(xml));
+            Assert.Contains(Status.GetErrorArray(), m => m.Description.Contains("JE-1") || m.Description.Contains("January bank charges"));
+        }
+
+        /// <summary>
+        /// Imports the middle-ground file as the converter does after the wizard's output folder
+        /// page; returns the JSON file written, or null.
+        /// </summary>
+        private string Run(string middleGround)
+        {
+            _output = Path.Combine(Path.GetTempPath(), "belvivan-" + Guid.NewGuid().ToString("N"));
+            Directory.CreateDirectory(_output);
+            _wizard.Contents.AddContent(new OutputFolderModel { PageName = S50PageName.PAGE_OUTPUT_FOLDER, OutputFolder = _output });
+            Status.ClearMessages();
+            Assert.True(_plugins.Converter.SetupImport(_wizard.Contents));
+            File.WriteAllText(Path.Combine(_output, SageMigration.CompanyName + ".xml"), middleGround);
+            SageMigration.NumberYearToExport = 1;
+            var progress = new UpdateProgress();
+            progress.PrepareControls(new ProgressBar(), new Label());
+
+            var done = _plugins.Converter.Import(progress, new CancellationTokenSource());
+
+            var file = Directory.GetFiles(Path.Combine(_output, "BelviVan"), "*.json").SingleOrDefault();
+            Assert.Equal(done && !Status.HasErrors, file != null);
+            return file;
+        }
+
+        /// <summary>
+        /// The business part of the file the small company gives, opened with the private key.
+        /// </summary>
+        private JObject Business()
+        {
+            lock (Lock)
+            {
+                if (_json == null)
+                {
+                    var file = Run(File.ReadAllText(Path.Combine(Data, "SmallCompany.xml")));
+                    Assert.True(file != null, string.Join(Environment.NewLine, Status.GetErrorArray().Select(m => m.Description)));
+                    using (var rsa = new RSACryptoServiceProvider())
+                    {
+                        rsa.FromXmlString(File.ReadAllText(Path.Combine(Data, "PrivateKey.xml")));
+                        _json = Jose.JWT.Decode((string)JObject.Parse(File.ReadAllText(file))["encrypted_business"], rsa);
+                    }
+                }
+                return JObject.Parse(_json);
+            }
         }
     }
 }
