@@ -166,7 +166,7 @@ namespace Sage.Migration.Convert.S50_CA_To_Garnezo_CA
 
                 // Warning 1030 reports that this funds transfer is imported as a journal entry
                 // rather than as a bank movement.
-                Status.Warn(StatusArea.ImportBankTransfer, string.Format(ResourceUtil.GetString("#ErrorReport_FundsTransferToJEWarn#"), bankTransfer.FromAccountNo, bankTransfer.FromAccountNo, bankTransfer.Date.ToString(BelviVanImportHelper.DateFormat)), 1030);
+                Status.Warn(StatusArea.ImportBankTransfer, string.Format(ResourceUtil.GetString("#ErrorReport_FundsTransferToJEWarn#"), bankTransfer.FromAccountNo, bankTransfer.ToAccountNo, bankTransfer.Date.ToString(BelviVanImportHelper.DateFormat)), 1030);
 
                 Validate(journal, string.Format(ResourceUtil.GetString("ErrorReport_Description"), bankTransfer.Comment));
 

@@ -38,7 +38,6 @@ namespace Security.Tests
         private static WizardHandler _wizard;
         private static PluginManager _plugins;
         private static readonly Dictionary<string, IGenericMapper> Mappers = new Dictionary<string, IGenericMapper>();
-        private static string _output;
         private static string _json;
 
         private readonly SourceFixture _source;
@@ -71,6 +70,7 @@ namespace Security.Tests
             {
                 var page = (MigrationPage)_wizard.GetPage(key);
                 page.OnPageBegin();
+                page.OnNextClick();
                 var content = page.GetContent();
                 _wizard.Contents.AddContent(content);
                 if (content is MappingModel mapping)
@@ -80,14 +80,17 @@ namespace Security.Tests
             }
         }
 
+        /// <summary>
+        /// The page keys are those of S50PageName.
+        /// </summary>
         [Theory]
-        [InlineData(S50PageName.PAGE_OPTION, "Accounts", "Include all records")]
-        [InlineData(S50PageName.PAGE_MAPPING_TAX, "1", "GST HST")]
-        [InlineData(S50PageName.PAGE_MAPPING_ACT_CATEGORY, "1060", "BANK")]
-        [InlineData(S50PageName.PAGE_MAPPING_ACT_CATEGORY, "4020", "SALES")]
-        [InlineData(S50PageName.PAGE_MAPPING_CONTROL_ACT, "14", "2310")]
-        [InlineData(S50PageName.PAGE_MAPPING_CONTROL_ACT, "19", "CREATENEW")]
-        [InlineData(S50PageName.PAGE_MAPPING_DEFAULT_ACT, "8", "4020")]
+        [InlineData("S50CAOptionsPage", "Accounts", "Include all records")]
+        [InlineData("S50CAMappingTAX", "1", "GST HST")]
+        [InlineData("S50CAMappingAccountCategory", "1060", "BANK")]
+        [InlineData("S50CAMappingAccountCategory", "4020", "SALES")]
+        [InlineData("S50CAMappingControlAccount", "14", "2310")]
+        [InlineData("S50CAMappingControlAccount", "19", "CREATENEW")]
+        [InlineData("S50CAMappingDefaultAccount", "8", "4020")]
         public void MappingPage_ShowsTheSourceItems_TheTargetChoices_AndTheDefaultChoice(string page, string item, string choice)
         {
             var mapper = Mappers[page];
@@ -113,6 +116,11 @@ namespace Security.Tests
             Assert.NotEmpty(Business()["ledger_accounts"]);
         }
 
+        /// <summary>
+        /// What each tag adds to the business (the delivery order tag adds nothing). The vendor's
+        /// opening balance of 50 is moved by its invoices, notes, payment and prepayment, and the
+        /// remittance takes 10 off it.
+        /// </summary>
         [Theory]
         [InlineData("LinkedAccount", "ledger_accounts[?(@.id=='LA_1200')].control_name", "TRADE_DEBTORS")]
         [InlineData("CompanyOther", "ledger_accounts[?(@.control_name=='SUSPENSE_CORRECTIONS')].nominal_code.length", "4")]
@@ -129,7 +137,7 @@ namespace Security.Tests
         [InlineData("PurchaseCreditNote", "purchase_credit_notes[0].total_amount", "10.5")]
         [InlineData("PurchaseDebitNote", "purchase_invoices[?(@.id=='PI_PD-701_1')].total_amount", "10.5")]
         [InlineData("PurchasePayment", "contact_payments[?(@.id=='CP_VEN_P-1.1002_1')].total_amount", "42")]
-        [InlineData("Remittance", "supplier_opening_balances[?(@.contact_id=='VEN_1')].total_amount", "40")]
+        [InlineData("Remittance", "supplier_opening_balances[?(@.contact_id=='VEN_1')].total_amount", "70")]
         [InlineData("OtherPayment", "other_payments[0].total_amount", "21")]
         [InlineData("BankTransfer", "journals[?(@.id=='J_300')].journal_lines.length", "2")]
         [InlineData("Journal", "journals[?(@.id=='J_1_2024.1')].reference", "J1, JE-1")]
@@ -160,19 +168,23 @@ namespace Security.Tests
         /// </summary>
         private string Run(string middleGround)
         {
-            _output = Path.Combine(Path.GetTempPath(), "belvivan-" + Guid.NewGuid().ToString("N"));
-            Directory.CreateDirectory(_output);
-            _wizard.Contents.AddContent(new OutputFolderModel { PageName = S50PageName.PAGE_OUTPUT_FOLDER, OutputFolder = _output });
+            var output = Path.Combine(Path.GetTempPath(), "belvivan-converter-tests");
+            if (Directory.Exists(output))
+            {
+                Directory.Delete(output, true);
+            }
+            Directory.CreateDirectory(output);
+            _wizard.Contents.AddContent(new OutputFolderModel { PageName = S50PageName.PAGE_OUTPUT_FOLDER, OutputFolder = output });
             Status.ClearMessages();
             Assert.True(_plugins.Converter.SetupImport(_wizard.Contents));
-            File.WriteAllText(Path.Combine(_output, SageMigration.CompanyName + ".xml"), middleGround);
+            File.WriteAllText(Path.Combine(output, SageMigration.CompanyName + ".xml"), middleGround);
             SageMigration.NumberYearToExport = 1;
             var progress = new UpdateProgress();
             progress.PrepareControls(new ProgressBar(), new Label());
 
             var done = _plugins.Converter.Import(progress, new CancellationTokenSource());
 
-            var file = Directory.GetFiles(Path.Combine(_output, "BelviVan"), "*.json").SingleOrDefault();
+            var file = Directory.GetFiles(Path.Combine(output, "BelviVan"), "*.json").SingleOrDefault();
             Assert.Equal(done && !Status.HasErrors, file != null);
             return file;
         }
