@@ -50,13 +50,13 @@ namespace Sage.CA.ZALVADOR.S50.Migration.S50
 
             foreach (var mapper in (_pageContent.PageContent(S50PageName.PAGE_OPTION) as MappingModel).Mappers)
             {
-                if (mapper.Type == MapperType.DefaultAccounts)
+                if (mapper.Type == MapperType.MigrationOptions)
                 {
                     foreach (var key in mapper.Mappings.Keys)
                     {
-                        if (key.Key.Equals(Mapping.EQuestionIds.AccountStatus.ToString()))
+                        if (key.Key.Equals(Mapping.EQuestionIds.Accounts.ToString()))
                         {
-                            mapInactive = Mapping.MigrationOptions.Inactive.ToShort() == Convert.ToInt32(mapper.Mappings[key].Key);
+                            mapInactive = Mapping.MigrationOptions.AllAccounts_None.ToShort() == Convert.ToInt32(mapper.Mappings[key].Key);
                         }
                     }
                 }

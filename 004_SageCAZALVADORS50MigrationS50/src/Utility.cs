@@ -37,13 +37,17 @@ namespace Sage.CA.ZALVADOR.S50.Migration.S50
         private static readonly string[] ShortDateSeparators = { "/", "-", "." };
 
         /// <summary>
+        /// The embedded query resource "&lt;AssemblyName&gt;.Queries.S50_Scanner_sql".
+        /// </summary>
+        private static readonly ResourceManager QueryResources = new ResourceManager(Assembly.GetExecutingAssembly().GetName().Name + ".Queries.S50_Scanner_sql", Assembly.GetExecutingAssembly());
+
+        /// <summary>
         /// Returns the query text stored under stringID in the embedded query resource
         /// "&lt;AssemblyName&gt;.Queries.S50_Scanner_sql"; null for an unknown id.
         /// </summary>
         public static string GetQueryStr(string stringID)
         {
-            ResourceManager resourceManager = new ResourceManager(Assembly.GetExecutingAssembly().GetName().Name + ".Queries.S50_Scanner_sql", Assembly.GetExecutingAssembly());
-            return resourceManager.GetString(stringID, CultureInfo.CurrentCulture);
+            return QueryResources.GetString(stringID, CultureInfo.CurrentCulture);
         }
 
         /// <summary>

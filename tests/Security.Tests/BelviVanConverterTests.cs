@@ -163,6 +163,27 @@ namespace Security.Tests
         }
 
         /// <summary>
+        /// The whole path on the sample company: the source plug-in's export of it, with the
+        /// journals of every module that the invoices' cost of sales is taken from, converted into
+        /// the JSON file with balanced journals and the opening balances.
+        /// </summary>
+        [Fact]
+        public void Run_OnTheExportedSampleCompany_WritesItsRecordsJournalsAndOpeningBalances()
+        {
+            var exported = _source.Exported("BelviVan", S50PageName.PAGE_SETTING1, S50PageName.PAGE_SETTING2, S50PageName.PAGE_OPTION, S50PageName.PAGE_MAPPING_TAX,
+                S50PageName.PAGE_MAPPING_ACT_CATEGORY, S50PageName.PAGE_MAPPING_CONTROL_ACT, S50PageName.PAGE_MAPPING_DEFAULT_ACT);
+
+            var file = Run("<CompanyInfo>" + exported.OuterXml + "</CompanyInfo>");
+
+            Assert.True(file != null, string.Join(Environment.NewLine, Status.GetErrorArray().Select(m => m.Description)));
+            var business = JObject.Parse(Decrypt(file));
+            Assert.Equal(new[] { 9, 4, 3, 5, 1, 3, 8 }, new[] { "contacts", "sales_invoices", "purchase_invoices", "contact_payments", "other_payments", "stock_items", "journals" }.Select(k => business[k].Count()));
+            Assert.Equal(4, business["journals"].Count(j => ((string)j["id"]).EndsWith("_COGS")));
+            Assert.All(business["journals"], j => Assert.Equal(j["journal_lines"].Sum(l => (decimal)l["debit"]), j["journal_lines"].Sum(l => (decimal)l["credit"])));
+            Assert.Equal(12000m, (decimal)business.SelectToken("bank_opening_balances[0].debit"));
+        }
+
+        /// <summary>
         /// Imports the middle-ground file as the converter does after the wizard's output folder
         /// page; returns the JSON file written, or null.
         /// </summary>
@@ -200,13 +221,21 @@ namespace Security.Tests
                 {
                     var file = Run(File.ReadAllText(Path.Combine(Data, "SmallCompany.xml")));
                     Assert.True(file != null, string.Join(Environment.NewLine, Status.GetErrorArray().Select(m => m.Description)));
-                    using (var rsa = new RSACryptoServiceProvider())
-                    {
-                        rsa.FromXmlString(File.ReadAllText(Path.Combine(Data, "PrivateKey.xml")));
-                        _json = Jose.JWT.Decode((string)JObject.Parse(File.ReadAllText(file))["encrypted_business"], rsa);
-                    }
+                    _json = Decrypt(file);
                 }
                 return JObject.Parse(_json);
+            }
+        }
+
+        /// <summary>
+        /// The business part of a JSON file (as JSON text), opened with the private key.
+        /// </summary>
+        private static string Decrypt(string file)
+        {
+            using (var rsa = new RSACryptoServiceProvider())
+            {
+                rsa.FromXmlString(File.ReadAllText(Path.Combine(Data, "PrivateKey.xml")));
+                return Jose.JWT.Decode((string)JObject.Parse(File.ReadAllText(file))["encrypted_business"], rsa);
             }
         }
     }

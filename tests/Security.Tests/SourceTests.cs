@@ -243,7 +243,7 @@ namespace Security.Tests
         [InlineData("Globals", "TaxAuthority", 2, "TaxAuthorityName", "GST")]
         [InlineData("PriceLists", "PriceList", 3, "Description", "Regular")]
         [InlineData("GLAccounts", "NominalAccount", 25, "Name", "Chequing Bank Account")]
-        [InlineData("Journals", "Journal", 3, "Reference", "JE-0")]
+        [InlineData("Journals", "Journal", 19, "Reference", "JE-0")]
         [InlineData("TaxRates", "TaxRate", 3, "TaxCode", "GST @ 5%")]
         [InlineData("InventoryDetails", "Inventory", 4, "Code", "WID-100")]
         [InlineData("ContactDetails", "CustomerContact", 3, "BusinessName", "Maple Leaf Traders")]

@@ -74,18 +74,18 @@ namespace Sage.CA.ZALVADOR.S50.Migration.S50.Entities.Exporters
                 {
                     foreach (IIndexItem item in mapper.Mappings.Keys)
                     {
-                        if (item.Key.Equals(EQuestionIds.ID_CMBX_CUSTCUSTOMERS.ToString()))
+                        if (item.Key.Equals(EQuestionIds.Customer.ToString()))
                         {
                             // The flag is true when the answer chosen for the customer question
-                            // equals the ImportInactiveCustomers option value. If there are
+                            // equals the exclude-inactive option value. If there are
                             // repeated keys, the last one wins.
                             importInactiveCusomer =
-                                MigrationOptions.ImportInactiveCustomers.ToShort() == Convert.ToInt32(mapper.Mappings[item].Key);
+                                MigrationOptions.AllCustomers_WithTransactionsOnly.ToShort() == Convert.ToInt32(mapper.Mappings[item].Key);
                         }
-                        if (item.Key.Equals(EQuestionIds.ID_CMBX_VENDVENDORS.ToString()))
+                        if (item.Key.Equals(EQuestionIds.Supplier.ToString()))
                         {
                             importInactiveVendors =
-                                MigrationOptions.ImportInactiveVendors.ToShort() == Convert.ToInt32(mapper.Mappings[item].Key);
+                                MigrationOptions.AllSuppliers_WithTransactionsOnly.ToShort() == Convert.ToInt32(mapper.Mappings[item].Key);
                         }
                     }
                 }

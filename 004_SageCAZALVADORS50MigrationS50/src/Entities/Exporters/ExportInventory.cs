@@ -46,17 +46,17 @@ namespace Sage.CA.ZALVADOR.S50.Migration.S50.Entities.Exporters
         {
             var mappingModel = _pageContent.PageContent(Pages.S50PageName.PAGE_OPTION) as MappingModel;
             var inc_zero_qty_lines = false;
-            // The zero-quantity option is read from the answer to question Q28 on the options
-            // page. A missing options model throws here.
+            // The zero-quantity option is read from the answer to the inventory question on the
+            // options page. A missing options model throws here.
             foreach (IGenericMapper mapping in mappingModel.Mappers)
             {
                 if (mapping.Type == MapperType.MigrationOptions)
                 {
                     foreach (IIndexItem Iindex in mapping.Mappings.Keys)
                     {
-                        if (Iindex.Key.Equals(EQuestionIds.Q28_Inventory.ToString()))
+                        if (Iindex.Key.Equals(EQuestionIds.Inventory.ToString()))
                         {
-                            inc_zero_qty_lines = MigrationOptions.Q28a_Inventory_Items_with_0_qty.ToShort() == (Convert.ToInt32(mapping.Mappings[Iindex].Key));
+                            inc_zero_qty_lines = MigrationOptions.AllInventoryItems_WithinEndDate.ToShort() == (Convert.ToInt32(mapping.Mappings[Iindex].Key));
                         }
                     }
                 }
