@@ -181,9 +181,9 @@ namespace Sage.UK.ZALVADOR.S50.Migration.Common
                 var lMapping = GetRow(rowKey);
                 if (lMapping == null) return;
                 // If several options share the key, the last one wins. If none match,
-                // SelectedOption keeps its previous value.
+                // SelectedOption keeps its previous value. Mono stores a combo pick as its Description.
                 foreach (var item in from item in lMapping.OptionList
-                                     where item.Key == optionItemKey
+                                     where item.Key == optionItemKey || item.Description == optionItemKey
                                      select item)
                 {
                     lMapping.SelectedOption = item;
@@ -286,6 +286,8 @@ namespace Sage.UK.ZALVADOR.S50.Migration.Common
 
         private void OnMappingValueChanged(object sender, DataGridViewCellEventArgs e)
         {
+            // Mono raises this for the fixed column too when a row is added.
+            if (e.ColumnIndex != OptionItems) return;
             // GetRow(e.RowIndex) relies on _rows and grid rows sharing the same index. A row
             // skipped by AddRow would shift this match.
             SetSelectedOptionFromGrid(GetRow(e.RowIndex).FixedItem.Key, RowOptions(e.RowIndex).Value.ToString());

@@ -29,7 +29,10 @@ namespace Security.Tests
             var label = new Label { Text = "#ConfirmationPage_CompanyName# Acme" };
             var other = new Label { Text = "Ref #12# and #NoSuchKey#" };
             panel.Controls.Add(label);
+            var years = new ComboBox();
+            years.Items.Add("#OptionsPage_CurrentFiscalYear#");
             panel.Controls.Add(other);
+            panel.Controls.Add(years);
             form.Controls.Add(panel);
 
             ResourceUtil.UpdateControlsWithLocalizedText(form);
@@ -41,6 +44,7 @@ namespace Security.Tests
             Assert.DoesNotContain("#", label.Text);
             Assert.Equal(replaced, label.Text);
             Assert.Equal("Ref #12# and #NoSuchKey#", other.Text);
+            Assert.Equal(ResourceUtil.GetString("OptionsPage_CurrentFiscalYear"), years.Items[0]);
         }
 
         [Fact]

@@ -59,6 +59,17 @@ namespace Sage.UK.ZALVADOR.S50.Migration.Common.Resources
             var text = ReplaceString(control.Text);
             if (text != control.Text) control.Text = text;
 
+            // Lists filled with #Key# items (e.g. the options page's fiscal years) show their text.
+            var comboBox = control as ComboBox;
+            if (comboBox != null && comboBox.DataSource == null)
+            {
+                for (var i = 0; i < comboBox.Items.Count; i++)
+                {
+                    var item = comboBox.Items[i] as string;
+                    if (item != null && ReplaceString(item) != item) comboBox.Items[i] = ReplaceString(item);
+                }
+            }
+
             foreach (Control child in control.Controls)
             {
                 UpdateControlsWithLocalizedText(child);
