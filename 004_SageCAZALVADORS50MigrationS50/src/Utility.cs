@@ -164,7 +164,7 @@ namespace Sage.CA.ZALVADOR.S50.Migration.S50
         /// </summary>
         public static string TruncateString(string text, int maxLength)
         {
-            return (text != null && text.Length > maxLength) ? text.Substring(0, maxLength) : text;
+            return text.Truncate(maxLength);
         }
 
         /// <summary>

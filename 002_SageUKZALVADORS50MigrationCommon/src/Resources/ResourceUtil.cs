@@ -66,7 +66,8 @@ namespace Sage.UK.ZALVADOR.S50.Migration.Common.Resources
                 for (var i = 0; i < comboBox.Items.Count; i++)
                 {
                     var item = comboBox.Items[i] as string;
-                    if (item != null && ReplaceString(item) != item) comboBox.Items[i] = ReplaceString(item);
+                    var replaced = ReplaceString(item);
+                    if (replaced != item) comboBox.Items[i] = replaced;
                 }
             }
 
