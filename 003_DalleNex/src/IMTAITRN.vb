@@ -6,7 +6,7 @@ Public Interface IMTAITRN
 
     Property lBatch As Integer
     Property dCalcDate As Integer
-    Property sInvNum As String
+    Property XXXsInvNum As String
     Property dInvDate As Integer
     Property lInvBatch As Integer
     ''' <summary>
@@ -25,6 +25,7 @@ Public Interface IMTAITRN
     ''' </summary>
     Property iNoDays As Short
     Property iLinum As Short
+    Property sTrxRef As String
     Function RecordLengthIsValid() As Boolean
     Function GetLastError() As Integer
     Function Clone() As IMTAITRN

@@ -140,3 +140,53 @@ Partial Friend NotInheritable Class RecordBuffer
     End Sub
 
 End Class
+
+''' <summary>
+''' The older names of the BankTable members that MTABANK calls on its NativeTable.
+''' </summary>
+Partial Friend NotInheritable Class BankTable
+
+    Friend Function GetBase() As IMTABANKRecord
+        Return GetRecord()
+    End Function
+
+    Friend Sub SetBase(ByVal record As IMTABANKRecord)
+        SetRecord(record)
+    End Sub
+
+    Friend Function Open(ByVal path As String, ByVal filename As String, ByVal eOpen As btrOpen, ByVal eTrxId As TransactionIds) As Boolean
+        Return OpenTableFile(path, filename, eOpen, eTrxId)
+    End Function
+
+    Friend Sub SearchByKey0(ByVal id As Int16)
+        SetKeyOne(id)
+    End Sub
+
+    Friend Sub PopulateKey0()
+        SetKeyOneFromRecord()
+    End Sub
+
+    Friend Sub SearchByKey1(ByVal assignNum As Integer, ByVal dept As String)
+        SetKeyTwo(assignNum, dept)
+    End Sub
+
+    Friend Sub PopulateKey1()
+        SetKeyTwoFromRecord()
+    End Sub
+
+End Class
+
+''' <summary>
+''' The older names of the BankAccountRecord members that MTABANK calls on its BankRecord.
+''' </summary>
+Partial Friend NotInheritable Class BankAccountRecord
+
+    Friend Function RecLen() As Integer
+        Return GetPosition()
+    End Function
+
+    Friend Function CRC() As Integer
+        Return GetRecordSize()
+    End Function
+
+End Class

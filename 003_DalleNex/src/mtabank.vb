@@ -16,7 +16,7 @@ Public Class MTABANK
             moWrapper = New NativeTable
             ' _bankRecord has to be re-read from the wrapper whenever the wrapper's current record
             ' can change. The Find methods and InsertFromSimilarTable do this.
-            _bankRecord = moWrapper.GetRecord
+            _bankRecord = moWrapper.GetBase
         Catch ex As Exception
             Throw ex
         End Try
@@ -31,6 +31,15 @@ Public Class MTABANK
         End Get
         Set(ByVal value As Short)
             _bankRecord.iNum = value
+        End Set
+    End Property
+
+    Public Property sIsActive() As String Implements DalleNex.IMTABANK.sIsActive
+        Get
+            sIsActive = _bankRecord.sIsActive
+        End Get
+        Set(ByVal value As String)
+            _bankRecord.sIsActive = value
         End Set
     End Property
 
@@ -237,6 +246,15 @@ Public Class MTABANK
         End Set
     End Property
 
+    Public Property sSepaIbanGenerated() As String Implements DalleNex.IMTABANK.sSepaIbanGenerated
+        Get
+            sSepaIbanGenerated = _bankRecord.sSepaIbanGenerated
+        End Get
+        Set(ByVal value As String)
+            _bankRecord.sSepaIbanGenerated = value
+        End Set
+    End Property
+
 
 #End Region
 
@@ -245,7 +263,7 @@ Public Class MTABANK
     Public Function RecordLengthIsValid() As Boolean Implements DalleNex.IMTABANK.RecordLengthIsValid
         ' True only when the file's record length equals the length BankRecord expects. False
         ' means the field offsets of this class do not match the file.
-        Return moWrapper.Length = _bankRecord.GetPosition()
+        Return moWrapper.Length = _bankRecord.RecLen()
     End Function
 
     Public Function GetLastError() As Integer Implements DalleNex.IMTABANK.GetLastError
@@ -265,7 +283,7 @@ Public Class MTABANK
     End Function
 
     Public Function CRC() As Integer Implements DalleNex.IMTABANK.CRC
-        Return _bankRecord.GetRecordSize()
+        Return _bankRecord.CRC()
     End Function
 
     'Recordset Section Methods TableName ,Count ,Length ,ReIndex ,Open ,Close
@@ -292,7 +310,7 @@ Public Class MTABANK
     End Function
 
     Public Function Open(ByVal DataPath As String, Optional ByVal FileName As String = "", Optional ByVal OpenMode As DalleNex.btrOpen = DalleNex.btrOpen.Normal, Optional ByVal TrxID As DalleNex.TransactionIds = DalleNex.TransactionIds.eTrxNone) As Boolean Implements DalleNex.IMTABANK.Open
-        moWrapper.OpenTableFile(DataPath, FileName, OpenMode, TrxID)
+        moWrapper.Open(DataPath, FileName, OpenMode, TrxID)
     End Function
 
     Public Function Close() As Boolean Implements DalleNex.IMTABANK.Close
@@ -302,36 +320,36 @@ Public Class MTABANK
     'Seek Method SearchByKey0, SearchByNum
 
     Public Sub SearchByKey0(ByVal iNum As Short) Implements DalleNex.IMTABANK.SearchByKey0
-        moWrapper.SetKeyOne(iNum)
+        moWrapper.SearchByKey0(iNum)
     End Sub
 
     'Preferred method for seek on index key0
     Public Sub SearchByNum(ByVal iNum As Short) Implements DalleNex.IMTABANK.SearchByNum
         ' This makes the same wrapper call as SearchByKey0, so the two names are interchangeable.
-        moWrapper.SetKeyOne(iNum)
+        moWrapper.SearchByKey0(iNum)
     End Sub
 
     'Populate method for seek on index key0
     Public Sub PopulateKey0() Implements DalleNex.IMTABANK.PopulateKey0
-        moWrapper.SetKeyOneFromRecord()
+        moWrapper.PopulateKey0()
     End Sub
 
 
     'Seek Method SearchByKey1, SearchByNLAcctNLDept
 
     Public Sub SearchByKey1(ByVal lNLAcct As Integer, ByVal sNLDept As String) Implements DalleNex.IMTABANK.SearchByKey1
-        moWrapper.SetKeyTwo(lNLAcct, sNLDept)
+        moWrapper.SearchByKey1(lNLAcct, sNLDept)
     End Sub
 
     'Preferred method for seek on index key1
     Public Sub SearchByNLAcctNLDept(ByVal lNLAcct As Integer, ByVal sNLDept As String) Implements DalleNex.IMTABANK.SearchByNLAcctNLDept
         ' This makes the same wrapper call as SearchByKey1.
-        moWrapper.SetKeyTwo(lNLAcct, sNLDept)
+        moWrapper.SearchByKey1(lNLAcct, sNLDept)
     End Sub
 
     'Populate method for seek on index key1
     Public Sub PopulateKey1() Implements DalleNex.IMTABANK.PopulateKey1
-        moWrapper.SetKeyTwoFromRecord()
+        moWrapper.PopulateKey1()
     End Sub
 
 
@@ -340,42 +358,42 @@ Public Class MTABANK
         ' _bankRecord is re-read after the find even when it returns False. After a miss, the
         ' properties show whatever record the wrapper then holds.
         FindLessOrEqual = moWrapper.FindLessOrEqual(LockType)
-        _bankRecord = moWrapper.GetRecord
+        _bankRecord = moWrapper.GetBase
     End Function
 
     Public Function FindLessThan(Optional ByVal LockType As btrLock = btrLock.None) As Boolean Implements DalleNex.IMTABANK.FindLessThan
         FindLessThan = moWrapper.FindLessThan(LockType)
-        _bankRecord = moWrapper.GetRecord
+        _bankRecord = moWrapper.GetBase
     End Function
 
     Public Function FindLast(Optional ByVal LockType As btrLock = btrLock.None) As Boolean Implements DalleNex.IMTABANK.FindLast
         FindLast = moWrapper.FindLast(LockType)
-        _bankRecord = moWrapper.GetRecord
+        _bankRecord = moWrapper.GetBase
     End Function
 
     Public Function FindPrevious(Optional ByVal LockType As btrLock = btrLock.None) As Boolean Implements DalleNex.IMTABANK.FindPrevious
         FindPrevious = moWrapper.FindPrevious(LockType)
-        _bankRecord = moWrapper.GetRecord
+        _bankRecord = moWrapper.GetBase
     End Function
 
     Public Function FindExact(Optional ByVal LockType As btrLock = btrLock.None) As Boolean Implements DalleNex.IMTABANK.FindExact
         FindExact = moWrapper.FindExact(LockType)
-        _bankRecord = moWrapper.GetRecord
+        _bankRecord = moWrapper.GetBase
     End Function
 
     Public Function FindNext(Optional ByVal LockType As btrLock = btrLock.None) As Boolean Implements DalleNex.IMTABANK.FindNext
         FindNext = moWrapper.FindNext(LockType)
-        _bankRecord = moWrapper.GetRecord
+        _bankRecord = moWrapper.GetBase
     End Function
 
     Public Function FindFirst(Optional ByVal LockType As btrLock = btrLock.None) As Boolean Implements DalleNex.IMTABANK.FindFirst
         FindFirst = moWrapper.FindFirst(LockType)
-        _bankRecord = moWrapper.GetRecord
+        _bankRecord = moWrapper.GetBase
     End Function
 
     Public Function FindNearest(Optional ByVal LockType As btrLock = btrLock.None) As Boolean Implements DalleNex.IMTABANK.FindNearest
         FindNearest = moWrapper.FindNearest(LockType)
-        _bankRecord = moWrapper.GetRecord
+        _bankRecord = moWrapper.GetBase
     End Function
 
     'Write method Update
@@ -391,15 +409,15 @@ Public Class MTABANK
         Insert = InsertFromSimilarTable(Me)
     End Function
 
-    Public Function InsertFromSimilarTable(ByVal Table As MTABANK) As Boolean Implements DalleNex.IMTABANK.InsertFromSimilarTable
+    Public Function InsertFromSimilarTable(ByVal Table As MTABANK) As Boolean
         ' The wrapper's base is set from Table's record through Clone, so a record can be inserted
         ' from another MTABANK with the same layout.
-        moWrapper.SetRecord(Table._bankRecord.Clone())
+        moWrapper.SetBase(Table._bankRecord.Clone())
 
         InsertFromSimilarTable = moWrapper.Insert()
         ' This is re-read after the insert so this instance's properties reflect the wrapper's
         ' base record.
-        _bankRecord = moWrapper.GetRecord
+        _bankRecord = moWrapper.GetBase
 
     End Function
 

@@ -8,6 +8,7 @@ Public Interface IMTABANK
 	
     ' Public Properties
     Property iNum() As Short
+    Property sIsActive() As String
     Property sEBanking() As String
     ''' <summary>
     ''' lNLAcct and sNLDept are the two parts of key 1.
@@ -36,6 +37,7 @@ Public Interface IMTABANK
     Property cStmtBalance() As Decimal
     Property sIBAN() As String
     Property sBIC() As String
+    Property sSepaIbanGenerated() As String
 	
 	
 	Function RecordLengthIsValid() As Boolean

@@ -6,6 +6,7 @@
 Public Class MTAITRN : Implements IMTAITRN
     Dim DataFile As TrnTable
     Friend Record As InterestTransactionRecord
+    Private _trxRef As String = String.Empty
     Public Sub New()
         Try
             DataFile = New TrnTable
@@ -32,7 +33,7 @@ Public Class MTAITRN : Implements IMTAITRN
             Record.dCalcDate = Value
         End Set
     End Property
-    Public Property sInvNum() As String Implements IMTAITRN.sInvNum
+    Public Property sInvNum() As String Implements IMTAITRN.XXXsInvNum
         Get
             sInvNum = Record.sInvNum
         End Get
@@ -120,6 +121,18 @@ Public Class MTAITRN : Implements IMTAITRN
         End Get
         Set(ByVal Value As Short)
             Record.iLinum = Value
+        End Set
+    End Property
+    ''' <summary>
+    ''' The interest record has no place for a transaction reference, so the wrapper holds it: it
+    ''' is not written to the file, and a Find or Clone does not carry it.
+    ''' </summary>
+    Public Property sTrxRef() As String Implements IMTAITRN.sTrxRef
+        Get
+            sTrxRef = _trxRef
+        End Get
+        Set(ByVal Value As String)
+            _trxRef = Value
         End Set
     End Property
     ''' <summary>

@@ -19,10 +19,20 @@ Friend NotInheritable Class BankAccountRecord
         End Set
     End Property
 
+    ''' <summary>
+    ''' Byte 2, after the Int16 at offset 0. Like sAddress, it is not part of the interface.
+    ''' </summary>
+    Public Property sIsActive() As String
+        Get
+            sIsActive = _recordBuffer2.ReadStringRaw(2, 1)
+        End Get
+        Set(ByVal Value As String)
+            _recordBuffer2.WriteStringRaw(Value, 2, 1)
+        End Set
+    End Property
+
     Public Property sEBanking() As String Implements DalleNex.IMTABANKRecord.sEBanking
         Get
-            ' Byte 2 is not mapped by any property. The Int16 at offset 0 covers only bytes 0 and
-            ' 1.
             sEBanking = _recordBuffer2.ReadStringRaw(3, 1)
         End Get
         Set(ByVal Value As String)
@@ -223,7 +233,7 @@ Friend NotInheritable Class BankAccountRecord
     End Property
 
     ''' <summary>
-    ''' Ends at byte 671. Bytes 672 to 707 of the 708-byte buffer are not mapped by any property.
+    ''' Ends at byte 671.
     ''' </summary>
     Public Property sBIC() As String Implements DalleNex.IMTABANKRecord.sBIC
         Get
@@ -231,6 +241,19 @@ Friend NotInheritable Class BankAccountRecord
         End Get
         Set(ByVal Value As String)
             _recordBuffer2.WriteStringRaw(Value, 660, 12)
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' Byte 672, the first after sBIC. Bytes 673 to 707 of the 708-byte buffer are not mapped by
+    ''' any property. Like sAddress, it is not part of the interface.
+    ''' </summary>
+    Public Property sSepaIbanGenerated() As String
+        Get
+            sSepaIbanGenerated = _recordBuffer2.ReadStringRaw(672, 1)
+        End Get
+        Set(ByVal Value As String)
+            _recordBuffer2.WriteStringRaw(Value, 672, 1)
         End Set
     End Property
 
