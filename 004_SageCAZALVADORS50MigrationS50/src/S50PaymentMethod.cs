@@ -34,11 +34,5 @@ namespace Sage.CA.ZALVADOR.S50.Migration.S50
         /// Pay Later
         /// </summary>
         PAY_LATER = 5,
-
-        /// <summary>
-        /// Credit Card payment method, under the converter's spellings
-        /// </summary>
-        CreditCard = CREDITCARD,
-        Creditcard = CREDITCARD,
     }
 }

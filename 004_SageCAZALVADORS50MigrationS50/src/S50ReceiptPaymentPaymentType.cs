@@ -30,11 +30,6 @@ namespace Sage.CA.ZALVADOR.S50.Migration.S50
         /// <summary>
         /// Online Payment
         /// </summary>
-        ONLINEPAYMENT = 10001,
-
-        /// <summary>
-        /// Credit Card, under the converter's spelling
-        /// </summary>
-        CreditCard = CREDITCARD
+        ONLINEPAYMENT = 10001
     }
 }

@@ -46,16 +46,6 @@ namespace Sage.CA.ZALVADOR.S50.Migration.S50
         /// <summary>
         /// Default
         /// </summary>
-        UNKNOWN = 7,
-
-        /// <summary>
-        /// The converter's names for the transaction types: an invoice, a payment or receipt, a
-        /// discount (journalled by Sage 50) and a prepayment (deposit). They share the values, so a
-        /// name's ToString() matches the type written to the middle-ground file.
-        /// </summary>
-        StrTranInvoice = INVOICE,
-        StrTranReceiptPayment = PAYMENT_RECEIPT,
-        StrTranSageJournal = DISCOUNT,
-        StrTranPrepayment = DEPOSIT
+        UNKNOWN = 7
     }
 }
