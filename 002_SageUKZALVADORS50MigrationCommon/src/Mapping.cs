@@ -45,15 +45,10 @@ namespace Sage.UK.ZALVADOR.S50.Migration.Common
             Transactions,
             // Questions the Sage 50 Canadian plugins ask.
             Accounts,
-            AccountStatus,
             AccountListMapping,
             VendorListMapping,
             Inventory,
-            Employee,
-            ID_CMBX_CUSTCUSTOMERS,
-            ID_CMBX_VENDVENDORS,
-            Q28_Inventory,
-            q1
+            Employee
         }
 
         /// <summary>
@@ -127,18 +122,8 @@ namespace Sage.UK.ZALVADOR.S50.Migration.Common
             AllInventoryItems_WithinEndDate,
             AllInventoryItems_Migrate,
             AllEmployees_Migrate,
-            ActiveAccounts,
-            Inactive,
             Customers,
-            Vendors,
-            ImportInactiveCustomers,
-            ImportInactiveVendors,
-            Q28a_Inventory_Items_with_0_qty,
-            NominalLedgerAccountOverwriteAndUpdate,
-            CustomerOverwriteAndUpdate,
-            SupplierOverwriteAndUpdate,
-            ProductOverwriteAndUpdate,
-            EmployeeOverwriteAndUpdate
+            Vendors
         }
 
         /// <summary>
