@@ -1,31 +1,28 @@
 using System;
 using Sage.UK.ZALVADOR.S50.Migration.Common;
 
-namespace Sage.Migration.Convert.S50_CA_To_Garnezo_CA
+/// <summary>
+/// Every member accepts its input and reports success without doing anything, so it can stand
+/// wherever an importer is required but no output is wanted.
+/// </summary>
+public class NullImporterBase : IImporter2
 {
-    /// <summary>
-    /// Every member accepts its input and reports success without doing anything, so it can stand
-    /// wherever an importer is required but no output is wanted.
-    /// </summary>
-    public class NullImporterBase : IImporter2
+    #region IImporter2 Members
+
+    public bool Import(ISourceEntity source)
     {
-        #region IImporter2 Members
-
-        public bool Import(ISourceEntity source)
-        {
-            return true;
-        }
-
-        public bool LogError(object message, string currentRef = "", Exception ex = null)
-        {
-            return true;
-        }
-
-        public bool Rollback()
-        {
-            return true;
-        }
-
-        #endregion
+        return true;
     }
+
+    public bool LogError(object message, string currentRef = "", Exception ex = null)
+    {
+        return true;
+    }
+
+    public bool Rollback()
+    {
+        return true;
+    }
+
+    #endregion
 }
