@@ -186,8 +186,7 @@ namespace Sage.UK.ZALVADOR.Migration.Wizard
 
         private IEnumerable<string> FilesMatching(string matchExpression)
         {
-            // This searches subfolders too. EnumerateFiles throws when the folder does not exist;
-            // the build creates Plugins/ beside the exe.
+            // This searches subfolders too. EnumerateFiles throws when the folder does not exist.
             return Directory.EnumerateFiles(this.pluginPath(), matchExpression, SearchOption.AllDirectories).Select(s => Path.GetFullPath(s));
         }
 
