@@ -97,5 +97,13 @@ namespace Sage.UK.ZALVADOR.S50.Migration.Common
             }
 
         }
+
+        /// <summary>
+        /// Returns the count of exported entities kept here.
+        /// </summary>
+        public int Export()
+        {
+            return EntitiesExported;
+        }
     }
 }

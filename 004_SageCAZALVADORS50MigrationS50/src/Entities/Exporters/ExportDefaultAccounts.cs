@@ -7,12 +7,5 @@ namespace Sage.CA.ZALVADOR.S50.Migration.S50.Entities.Exporters
     /// </summary>
     public class ExportDefaultAccounts : ExporterBase, IExport
     {
-        /// <summary>
-        /// Returns the count of exported entities that ExporterBase keeps.
-        /// </summary>
-        public int Export()
-        {
-            return EntitiesExported;
-        }
     }
 }
