@@ -100,14 +100,14 @@ namespace Sage.UK.ZALVADOR.S50.Migration.XMLImport
                     // Loops until the count reaches zero so that every reference held by the
                     // runtime wrapper is freed; after this the object cannot be used through any
                     // wrapper.
-                    while (Marshal.ReleaseComObject(RecordBaseObject) != 0)
+                    while (Marshal.IsComObject(RecordBaseObject) && Marshal.ReleaseComObject(RecordBaseObject) != 0)
                     {
                     }
                     RecordBaseObject = null;
                 }
                 if (FileBaseObject != null)
                 {
-                    while (Marshal.ReleaseComObject(FileBaseObject) != 0)
+                    while (Marshal.IsComObject(FileBaseObject) && Marshal.ReleaseComObject(FileBaseObject) != 0)
                     {
                     }
                     FileBaseObject = null;

@@ -136,7 +136,7 @@ namespace Sage.UK.ZALVADOR.S50.Migration.XMLImport
 
         public DateTime AccountOpened { get { return (DateTime)GetField("ACCOUNT_OPENED"); } set { SetField("ACCOUNT_OPENED", value); } }
 
-        public string AccountRef { get { return (string)GetField("ACCOUNT_REF"); } set { SetField("ACCOUNT_REF", value); } }
+        public string AccountRef { get { return (string)GetField("ACCOUNT_REF"); } set { SetField("ACCOUNT_REF", value); ExpRef = value; } }
 
         public Int16 AccountStatus { get { return (Int16)GetField("ACCOUNT_STATUS"); } set { SetField("ACCOUNT_STATUS", value); } }
 
@@ -243,8 +243,8 @@ namespace Sage.UK.ZALVADOR.S50.Migration.XMLImport
             set
             {
                 // Contact names longer than 30 characters are cut to 30 and a warning is raised
-                // against the sales ledger, naming this customer by ExpRef; ExpRef should
-                // therefore be set before ContactName so the warning identifies the right account.
+                // against the sales ledger, naming this customer by ExpRef, which the AccountRef
+                // setter sets (the account reference comes before the contact name in the file).
                 string value2 = Safety.TruncateAndWarn(Common.StatusArea.SalesLedger, "Contact Name", value, 30, "Customer", this.ExpRef);
                 SetField("CONTACT_NAME", value2);
             }

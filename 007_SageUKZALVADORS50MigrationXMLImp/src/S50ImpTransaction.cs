@@ -128,7 +128,7 @@ namespace Sage.UK.ZALVADOR.S50.Migration.XMLImport
       }
       // The COM object is released whether or not the post succeeded, so it must not be used after
       // this line.
-      Marshal.FinalReleaseComObject(tran);
+      if (Marshal.IsComObject(tran)) Marshal.FinalReleaseComObject(tran);
       tran = null;
       return flag;
     }

@@ -187,7 +187,7 @@ namespace Sage.UK.ZALVADOR.S50.Migration.XMLImport
 		public string AccountRef
 		{
 			get { return (string)GetField("ACCOUNT_REF"); }
-			set { SetField("ACCOUNT_REF", value); }
+			set { SetField("ACCOUNT_REF", value); ExpRef = value; }
 		}
 
 		public short AccountStatus
@@ -427,8 +427,8 @@ namespace Sage.UK.ZALVADOR.S50.Migration.XMLImport
 			{
 				// Contact names longer than 30 characters are cut to 30 before storage, and the
 				// cut is reported under the Supplier status area using ExpRef to identify the
-				// record. ExpRef is excluded from XML, so it must already be set by the importing
-				// code before ContactName is assigned, or the warning carries no useful reference.
+				// record. ExpRef is excluded from XML; the AccountRef setter sets it, and the account
+				// reference comes before the contact name in the file.
 				string setValue = Safety.TruncateAndWarn(StatusArea.S50_Supplier, "Contact Name", value, 30, "Supplier", this.ExpRef);
 				SetField("CONTACT_NAME", setValue); 
 			}

@@ -60,8 +60,8 @@ namespace Sage.UK.ZALVADOR.S50.Migration.XMLImport
 				
 				// Each release drops one reference to the COM object, so the loop runs until the
 				// count reaches zero and the object can be freed.
-				do { } while (Marshal.ReleaseComObject(_oWs) != 0);
-				do { } while (Marshal.ReleaseComObject(_oWSs) != 0);
+				do { } while (Marshal.IsComObject(_oWs) && Marshal.ReleaseComObject(_oWs) != 0);
+				do { } while (Marshal.IsComObject(_oWSs) && Marshal.ReleaseComObject(_oWSs) != 0);
 				_oSDO.Release();
 
 				_oWs = null;

@@ -102,7 +102,7 @@ namespace Sage.UK.ZALVADOR.S50.Migration.XMLImport
                     Close(file.Value);
 
                     // Now release the underlying COM interop resource associated with this file
-                    while (Marshal.ReleaseComObject(file.Value) != 0) { }
+                    while (Marshal.IsComObject(file.Value) && Marshal.ReleaseComObject(file.Value) != 0) { }
                 }
                 catch (Exception ex)
                 {

@@ -1,5 +1,6 @@
 using System;
 using System.Collections.Generic;
+using System.IO;
 using System.Xml;
 using Sage.UK.ZALVADOR.S50.Migration.Common;
 
@@ -38,6 +39,7 @@ namespace Sage.UK.ZALVADOR.S50.Migration.XMLImport
             AddImporter<ImportProducts>("Product");
             AddImporter<ImportTransactions>("Transaction");
             AddImporter<ImportSubmissionSettings>("ESubmissionSettings");
+            _importers.Add("Attachment", new ImportAttachments(Path.GetFullPath(Path.Combine(SDO.TargetFolder, "..")), new Shortcuts(), new Folder()));
         }
 
         protected void AddImporter<T>(string xmlTag) where T : IImporter2, new()
@@ -68,6 +70,7 @@ namespace Sage.UK.ZALVADOR.S50.Migration.XMLImport
                 case "Product": return S50Product.FromXml(ref reader, 0);
                 case "Transaction": return S50ImpTransaction.FromXml(ref reader);
                 case "ESubmissionSettings": return S50SubmissionSettings.FromXml(ref reader);
+                case "Attachment": return new XMLBase().FromXml<S50ExpDocLib>(ref reader);
                 default: return null;
             }
         }

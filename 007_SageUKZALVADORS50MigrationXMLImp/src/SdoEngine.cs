@@ -105,7 +105,7 @@ namespace Sage.UK.ZALVADOR.S50.Migration.XMLImport
             {
                 // Attempting to release the interoperable variable _oSdo again and again till it is properly freed
             }
-            while (System.Runtime.InteropServices.Marshal.ReleaseComObject(_oSdo) != 0);
+            while (System.Runtime.InteropServices.Marshal.IsComObject(_oSdo) && System.Runtime.InteropServices.Marshal.ReleaseComObject(_oSdo) != 0);
         }
     }
 }

@@ -5,7 +5,6 @@
 using System;
 using System.IO;
 using System.Linq;
-using System.Xml.Linq;
 using Sage.UK.ZALVADOR.S50.Migration.Common;
 using Sage.UK.ZALVADOR.S50.Migration.Common.Contracts;
 using Sage.UK.ZALVADOR.S50.Migration.XMLImport;
@@ -36,51 +35,14 @@ namespace Sage50UkImport
             var companyPath = Path.GetDirectoryName(files.PdfSummary);
 
             Console.WriteLine("Import of {0} into {1}", middleGroundFile, companyPath);
-            try
-            {
-                Console.WriteLine("Import returned {0}", import.Import(middleGroundFile, companyPath));
-            }
-            catch (Exception ex)
-            {
-                Console.WriteLine("Import ended with {0}: {1}", ex.GetType().Name, ex.Message);
-            }
+            Console.WriteLine("Import returned {0}", import.Import(middleGroundFile, companyPath));
+            var source = new XmlFileSource(middleGroundFile);
+            import.OutputReport().CreateReport(middleGroundFile, source.ReportSummaryInfo);
             Console.WriteLine("Status: {0} error(s), {1} warning(s)", Count(StatusMessageSeverity.Error), Count(StatusMessageSeverity.Warn));
             foreach (var message in Status.Messages.Where(m => m.Severity == StatusMessageSeverity.Error || m.Severity == StatusMessageSeverity.Warn))
             {
                 Console.WriteLine("  {0}: {1}", message.Severity, message.Description);
             }
-
-            var source = new XmlFileSource(middleGroundFile);
-            var before = Status.Messages.ToList();
-            try
-            {
-                import.OutputReport().CreateReport(middleGroundFile, source.ReportSummaryInfo);
-            }
-            catch (Exception ex)
-            {
-                Console.WriteLine("OutputReport ended with {0}: {1}", ex.GetType().Name, ex.Message);
-            }
-            foreach (var message in Status.Messages.Except(before).Where(m => m.Severity == StatusMessageSeverity.Error || m.Severity == StatusMessageSeverity.Warn))
-            {
-                Console.WriteLine("  OutputReport {0}: {1}", message.Severity, message.Description);
-            }
-
-            Console.WriteLine();
-            Console.WriteLine("Records held by the company ({0}):", companyPath);
-            foreach (var file in Directory.GetFiles(companyPath, "*.xml").OrderBy(f => f))
-            {
-                var records = XDocument.Load(file).Root.Elements("Record").ToList();
-                Console.WriteLine("  {0}: {1}", Path.GetFileNameWithoutExtension(file), records.Count);
-                foreach (var record in records)
-                {
-                    var shown = new[] { "ACCOUNT_REF", "STOCK_CODE", "REFERENCE", "CODE", "NAME", "DESCRIPTION", "SUBJECT", "NOMINAL_CODE", "QUANTITY", "QTY_IN_STOCK", "NET_AMOUNT", "TAX_AMOUNT", "BALANCE", "DEPT_REF", "T1_RATE" }
-                        .Select(n => record.Elements("F").FirstOrDefault(f => (string)f.Attribute("n") == n))
-                        .Where(f => f != null && f.Value.Length > 0)
-                        .Select(f => (string)f.Attribute("n") + "=" + f.Value);
-                    Console.WriteLine("    {0}", string.Join(", ", shown));
-                }
-            }
-            Console.WriteLine("  memo files: {0}", string.Join(", ", Directory.GetFiles(Path.Combine(companyPath, "..", "MEMO")).Select(Path.GetFileName).Where(f => !f.StartsWith("."))));
 
             Console.WriteLine();
             Console.WriteLine("Trial balance read from the company:");
