@@ -122,9 +122,7 @@ namespace FenveTec
             }
         }
 
-        public int Count => _items.Count;
-
-        public SplitData this[int index] => _items[index];
+        internal int Count => _items.Count;
 
         public IEnumerator GetEnumerator()
         {

@@ -2,7 +2,6 @@
 // FenveTec type library): hands out workspaces, keeps the text of the last failure and writes a
 // plain log once StartLogging has been given a file it can write to.
 using System;
-using System.Collections;
 using System.Collections.Generic;
 using System.Globalization;
 using System.IO;
@@ -91,7 +90,7 @@ namespace FenveTec
     /// <summary>
     /// The engine's workspaces, in the order they were added.
     /// </summary>
-    public class Workspaces : IEnumerable
+    public class Workspaces
     {
         private readonly SDOEngine _engine;
         private readonly List<WorkSpace> _items = new List<WorkSpace>();
@@ -99,13 +98,6 @@ namespace FenveTec
         internal Workspaces(SDOEngine engine)
         {
             _engine = engine;
-        }
-
-        public int Count => _items.Count;
-
-        public WorkSpace Item(int index)
-        {
-            return _items[index];
         }
 
         public WorkSpace Add(string name)
@@ -118,11 +110,6 @@ namespace FenveTec
         public void Clear()
         {
             _items.Clear();
-        }
-
-        public IEnumerator GetEnumerator()
-        {
-            return _items.GetEnumerator();
         }
     }
 }

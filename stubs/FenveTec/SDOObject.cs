@@ -3,7 +3,6 @@
 // (Item(name).Value or Fields[name].Value). Record objects move over the records of their kind,
 // file objects read and write records by number.
 using System;
-using System.Collections;
 using System.Collections.Generic;
 using System.Linq;
 
@@ -28,7 +27,7 @@ namespace FenveTec
         }
     }
 
-    public class Fields : IEnumerable
+    public class Fields
     {
         private readonly SDOObject _owner;
 
@@ -37,19 +36,12 @@ namespace FenveTec
             _owner = owner;
         }
 
-        public int Count => _owner.Buffer.Count;
-
         [System.Runtime.CompilerServices.IndexerName("Default")]
         public Field this[object index] => Item(index);
 
         public Field Item(object index)
         {
             return new Field(_owner, Convert.ToString(index));
-        }
-
-        public IEnumerator GetEnumerator()
-        {
-            return _owner.Buffer.Keys.Select(name => new Field(_owner, name)).ToList().GetEnumerator();
         }
     }
 

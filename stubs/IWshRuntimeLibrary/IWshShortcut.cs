@@ -9,12 +9,6 @@ namespace IWshRuntimeLibrary
     public interface IWshShortcut
     {
         /// <summary>
-        /// The full path of the shortcut file.
-        /// </summary>
-        [DispId(0)]
-        string FullName { get; }
-
-        /// <summary>
         /// The path the shortcut points at.
         /// </summary>
         [DispId(1005)]

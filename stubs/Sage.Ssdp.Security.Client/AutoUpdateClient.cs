@@ -22,7 +22,6 @@ namespace Sage.Ssdp.Security.Client
     /// <summary>One update listed by the service.</summary>
     public class Update
     {
-        public string Id { get; set; }
     }
 
     public interface ICheckForUpdateResponse
@@ -48,7 +47,7 @@ namespace Sage.Ssdp.Security.Client
         public string VersionId { get; set; }
         public string Locale { get; set; }
 
-        public IDictionary<string, string> Attributes
+        internal IDictionary<string, string> Attributes
         {
             get { return _attributes; }
         }
@@ -111,7 +110,7 @@ namespace Sage.Ssdp.Security.Client
                 return new CheckForUpdateResponse
                 {
                     Feeds = root.Elements("Feed").Select(f => new Feed { Key = (string)f.Attribute("Key"), Value = (string)f.Attribute("Value") }).ToArray(),
-                    Updates = root.Elements("Update").Select(u => new Update { Id = (string)u.Attribute("Id") }).ToArray()
+                    Updates = root.Elements("Update").Select(u => new Update()).ToArray()
                 };
             }
         }
