@@ -1,7 +1,9 @@
 using System;
+using System.Collections.Generic;
 using System.IO;
 using System.Linq;
 using System.Text;
+using System.Xml.Linq;
 using FenveTec;
 using Sage.UK.ZALVADOR.Migration.Wizard;
 using Sage.UK.ZALVADOR.S50.Migration.Common;
@@ -21,10 +23,9 @@ namespace Security.Tests
     public class Sage50UkTests : IClassFixture<Sage50UkTests.ImportedCompany>
     {
         /// <summary>
-        /// One import of Data/Sage50Uk/Sage50UkOneOfEach.xml by the plug-in the plug-in manager finds
-        /// in Plugins/, as the wizard drives a target plug-in.
-        /// Under Mono the import stops where a data object is released (see the README); what was
-        /// imported before that stays in the company.
+        /// One import of Data/Sage50Uk/Sage50UkOneOfEach.xml, with an attachment element added that
+        /// names a folder of files, by the plug-in the plug-in manager finds in Plugins/, as the
+        /// wizard drives a target plug-in.
         /// </summary>
         public class ImportedCompany
         {
@@ -32,17 +33,27 @@ namespace Security.Tests
             {
                 var root = Path.Combine(Path.GetTempPath(), "Sage50UkTests");
                 if (Directory.Exists(root)) Directory.Delete(root, true);
-                Directory.CreateDirectory(root);
+                var attachments = Directory.CreateDirectory(Path.Combine(root, "Source", "C1", "2024")).Parent.FullName;
+                File.WriteAllText(Path.Combine(attachments, "terms.txt"), "Terms");
+                File.WriteAllText(Path.Combine(attachments, "2024", "receipt.txt"), "Receipt");
                 SageMigration.SageDataRootPath = root;
+
+                var file = Path.Combine(root, "Sage50UkOneOfEach.xml");
+                var document = XDocument.Load(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Data", "Sage50Uk", "Sage50UkOneOfEach.xml"));
+                document.Root.Element("CompanyMigration").Add(new XElement("Attachment", new XAttribute("Path", attachments), new XAttribute("SageCode", "C1"), new XAttribute("Type", "Customer")));
+                document.Save(file);
 
                 var target = new PluginManager().AvailablePlugins<ITargetPlugin>().Single(p => p.Properties.PluginIdentifier == "Sage50Uk");
                 Plugin = target.AsImportPlugin();
                 target.SetupImport("Test Company");
                 DataFolder = SDO.TargetFolder;
-                var file = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Data", "Sage50Uk", "Sage50UkOneOfEach.xml");
-                Record.Exception(() => Plugin.Import(file, DataFolder));
+                Status.ClearMessages();
+                Imported = Plugin.Import(file, DataFolder);
+                Problems = Status.Messages.Where(m => m.Severity == StatusMessageSeverity.Error || m.Area == StatusArea.Invoices).Select(m => m.Description).ToList();
             }
 
+            public bool Imported { get; }
+            public List<string> Problems { get; }
             public IImportPlugin Plugin { get; }
             public string DataFolder { get; }
 
@@ -71,6 +82,14 @@ namespace Security.Tests
                 return data is ISDOFile file ? file.Count() : ((ISDORecord)data).Count;
             }
 
+            /// <summary>
+            /// A field of the first posting header or split the engine was handed, as it keeps them.
+            /// </summary>
+            public string Posted(string kind, string name)
+            {
+                return XDocument.Load(Path.Combine(DataFolder, kind + ".xml")).Root.Element("Record").Elements("F").Single(f => (string)f.Attribute("n") == name).Value;
+            }
+
             private object Open(string kind)
             {
                 var workSpace = new SDOEngine().Workspaces.Add("Tests");
@@ -89,6 +108,8 @@ namespace Security.Tests
         [Fact]
         public void EachElementGoesThroughTheMapToItsImporterIntoTheCompany()
         {
+            Assert.True(_company.Imported);
+            Assert.Empty(_company.Problems);
             Assert.Equal("Test Company", _company.Field("SetupData", 1, "NAME"));
             Assert.Equal("GBP", _company.Field("CurrencyData", 2, "CODE"));
             Assert.Equal(20d, _company.Field("ControlData", 1, "T1_RATE"));
@@ -106,8 +127,17 @@ namespace Security.Tests
             Assert.Equal("P1", _company.Field("StockRecord", 1, "STOCK_CODE"));
             Assert.Equal(4d, _company.Field("StockTran", 1, "QUANTITY"));
             Assert.Equal("PTRADE   P1", _company.Field("PriceRecord", 1, "REFERENCE"));
-            Assert.Equal(120d, _company.Field("SalesRecord", 1, "BALANCE"));
+            Assert.Equal(new[] { "C1", "1", "Invoice" }, new[] { "ACCOUNT_REF", "TYPE", "DETAILS" }.Select(n => _company.Posted("HeaderData", n)));
+            Assert.Equal(new[] { "4000", "100", "20", "1" }, new[] { "NOMINAL_CODE", "NET_AMOUNT", "TAX_AMOUNT", "TAX_CODE" }.Select(n => _company.Posted("SplitData", n)));
             Assert.Equal("user1", Encoding.ASCII.GetString(File.ReadAllBytes(Path.Combine(_company.DataFolder, "ESUBMSSN.DTA")), 0x01F0, 5));
+        }
+
+        [Fact]
+        public void AttachmentFilesAreCopiedWithTheirSubfoldersUnderTheCompanysAttachmentsFolder()
+        {
+            var folder = Path.Combine(_company.DataFolder, "..", "Attachments", "Customer", "C1");
+            Assert.Equal("Terms", File.ReadAllText(Path.Combine(folder, "terms.txt")));
+            Assert.Equal("Receipt", File.ReadAllText(Path.Combine(folder, "2024", "receipt.txt")));
         }
 
         [Fact]
