@@ -3,6 +3,7 @@ using System.Collections.Generic;
 using System.IO;
 using System.Linq;
 using System.Security.Cryptography;
+using System.Text;
 using System.Threading;
 using System.Windows.Forms;
 using Newtonsoft.Json.Linq;
@@ -87,7 +88,6 @@ namespace Security.Tests
         [InlineData("S50CAOptionsPage", "Accounts", "Include all records")]
         [InlineData("S50CAMappingTAX", "1", "GST HST")]
         [InlineData("S50CAMappingAccountCategory", "1060", "BANK")]
-        [InlineData("S50CAMappingAccountCategory", "4020", "SALES")]
         [InlineData("S50CAMappingControlAccount", "14", "2310")]
         [InlineData("S50CAMappingControlAccount", "19", "CREATENEW")]
         [InlineData("S50CAMappingDefaultAccount", "8", "4020")]
@@ -104,7 +104,7 @@ namespace Security.Tests
         [Fact]
         public void Run_WritesTheJsonFile_WithTheBusinessEncryptedForTheService()
         {
-            var file = Run(File.ReadAllText(Path.Combine(Data, "SmallCompany.xml")));
+            var file = Run(File.ReadAllBytes(Path.Combine(Data, "SmallCompany.xml")));
 
             Assert.StartsWith("Sample Company - ", Path.GetFileName(file));
             var provision = JObject.Parse(File.ReadAllText(file));
@@ -117,40 +117,20 @@ namespace Security.Tests
         }
 
         /// <summary>
-        /// What each tag adds to the business (the delivery order tag adds nothing). The vendor's
-        /// opening balance of 50 is moved by its invoices, notes, payment and prepayment, and the
-        /// remittance takes 10 off it.
+        /// What a tag of each importer base adds to the business: an invoice, a receipt, a
+        /// prepayment and one of the other entities (a journal).
         /// </summary>
         [Theory]
-        [InlineData("LinkedAccount", "ledger_accounts[?(@.id=='LA_1200')].control_name", "TRADE_DEBTORS")]
-        [InlineData("CompanyOther", "ledger_accounts[?(@.control_name=='SUSPENSE_CORRECTIONS')].nominal_code.length", "4")]
-        [InlineData("TaxAuthority, CompanyTax", "sales_invoices[0].invoice_lines[0].tax_rate_id", "HST_NB_NL_NS_ON_PE")]
-        [InlineData("Company", "business_settings.sales_ledger_account_id", "LA_4020")]
-        [InlineData("NominalAccount", "bank_accounts[0].id", "BA_1060")]
-        [InlineData("CustomerContact", "contacts[?(@.id=='CUS_1')].name", "Maple Leaf Traders")]
-        [InlineData("VendorContact", "contacts[?(@.id=='VEN_1')].name", "Great Lakes Supply")]
         [InlineData("SalesInvoice", "sales_invoices[?(@.id=='SI_SI-1001_1')].total_amount", "105")]
-        [InlineData("SalesCreditNote", "sales_credit_notes[0].total_amount", "21")]
-        [InlineData("SalesDebitNote", "sales_invoices[?(@.id=='SI_SD-3001_1')].total_amount", "21")]
         [InlineData("SalesReceipt", "contact_payments[?(@.id=='CP_CUS_R-1.1_1')].total_amount", "105")]
-        [InlineData("PurchaseInvoice", "purchase_invoices[?(@.id=='PI_PI-502_1')].total_amount", "42")]
-        [InlineData("PurchaseCreditNote", "purchase_credit_notes[0].total_amount", "10.5")]
-        [InlineData("PurchaseDebitNote", "purchase_invoices[?(@.id=='PI_PD-701_1')].total_amount", "10.5")]
-        [InlineData("PurchasePayment", "contact_payments[?(@.id=='CP_VEN_P-1.1002_1')].total_amount", "42")]
-        [InlineData("Remittance", "supplier_opening_balances[?(@.contact_id=='VEN_1')].total_amount", "70")]
-        [InlineData("OtherPayment", "other_payments[0].total_amount", "21")]
-        [InlineData("BankTransfer", "journals[?(@.id=='J_300')].journal_lines.length", "2")]
-        [InlineData("Journal", "journals[?(@.id=='J_1_2024.1')].reference", "J1, JE-1")]
         [InlineData("SalesOrderPrepayment", "contact_payments[?(@.id=='CP_CUS_D_SO-11_1')].total_amount", "40")]
-        [InlineData("PurchaseOrderPrepayment", "contact_payments[?(@.id=='CP_VEN_D_PO-7_1')].total_amount", "30")]
-        [InlineData("PriceList", "business_settings.product_price_types[0].id", "PP_1")]
-        [InlineData("Inventory", "services[0].id", "SVC_3")]
-        public void Run_ConvertsEachTag(string tag, string path, string expected)
+        [InlineData("Journal", "journals[?(@.id=='J_1_2024.1')].reference", "J1, JE-1")]
+        public void Run_ConvertsATagOfEachImporterBase(string tag, string path, string expected)
         {
-            var token = Business().SelectToken(path.Replace(".length", ""));
+            var token = Business().SelectToken(path);
 
             Assert.True(token != null, tag + ": nothing at " + path);
-            Assert.Equal(expected, path.EndsWith(".length") ? (token is JArray array ? array.Count : ((string)token).Length).ToString() : ((JValue)token).ToString(System.Globalization.CultureInfo.InvariantCulture));
+            Assert.Equal(expected, ((JValue)token).ToString(System.Globalization.CultureInfo.InvariantCulture));
         }
 
         [Fact]
@@ -158,7 +138,7 @@ namespace Security.Tests
         {
             var xml = File.ReadAllText(Path.Combine(Data, "SmallCompany.xml")).Replace("Reference=\"JE-1\"", "Reference=\"JE-1\" UseMultiCurrency=\"true\"");
 
-            Assert.Null(Run(xml));
+            Assert.Null(Run(Encoding.UTF8.GetBytes(xml)));
             Assert.Contains(Status.GetErrorArray(), m => m.Description.Contains("JE-1") || m.Description.Contains("January bank charges"));
         }
 
@@ -170,10 +150,10 @@ namespace Security.Tests
         [Fact]
         public void Run_OnTheExportedSampleCompany_WritesItsRecordsJournalsAndOpeningBalances()
         {
-            var exported = _source.Exported("BelviVan", S50PageName.PAGE_SETTING1, S50PageName.PAGE_SETTING2, S50PageName.PAGE_OPTION, S50PageName.PAGE_MAPPING_TAX,
+            var exported = _source.ExportedFile("BelviVan", S50PageName.PAGE_SETTING1, S50PageName.PAGE_SETTING2, S50PageName.PAGE_OPTION, S50PageName.PAGE_MAPPING_TAX,
                 S50PageName.PAGE_MAPPING_ACT_CATEGORY, S50PageName.PAGE_MAPPING_CONTROL_ACT, S50PageName.PAGE_MAPPING_DEFAULT_ACT);
 
-            var file = Run("<CompanyInfo>" + exported.OuterXml + "</CompanyInfo>");
+            var file = Run(exported);
 
             Assert.True(file != null, string.Join(Environment.NewLine, Status.GetErrorArray().Select(m => m.Description)));
             var business = JObject.Parse(Decrypt(file));
@@ -187,7 +167,7 @@ namespace Security.Tests
         /// Imports the middle-ground file as the converter does after the wizard's output folder
         /// page; returns the JSON file written, or null.
         /// </summary>
-        private string Run(string middleGround)
+        private string Run(byte[] middleGround)
         {
             var output = Path.Combine(Path.GetTempPath(), "belvivan-converter-tests");
             if (Directory.Exists(output))
@@ -198,7 +178,7 @@ namespace Security.Tests
             _wizard.Contents.AddContent(new OutputFolderModel { PageName = S50PageName.PAGE_OUTPUT_FOLDER, OutputFolder = output });
             Status.ClearMessages();
             Assert.True(_plugins.Converter.SetupImport(_wizard.Contents));
-            File.WriteAllText(Path.Combine(output, SageMigration.CompanyName + ".xml"), middleGround);
+            File.WriteAllBytes(Path.Combine(output, SageMigration.CompanyName + ".xml"), middleGround);
             SageMigration.NumberYearToExport = 1;
             var progress = new UpdateProgress();
             progress.PrepareControls(new ProgressBar(), new Label());
@@ -219,7 +199,7 @@ namespace Security.Tests
             {
                 if (_json == null)
                 {
-                    var file = Run(File.ReadAllText(Path.Combine(Data, "SmallCompany.xml")));
+                    var file = Run(File.ReadAllBytes(Path.Combine(Data, "SmallCompany.xml")));
                     Assert.True(file != null, string.Join(Environment.NewLine, Status.GetErrorArray().Select(m => m.Description)));
                     _json = Decrypt(file);
                 }

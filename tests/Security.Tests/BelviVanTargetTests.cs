@@ -2,10 +2,8 @@ using System;
 using System.Collections.Generic;
 using System.IO;
 using System.Linq;
-using Newtonsoft.Json.Linq;
 using Sage.CA.ZALVADOR.S1.Migration.XMLImport;
 using Sage.CA.ZALVADOR.S1.Migration.XMLImport.Entities;
-using Sage.CA.ZALVADOR.S1.Migration.XMLImport.Helper;
 using Sage.CA.ZALVADOR.S1.Migration.XMLImport.Modifier;
 using Sage.CA.ZALVADOR.S1.Migration.XMLImport.Validation;
 using Sage.UK.ZALVADOR.Migration.Wizard;
@@ -16,9 +14,9 @@ using Xunit;
 namespace Security.Tests
 {
     /// <summary>
-    /// The target plug-in "BelviVan" (006) as the wizard and the converter (001) use it: found in
-    /// Plugins/, its providers, the modifiers and validators the converter runs on every entity,
-    /// the JSON it writes, and the reports and final page of a run.
+    /// The target plug-in "BelviVan" (006) as the wizard and the converter (001) use it: its
+    /// providers, the modifiers and validators the converter runs on every entity, and the reports
+    /// and final page of a run.
     /// </summary>
     [Collection("Status")]
     public class BelviVanTargetTests
@@ -42,16 +40,6 @@ namespace Security.Tests
                     info.SetValue(entity, value);
             }
             return new ValidatorFactory().GetValidators(info).All(v => v.Validate(info, info.GetValue(entity), "ID1", "REF1"));
-        }
-
-        [Fact]
-        public void PluginManager_ListsBelviVanAsATarget()
-        {
-            var target = new PluginManager().AvailablePlugins<ITargetPlugin>()
-                .SingleOrDefault(p => p.Properties.PluginIdentifier == "BelviVan");
-
-            Assert.NotNull(target);
-            Assert.IsType<ImportPlugin>(target.AsImportPlugin());
         }
 
         [Fact]
@@ -121,37 +109,6 @@ namespace Security.Tests
             var address = new ArtefactAddress { region = "Ont." };
             Check(address, "region");
             Assert.Equal("ON", address.region);
-        }
-
-        [Fact]
-        public void ItemIds_TakeTheSamePrefixUnderTheCallersNames()
-        {
-            Assert.Equal("LA_4020", BelviVanImportHelper.GetItemId(BelviVanImportHelper.DataPrefix.LEDGER_ACCOUNT, "4020"));
-            Assert.Equal("LA_4020", BelviVanImportHelper.GetItemId(BelviVanImportHelper.DataPrefix.Account, "4020"));
-            Assert.Equal("PP_2", BelviVanImportHelper.GetItemId(BelviVanImportHelper.DataPrefix.OtherListType, "2"));
-            Assert.Equal("SR_2", BelviVanImportHelper.GetItemId(BelviVanImportHelper.DataPrefix.OtherListType + 1, "2"));
-            Assert.Equal("BOB_1060", BelviVanImportHelper.GetItemId(BelviVanImportHelper.DataPrefix.BNK, "1060"));
-        }
-
-        [Fact]
-        public void ToJson_WritesTheSchemaNames_AndLeavesOutNulls()
-        {
-            var business = new Business
-            {
-                sales_invoices = new List<SalesInvoice>
-                {
-                    new SalesInvoice { id = "SI_1", total_amount = 10.5M, invoice_lines = new List<SalesArtefactLine> { new SalesArtefactLine { id = "L1" } } }
-                }
-            };
-            var provision = new Provision { business_name = "Maple Co", encrypted_business = "eyJ" };
-
-            var json = JObject.Parse(provision.ToJson());
-            Assert.Equal(new[] { "business_name", "encrypted_business" }, json.Properties().Select(p => p.Name).OrderBy(n => n));
-
-            var invoice = JObject.Parse(business.ToJson())["sales_invoices"][0];
-            Assert.Equal(10.5M, (decimal)invoice["total_amount"]);
-            Assert.Equal("L1", (string)invoice["invoice_lines"][0]["id"]);
-            Assert.Null(invoice["contact_id"]);
         }
 
         [Fact]

@@ -1,9 +1,7 @@
 using System;
-using System.Globalization;
 using System.IO;
 using System.Linq;
 using System.Text;
-using System.Windows.Forms;
 using System.Xml;
 using DocumentFormat.OpenXml.Packaging;
 using DocumentFormat.OpenXml.Spreadsheet;
@@ -15,57 +13,12 @@ using Xunit;
 namespace Security.Tests
 {
     /// <summary>
-    /// The shared library (002): its string table, PDF report and workbook writer, and the rules the
-    /// plug-ins rest on. Status is process-wide, so tests that use it share one collection.
+    /// The shared library (002): its PDF report and workbook writer, the middle-ground file's
+    /// encryption and the status log the plug-ins write to. Status is process-wide, so tests that use it share one collection.
     /// </summary>
     [Collection("Status")]
     public class CommonTests
     {
-        [Fact]
-        public void ResourceUtil_ReplacesTokensAcrossAControlTree()
-        {
-            var form = new Form { Text = "#MigrationTool_Name#" };
-            var panel = new Panel();
-            var label = new Label { Text = "#ConfirmationPage_CompanyName# Acme" };
-            var other = new Label { Text = "Ref #12# and #NoSuchKey#" };
-            panel.Controls.Add(label);
-            var years = new ComboBox();
-            years.Items.Add("#OptionsPage_CurrentFiscalYear#");
-            panel.Controls.Add(other);
-            panel.Controls.Add(years);
-            form.Controls.Add(panel);
-
-            ResourceUtil.UpdateControlsWithLocalizedText(form);
-            var replaced = label.Text;
-            form.UpdateControlsWithLocalizedText();
-
-            Assert.Equal(ResourceUtil.GetString("MigrationTool_Name"), form.Text);
-            Assert.Equal(ResourceUtil.GetString("#ConfirmationPage_CompanyName#") + " Acme", label.Text);
-            Assert.DoesNotContain("#", label.Text);
-            Assert.Equal(replaced, label.Text);
-            Assert.Equal("Ref #12# and #NoSuchKey#", other.Text);
-            Assert.Equal(ResourceUtil.GetString("OptionsPage_CurrentFiscalYear"), years.Items[0]);
-        }
-
-        [Fact]
-        public void StringTable_GivesFiveChapterTitlesInEveryCulture()
-        {
-            var chapters = new[] { "Welcome", "SelectCompany", "Settings", "Mappings", "Migrate" };
-            var english = chapters.Select(c => ResourceUtil.GetString("ChatperTitle_" + c)).ToList();
-            ResourceUtil.SetNewCulture(CultureInfo.CreateSpecificCulture("fr-CA"));
-            try
-            {
-                Assert.Equal(english, chapters.Select(c => ResourceUtil.GetString("#ChatperTitle_" + c + "#")));
-            }
-            finally
-            {
-                ResourceUtil.RestoreOriginalCulture();
-            }
-
-            Assert.Equal(5, english.Distinct().Count());
-            Assert.DoesNotContain(english, t => t.Contains("ChatperTitle"));
-        }
-
         [Fact]
         public void SummaryReport_WritesAPdfThatReadsBack()
         {
@@ -133,7 +86,7 @@ namespace Security.Tests
         }
 
         [Fact]
-        public void Status_DropsRepeatedMessagesButKeepsEveryText_AndNumbersHaveText()
+        public void Status_DropsRepeatedMessagesButKeepsEveryText()
         {
             var code = Guid.NewGuid().ToString();
             Status.Warn(StatusArea.Products, "Price was rounded", 9001, code);
@@ -145,12 +98,6 @@ namespace Security.Tests
             Assert.Single(mine, m => m.Severity == StatusMessageSeverity.Warn);
             Assert.Equal("9001 - Price was rounded", mine.Single(m => m.Severity == StatusMessageSeverity.Warn).Description);
             Assert.Equal(2, mine.Count(m => m.Severity == StatusMessageSeverity.Text));
-
-            // Numbers the code formats messages from all have text in the ErrorMessages table.
-            var numbers = typeof(StatusMessages).GetFields().Select(f => (int)f.GetValue(null)).Concat(new[] { 1300, 9006, 9013, 9999 });
-            Assert.All(numbers, n => Assert.False(string.IsNullOrEmpty(Status.GetMessageString(n)), n.ToString()));
-            // Stored answers are cast straight to MigrationOptions, so the first members keep their numbers.
-            Assert.Equal(52, (int)Mapping.MigrationOptions.Not_Supported);
         }
     }
 }

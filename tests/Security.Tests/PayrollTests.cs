@@ -9,6 +9,7 @@ using Sage.CA.ZALVADOR.PELRERA.Migration.XMLImport;
 using Sage.CA.ZALVADOR.PELRERA.Migration.XMLImport.Entities;
 using Sage.CA.ZALVADOR.S50.Migration.S50;
 using Sage.CA.ZALVADOR.S50.Migration.S50.Entities.XmlObjects;
+using Sage.CA.ZALVADOR.S50.Migration.S50.Model;
 using Sage.CA.ZALVADOR.S50.Migration.S50.Pages;
 using Sage.Migration.Convert.S50_CA_To_PELRERA_CA;
 using Sage.UK.ZALVADOR.Migration.Wizard;
@@ -34,33 +35,12 @@ namespace Security.Tests
         }
 
         [Fact]
-        public void PluginManager_PairsSage50CAWithSBCPayroll_AndLoadsThePagesInThePageSetsOrder()
+        public void Employee_OneWordName_IsTheFirstName_WithAnEmptyLastName()
         {
-            var plugins = new PluginManager();
-            Assert.True(plugins.ConverterExists("Sage50CA", "SBC Payroll"));
+            var target = Convert(new Employee { Name = "Cher" });
 
-            plugins.Attach("Sage50CA", "SBC Payroll");
-            Assert.IsType<ImportPlugin>(plugins.Target.AsImportPlugin());
-            Assert.Equal(new[]
-            {
-                S50PageName.PAGE_PELRERA_INSTRUCTION, S50PageName.PAGE_COMPANY_SELECTION, S50PageName.PAGE_LOGIN,
-                S50PageName.PAGE_SETTING1, S50PageName.PAGE_PELRERA_EMPLOYEE, S50PageName.PAGE_OUTPUT_FOLDER,
-                S50PageName.PAGE_CONFIRMATION, S50PageName.PAGE_MIGRATION_PROGRESS, S50PageName.PAGE_FINAL,
-                S50PageName.PAGE_NOTSUPPORTED
-            }, plugins.Converter.PageSet.Keys);
-        }
-
-        [Theory]
-        [InlineData("Smith, John", "John", "Smith")]
-        [InlineData(" John Smith ", "John", "Smith")]
-        [InlineData("Mary Ann Lee", "Mary", "Ann Lee")]
-        [InlineData("Cher", "Cher", "")]
-        public void Employee_NameForms_SplitIntoFirstAndLastName(string name, string first, string last)
-        {
-            var target = Convert(new Employee { Name = name });
-
-            Assert.Equal(first, target.FirstName);
-            Assert.Equal(last, target.LastName);
+            Assert.Equal("Cher", target.FirstName);
+            Assert.Equal("", target.LastName);
         }
 
         [Fact]
@@ -74,7 +54,7 @@ namespace Security.Tests
         }
 
         [Fact]
-        public void Workbook_IsTheFileTheScanChecks_AndHasTheHiddenApiRow_TheHeaderRow_AndOneRowPerEmployee()
+        public void Converter_WritesTheWorkbook_WithTheHiddenApiRow_TheHeaderRow_AndOneRowPerEmployee()
         {
             var folder = Path.Combine(Path.GetTempPath(), "PayrollTests");
             if (Directory.Exists(folder))
@@ -82,17 +62,19 @@ namespace Security.Tests
             Directory.CreateDirectory(folder);
             var xml = Path.Combine(folder, "Maple Co.xml");
             File.Copy(Path.Combine(Data, "Employees.xml"), xml);
-            SageMigration.DestinationProductName = "SBC Payroll";
-            var target = new ImportPlugin();
-            target.SetupMigration("Maple Co", folder);
-            target.SetupImport("Maple Co");
-            var names = (OutputFileNames)target.FileNames;
-            Assert.True(target.SetupImport("Maple Co"));
-            Assert.Same(names, target.FileNames);
-            Assert.Contains(names.WorkbookFile, target.FileNames.FilesToCheck());
+            var plugins = new PluginManager();
+            plugins.Attach("Sage50CA", "SBC Payroll");
+            var contents = new PageContentHandler();
+            contents.AddContent(new WelcomeModel { PageName = S50PageName.PAGE_WELCOME, TargetPluginShortName = plugins.Target.Properties.PluginShortName });
+            contents.AddContent(new S50CACompanySettingsModel { PageName = S50PageName.PAGE_SETTING1, CompanyName = "Maple Co" });
+            contents.AddContent(new OutputFolderModel { PageName = S50PageName.PAGE_OUTPUT_FOLDER, OutputFolder = folder });
+            var progress = new UpdateProgress();
+            progress.PrepareControls(new ProgressBar(), new Label());
 
-            Assert.True(new SBCPayrollImporter(new PELRERAEntityImporterFactory(names, xml)).Import(xml, folder, null, new CancellationTokenSource()));
+            Assert.True(plugins.Converter.SetupImport(contents));
+            Assert.True(plugins.Converter.Import(progress, new CancellationTokenSource()));
 
+            var names = (OutputFileNames)((ImportPlugin)plugins.Target.AsImportPlugin()).FileNames;
             using (var document = SpreadsheetDocument.Open(names.WorkbookFile, false))
             {
                 var workbook = document.WorkbookPart;

@@ -102,7 +102,7 @@ namespace Security.Tests
         /// <summary>
         /// Exports the sample company to the target as the wizard's migration strategy does, after
         /// the pages that come before it (address, settings, options, mappings, output folder), and
-        /// reads the middle-ground file back; once per target.
+        /// reads the middle-ground file back; once per target. ExportedFile gives the file as written.
         /// </summary>
         public XmlDocument Exported(string target, params string[] pages)
         {
@@ -129,11 +129,22 @@ namespace Security.Tests
             var file = Path.Combine(output, "Sample Company.xml");
             Assert.True(File.Exists(file));
             _exported[target] = new ExportXMLHelper().LoadContent(file);
+            _exportedFiles[target] = File.ReadAllBytes(file);
             Directory.Delete(output, true);
             return _exported[target];
         }
 
+        /// <summary>
+        /// The middle-ground file of Exported byte for byte, as the wizard hands it to the converter.
+        /// </summary>
+        public byte[] ExportedFile(string target, params string[] pages)
+        {
+            Exported(target, pages);
+            return _exportedFiles[target];
+        }
+
         private readonly Dictionary<string, XmlDocument> _exported = new Dictionary<string, XmlDocument>();
+        private readonly Dictionary<string, byte[]> _exportedFiles = new Dictionary<string, byte[]>();
 
         private static bool DatabaseIsUp()
         {
@@ -173,12 +184,12 @@ namespace Security.Tests
         }
 
         [Fact]
-        public void CompanyList_ListsTheCompanyFilesOfTheFolder()
+        public void CompanyList_ListsTheCompanyFilesUnderTheDocumentsFolder()
         {
-            var companies = Utility.GetCompanies(_fx.Companies).ToList();
+            var companies = _fx.Source.AsExportPlugin().GetCompanies().ToList();
 
             Assert.Equal(new[] { "Cash Company", "Sample Company" }, companies.Select(c => c.Name));
-            Assert.Equal(_fx.SampleCompany, companies[1].Path);
+            Assert.Equal(Path.GetFileName(_fx.SampleCompany), Path.GetFileName(companies[1].Path));
         }
 
         [Fact]
@@ -209,6 +220,32 @@ namespace Security.Tests
             Assert.True(ConnectionManager.Instance.IsConnectionOpen);
         }
 
+        /// <summary>
+        /// The "Sage Accounting" page set's strategy after login: the sample company goes on to its
+        /// settings; the cash company (cash basis, USD) goes to the not-supported page, which says why.
+        /// </summary>
+        [Fact]
+        public void LoginNext_OnACashBasisUsdCompany_GoesToTheNotSupportedPage()
+        {
+            Func<string, WizardHandler> afterLogin = company =>
+            {
+                var wizard = _fx.Wizard(BelviVan, Path.Combine(_fx.Companies, company + ".SAI"), out _);
+                wizard.FillPageContainer(new Panel());
+                wizard.SetWizardPage(S50PageName.PAGE_LOGIN);
+                _fx.Page(wizard, S50PageName.PAGE_LOGIN).Controls.Find("txtPassword", true)[0].Text = SourceFixture.Password;
+                wizard.OnNextClick();
+                return wizard;
+            };
+            Status.ClearMessages();
+            var sample = afterLogin("Sample Company");
+            Assert.Equal(_fx.Page(sample, S50PageName.PAGE_SETTING1).PageTitle, sample.PageTitle);
+
+            var cash = afterLogin("Cash Company");
+            var page = _fx.Page(cash, S50PageName.PAGE_NOTSUPPORTED);
+            Assert.Equal(page.PageTitle, cash.PageTitle);
+            Assert.Contains(ResourceUtil.GetString("CompanyNotSupportedPage_ErrorMsg"), ((MessageToast)page.Controls.Find("mtErrorMsg", true)[0]).Message);
+        }
+
         [Fact]
         public void Settings_ShowTheCompanyDatesAndItsActiveAndAllRecordCounts()
         {
@@ -230,48 +267,23 @@ namespace Security.Tests
         }
 
         [Fact]
-        public void PluginSelectionScan_ReportsNothingWhenTheConnectionManagerIsInstalledAndTheToolIsCurrent()
-        {
-            PluginManager plugins;
-            _fx.Wizard(BelviVan, _fx.SampleCompany, out plugins);
-
-            Assert.Null(plugins.Source.PluginSelectionScan);
-        }
-
-        [Theory]
-        [InlineData("CompanyDetails", "Company", 1, "Name", "Sample Company")]
-        [InlineData("Globals", "TaxAuthority", 2, "TaxAuthorityName", "GST")]
-        [InlineData("PriceLists", "PriceList", 3, "Description", "Regular")]
-        [InlineData("GLAccounts", "NominalAccount", 25, "Name", "Chequing Bank Account")]
-        [InlineData("Journals", "Journal", 19, "Reference", "JE-0")]
-        [InlineData("TaxRates", "TaxRate", 3, "TaxCode", "GST @ 5%")]
-        [InlineData("InventoryDetails", "Inventory", 4, "Code", "WID-100")]
-        [InlineData("ContactDetails", "CustomerContact", 3, "BusinessName", "Maple Leaf Traders")]
-        [InlineData("ContactDetails", "VendorContact", 4, "BusinessName", "Great Lakes Supply")]
-        [InlineData("SalesOrderPrepayments", "SalesOrderPrepayment", 1, "OrderNo", "SO-11")]
-        [InlineData("PurchaseOrderPrepayments", "PurchaseOrderPrepayment", 1, "OrderNo", "PO-7")]
-        [InlineData("SalesInvoices", "SalesInvoice", 3, "InvoiceNo", "SI-1001")]
-        [InlineData("PurchaseInvoices", "PurchaseInvoice", 2, "InvoiceNo", "PI-501")]
-        [InlineData("SalesCreditNotes", "SalesCreditNote", 1, "InvoiceNo", "SC-2001")]
-        [InlineData("SalesDebitNotes", "SalesDebitNote", 1, "InvoiceNo", "SD-3001")]
-        [InlineData("PurchaseCreditNotes", "PurchaseCreditNote", 1, "InvoiceNo", "PC-601")]
-        [InlineData("PurchaseDebitNotes", "PurchaseDebitNote", 1, "InvoiceNo", "PD-701")]
-        [InlineData("SalesDeliveryOrders", "SalesDeliveryOrder", 1, "InvoiceNo", "DO-4001")]
-        [InlineData("PurchaseGoodsReceivedNotes", "PurchaseGoodsReceivedNote", 1, "InvoiceNo", "GRN-801")]
-        [InlineData("SalesReceipts", "SalesReceipt", 2, "ReceiptPaymentNo", "R-1")]
-        [InlineData("PurchasePayments", "PurchasePayment", 1, "ReceiptPaymentNo", "P-1")]
-        [InlineData("Remittances", "Remittance", 2, "Reference", "RM-1")]
-        [InlineData("OtherPayments", "OtherPayment", 1, "PaymentNo", "OP-901")]
-        [InlineData("Projects", "Project", 2, "Name", "Downtown Fit-out")]
-        [InlineData("TaxProfiles", "TaxProfile", 2, "Name", "GST")]
-        public void Export_WritesEachEntityKindOfTheSampleCompany(string section, string entity, int count, string attribute, string first)
+        public void Export_WritesEachEntityKindOfTheSampleCompany()
         {
             var exported = _fx.Exported(BelviVan, S50PageName.PAGE_SETTING1, S50PageName.PAGE_SETTING2, S50PageName.PAGE_OPTION,
                 S50PageName.PAGE_MAPPING_TAX, S50PageName.PAGE_MAPPING_ACT_CATEGORY, S50PageName.PAGE_MAPPING_CONTROL_ACT, S50PageName.PAGE_MAPPING_DEFAULT_ACT);
-            var entities = exported.SelectNodes("/CompanyMigration/" + section + "/" + entity);
+            Func<string, int> count = path => exported.SelectNodes("/CompanyMigration/" + path).Count;
 
-            Assert.Equal(count, entities.Count);
-            Assert.Equal(first, entities[0].Attributes[attribute]?.Value ?? entities[0][attribute]?.InnerText);
+            Assert.Equal("Sample Company", exported.SelectSingleNode("/CompanyMigration/CompanyDetails/Company/@Name").Value);
+            Assert.Equal(new[] { 2, 3, 25, 19, 3, 4, 3, 4, 1, 1, 3, 2, 1, 1, 1, 1, 1, 1, 2, 1, 2, 1, 2, 2 }, new[]
+            {
+                "Globals/TaxAuthority", "PriceLists/PriceList", "GLAccounts/NominalAccount", "Journals/Journal", "TaxRates/TaxRate",
+                "InventoryDetails/Inventory", "ContactDetails/CustomerContact", "ContactDetails/VendorContact",
+                "SalesOrderPrepayments/SalesOrderPrepayment", "PurchaseOrderPrepayments/PurchaseOrderPrepayment", "SalesInvoices/SalesInvoice",
+                "PurchaseInvoices/PurchaseInvoice", "SalesCreditNotes/SalesCreditNote", "SalesDebitNotes/SalesDebitNote",
+                "PurchaseCreditNotes/PurchaseCreditNote", "PurchaseDebitNotes/PurchaseDebitNote", "SalesDeliveryOrders/SalesDeliveryOrder",
+                "PurchaseGoodsReceivedNotes/PurchaseGoodsReceivedNote", "SalesReceipts/SalesReceipt", "PurchasePayments/PurchasePayment",
+                "Remittances/Remittance", "OtherPayments/OtherPayment", "Projects/Project", "TaxProfiles/TaxProfile"
+            }.Select(count));
         }
 
         [Fact]

@@ -1,8 +1,12 @@
+using System;
+using System.IO;
 using System.Linq;
 using System.Windows.Forms;
 using Sage.UK.ZALVADOR.Migration.Wizard;
 using Sage.UK.ZALVADOR.Migration.Wizard.Contracts;
+using Sage.UK.ZALVADOR.S50.Migration.Common;
 using Sage.UK.ZALVADOR.S50.Migration.Common.Contracts;
+using Sage.UK.ZALVADOR.S50.Migration.Common.Resources;
 using Xunit;
 using ButtonState = Sage.UK.ZALVADOR.Migration.Wizard.ButtonState;
 
@@ -40,26 +44,81 @@ namespace Security.Tests
             return handler;
         }
 
-        [Fact]
-        public void Handler_WithPluginManager_LoadsWelcomeAndThePagesOfEachConverterInPlugins()
+        /// <summary>
+        /// Runs the callback in a domain set up as the program's: named after the wizard's exe in the
+        /// run folder (the update check compares its answer with that file's version) and reading
+        /// the tests' config. Gives the values the callback stored under the names.
+        /// </summary>
+        private static string[][] AsProgram(CrossAppDomainDelegate callback, params string[] names)
         {
-            var plugins = new PluginManager();
-            var handler = Wizard(plugins);
-            handler.SetWizardPage("Welcome");
-
-            Assert.Equal("#WelcomePage_PageTitle#", handler.PageTitle);
-            Assert.Equal(handler.GetChapters()[0], handler.CurrentChapter);
-            Assert.Equal(ButtonState.Hidden, handler.BackButtonEnabled());
-
-            foreach (var converter in plugins.AvailablePlugins<IConversionPlugin>().ToList())
+            var setup = new AppDomainSetup
             {
-                var ids = converter.Properties.PluginIdentifier.Split(':');
-                plugins.Attach(ids[0], ids[1]);
-                handler.LoadPageSet();
-
-                Assert.All(plugins.Converter.PageSet.Keys, key => Assert.IsNotType<NullPage>(handler.GetPage(key)));
-                Assert.Same(handler.Contents, plugins.Converter.Contents);
+                ApplicationBase = AppDomain.CurrentDomain.BaseDirectory.TrimEnd(Path.DirectorySeparatorChar) + Path.DirectorySeparatorChar,
+                ConfigurationFile = AppDomain.CurrentDomain.SetupInformation.ConfigurationFile
+            };
+            var program = AppDomain.CreateDomain(Path.GetFileName(typeof(WizardForm).Assembly.Location), null, setup);
+            try
+            {
+                program.DoCallBack(callback);
+                return names.Select(n => (string[])program.GetData(n)).ToArray();
             }
+            finally
+            {
+                AppDomain.Unload(program);
+            }
+        }
+
+        /// <summary>The wizard form as Migration.Run builds it, shown on its welcome page.</summary>
+        private static WizardForm Start()
+        {
+            var form = new WizardForm(new WizardHandler(new PluginManager()), "#MigrationTool_BannerTitle#");
+            form.Show();
+            return form;
+        }
+
+        private static void StoreWelcomeChoices()
+        {
+            using (var form = Start())
+            {
+                foreach (var name in new[] { "SourcePluginsCombo", "TargetPluginsCombo" })
+                    AppDomain.CurrentDomain.SetData(name, ((ComboBox)form.Controls.Find(name, true)[0]).Items.Cast<string>().ToArray());
+            }
+        }
+
+        private static void StoreWelcomeWarningAndNext()
+        {
+            using (var form = Start())
+            {
+                var toast = (MessageToast)form.Controls.Find("WelcomePage", true)[0].Controls.Find("messageToast", true)[0];
+                var banner = form.Controls.Find("PageBanner", true)[0];
+                var atStart = new[] { toast.Visible.ToString(), toast.Message, banner.Text };
+                ((Button)form.Controls.Find("nextButton", true)[0]).PerformClick();
+                AppDomain.CurrentDomain.SetData("atStart", atStart);
+                AppDomain.CurrentDomain.SetData("afterNext", new[] { toast.Visible.ToString(), banner.Text });
+            }
+        }
+
+        [Fact]
+        public void Start_OffersTheSources_AndTheTargetsAConverterPairsWithThem()
+        {
+            var choices = AsProgram(StoreWelcomeChoices, "SourcePluginsCombo", "TargetPluginsCombo");
+
+            Assert.Equal(new[] { "Sage 50 Accounting (Canada)" }, choices[0]);
+            Assert.Equal(new[] { "Sage Accounting", "SBC Payroll" }, choices[1]);
+        }
+
+        /// <summary>
+        /// The update check's out-of-date answer (MigrationToolLatestVersion in the tests' config is
+        /// newer than the program): the welcome page warns once, and Next still moves on.
+        /// </summary>
+        [Fact]
+        public void Start_WhenTheUpdateCheckAnswersANewerVersion_WarnsOnceOnTheWelcomePage()
+        {
+            var pages = AsProgram(StoreWelcomeWarningAndNext, "atStart", "afterNext");
+
+            Assert.Equal(new[] { "True", ResourceUtil.GetString("VersionOutOfDate_Warn") }, pages[0].Take(2));
+            Assert.Equal("False", pages[1][0]);
+            Assert.NotEqual(pages[0][2], pages[1][1]);
         }
 
         [Fact]
