@@ -3,15 +3,13 @@
 #    to /windows/fonts/webdings.ttf: File.Exists (which iTextSharp asks first) looks for a file
 #    literally named "C:\windows\fonts\webdings.ttf" in the working directory, and the FileStream
 #    then opens "C:/windows/fonts/webdings.ttf" relative to the working directory. So the run
-#    folder (the working directory of the tests and of start-wizard.sh) gets both names, pointing
-#    at the Debian font.
+#    folder (the working directory of the tests and of start-wizard.sh) gets both names, linked
+#    straight to the Debian font.
 _run="$(cd "$(dirname "${BASH_SOURCE[0]:-$0}")/.." && pwd)/out/run"
-if [ ! -f /windows/fonts/webdings.ttf ]; then
-  mkdir -p /windows/fonts && cp /usr/share/fonts/truetype/dejavu/DejaVuSans.ttf /windows/fonts/webdings.ttf
-fi
+_font=/usr/share/fonts/truetype/dejavu/DejaVuSans.ttf
 mkdir -p "$_run/C:/windows/fonts"
-ln -sf /windows/fonts/webdings.ttf "$_run/C:/windows/fonts/webdings.ttf"
-ln -sf /windows/fonts/webdings.ttf "$_run/C:\\windows\\fonts\\webdings.ttf"
+ln -sf "$_font" "$_run/C:/windows/fonts/webdings.ttf"
+ln -sf "$_font" "$_run/C:\\windows\\fonts\\webdings.ttf"
 # 2) Mono's CryptoConfig lacks the XML-Encryption algorithm name of AES-256
 #    (http://www.w3.org/2001/04/xmlenc#aes256-cbc) that .NET Framework has built in; 002 EncryptXml
 #    writes it and ExportXMLHelper.LoadContent (001 BelviVanImporter, 007 ImportPlugin) cannot
