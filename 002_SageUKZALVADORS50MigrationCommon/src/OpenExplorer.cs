@@ -26,13 +26,14 @@ namespace Sage.UK.ZALVADOR.S50.Migration.Common
             // "/select," opens the parent folder with the file highlighted.
             if (File.Exists(FileOrFolderName))
             {
-                Process.Start("explorer.exe", "/select," + FileOrFolderName);
+                Process.Start("explorer.exe", "/select,\"" + FileOrFolderName + "\"");
                 return;
             }
 
-            // Folders are opened directly. A path that exists as neither does nothing.
+            // Folders are opened directly. A path that exists as neither does nothing. The path is
+            // quoted so that it arrives whole (Mono's argument parsing drops unquoted backslashes).
             if (Directory.Exists(FileOrFolderName))
-                Process.Start("explorer.exe", FileOrFolderName);
+                Process.Start("explorer.exe", "\"" + FileOrFolderName + "\"");
         }
     }
 }

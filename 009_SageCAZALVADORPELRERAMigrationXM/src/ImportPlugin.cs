@@ -23,11 +23,6 @@ namespace Sage.CA.ZALVADOR.PELRERA.Migration.XMLImport
         /// </summary>
         OutputFileNames _fileNames;
 
-        /// <summary>
-        /// Company and output folder the current _fileNames were built for.
-        /// </summary>
-        string _fileNamesKey;
-
         public string SageDataRootPath { get; private set; }
 
         public string PluginIdentifier
@@ -193,15 +188,8 @@ namespace Sage.CA.ZALVADOR.PELRERA.Migration.XMLImport
         public bool SetupImport(string companyName)
         {
             // Depends on SetupMigration having set OutputFolder first. Otherwise the files are
-            // placed under whatever folder is current then. The names are kept while company and
-            // folder stay the same, so the files the pre-migration scan checked are the ones the
-            // run writes.
-            var key = SageMigration.OutputFolder + "\\" + companyName;
-            if (_fileNames == null || _fileNamesKey != key)
-            {
-                _fileNames = new OutputFileNames(companyName, SageMigration.OutputFolder);
-                _fileNamesKey = key;
-            }
+            // placed under whatever folder is current then.
+            _fileNames = new OutputFileNames(companyName, SageMigration.OutputFolder);
 
             return true;
         }

@@ -62,12 +62,12 @@ namespace Sage.CA.ZALVADOR.PELRERA.Migration.XMLImport
 
         public List<string> FilesToCheck()
         {
-            // The detailed report is not checked for being open.
+            // The detailed report and the workbook are not checked for being open.
             return new List<string>()
             {
                 PdfSummary,
                 PdfErrors,
-                WorkbookFile
+                Employees
             };
         }
 
@@ -75,7 +75,7 @@ namespace Sage.CA.ZALVADOR.PELRERA.Migration.XMLImport
         {
             return new List<string>()
             {
-                WorkbookFile
+                Employees
             };
         }
     }

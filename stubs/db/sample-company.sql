@@ -119,17 +119,17 @@ INSERT INTO tEmp VALUES
 -- Documents
 INSERT INTO tInvHdr VALUES
  (1, 1, 1, '2024-02-10', 'SI-1001', NULL, NULL, 0, 101, 210.00, 0, 0, 0, 2.0000, 0, 0, 'CAD', 30, 'Thank you for your business', 0, 0, 0, 0, 0, 0, 0,
-  'Maple Leaf Traders', '25 Queen Street East', 'Toronto ON M5C 1R5', NULL, NULL, NULL),
+  'Maple Leaf Traders', NULL, '25 Queen Street East', 'Toronto ON M5C 1R5', NULL, NULL),
  (2, 1, 2, '2024-03-15', 'SI-1002', NULL, NULL, 0, 103, 392.00, 0, 0, 0, 0, 0, 0, 'CAD', 30, NULL, 1, 0, 0, 0, 0, 0, 0,
-  'Northern Lights Inc.', '800 Granville Street', 'Floor 3', 'Vancouver BC V6Z 1K3', NULL, NULL),
+  'Northern Lights Inc.', NULL, '800 Granville Street', 'Floor 3', 'Vancouver BC V6Z 1K3', NULL),
  (3, 2, 2, '2024-04-10', 'SC-2001', NULL, NULL, 0, 105, -52.50, 0, 0, 0, 0, 0, 0, 'CAD', 30, 'Damaged widget returned', 0, 0, 0, 0, 0, 0, 0,
   NULL, NULL, NULL, NULL, NULL, NULL),
  (4, 3, 2, '2024-04-20', 'SD-3001', NULL, NULL, 0, 106, 21.00, 0, 0, 0, 0, 0, 0, 'CAD', 30, 'Extra handling', 0, 0, 0, 0, 0, 0, 0,
   NULL, NULL, NULL, NULL, NULL, NULL),
  (5, 1, 1, '2024-06-10', 'SI-1003', NULL, NULL, 0, 108, 105.00, 0, 10, 100.00, 0, 0, 0, 'CAD', 30, NULL, 0, 0, 0, 0, 0, 0, 0,
-  'Maple Leaf Traders', '25 Queen Street East', 'Toronto ON M5C 1R5', NULL, NULL, NULL),
+  'Maple Leaf Traders', NULL, '25 Queen Street East', 'Toronto ON M5C 1R5', NULL, NULL),
  (6, 4, 2, '2024-06-20', 'DO-4001', NULL, NULL, 0, 0, 250.00, 0, 0, 0, 0, 0, 0, 'CAD', 30, 'Delivered, to be invoiced', 0, 0, 0, 0, 0, 0, 0,
-  'Northern Lights Inc.', '800 Granville Street', NULL, NULL, NULL, NULL),
+  'Northern Lights Inc.', NULL, '800 Granville Street', NULL, NULL, NULL),
  (11, 11, 1, '2024-01-20', 'PI-501', NULL, NULL, 0, 201, 630.00, 0, 0, 0, 0, 0, 0, 'CAD', 30, NULL, 0, 0, 0, 0, 0, 0, 0,
   NULL, NULL, NULL, NULL, NULL, NULL),
  (12, 11, 2, '2024-03-10', 'PI-502', NULL, NULL, 0, 203, 157.50, 0, 0, 0, 0, 0, 0, 'CAD', 30, 'Office supplies', 0, 0, 0, 0, 0, 0, 0,
@@ -213,8 +213,8 @@ INSERT INTO tVCTranD VALUES
  (28, 16, 6, '2024-04-30', -100.00, 1004, 207, 0);
 
 INSERT INTO tOrdPrePay VALUES
- (1, 0, 1, 'SO-11', 1, '2024-05-20', 2, 1, 'D-1', 'VISA', 100.00, 107, 1060),
- (2, 1, 2, 'PO-7', 1, '2024-06-01', 1, 1, 'PP-1', '1003', 300.00, 206, 1060);
+ (1, 0, 1, 'SO-11', 1, '2024-05-20', 3, 1, 'D-1', 'VISA', 100.00, 107, 1060),
+ (2, 1, 2, 'PO-7', 1, '2024-06-01', 2, 1, 'PP-1', '1003', 300.00, 206, 1060);
 
 -- Journal entries: 1-99 general journal, 101-199 sales and receipts, 201-299 purchases and payments.
 INSERT INTO tJourEnt VALUES

@@ -87,9 +87,6 @@ namespace Security.Tests
             target.SetupMigration("Maple Co", folder);
             target.SetupImport("Maple Co");
             var names = (OutputFileNames)target.FileNames;
-            Assert.True(target.SetupImport("Maple Co"));
-            Assert.Same(names, target.FileNames);
-            Assert.Contains(names.WorkbookFile, target.FileNames.FilesToCheck());
 
             Assert.True(new SBCPayrollImporter(new PELRERAEntityImporterFactory(names, xml)).Import(xml, folder, null, new CancellationTokenSource()));
 

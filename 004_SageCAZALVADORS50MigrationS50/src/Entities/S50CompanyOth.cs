@@ -25,10 +25,10 @@ namespace Sage.CA.ZALVADOR.S50.Migration.S50.Entities
         /// These are stored as indexes into a list of formats, not as format strings.
         /// </summary>
         [Field("nShortFmt")]
-        public int? ShortDateFormatIndex { get; set; }
+        public int ShortDateFormatIndex { get; set; }
 
         [Field("nShortSep")]
-        public int? ShortSeparatorIndex { get; set; }
+        public int ShortSeparatorIndex { get; set; }
 
         public Query GetDefaultQuery()
         {

@@ -80,8 +80,8 @@ namespace Sage.CA.ZALVADOR.S50.Migration.S50.Pages
             RecordsScanner.Instance.GetSingleEntity<S50CompanyOth>(ref compOth);
             // -1 marks a company record that was not found; it is passed to GetShortDateFormat as
             // it stands.
-            int DateFormatIndex = (compOth != null) ? compOth.ShortDateFormatIndex ?? -1 : -1;
-            int DateSeperatorIndex = (compOth != null) ? compOth.ShortSeparatorIndex ?? -1 : -1;
+            int DateFormatIndex = (compOth != null) ? compOth.ShortDateFormatIndex : -1;
+            int DateSeperatorIndex = (compOth != null) ? compOth.ShortSeparatorIndex : -1;
 
             dtpOBDate.CustomFormat = Utility.GetShortDateFormat(DateFormatIndex, DateSeperatorIndex);
             DateTime? earliestTxnDate = RecordsScanner.Instance.ScanEarliestTxnDate();
@@ -251,10 +251,12 @@ namespace Sage.CA.ZALVADOR.S50.Migration.S50.Pages
                 mapper.ApplyDefaultMapping();
             }
 
+            // Mono stores a combo pick as its Description, which several questions share.
             foreach (DataGridViewRow row in MappingGrid.Rows)
             {
                 mapper.UpdateMapping(mapper.FixedList.FirstOrDefault(item => item.Key == (string)row.Tag),
-                         mapper.OptionList.FirstOrDefault(item => item.Key == (string)row.Cells["options"].Value));
+                         mapper.OptionList.FirstOrDefault(item => item.Key == (string)row.Cells["options"].Value
+                             || item.Description == (string)row.Cells["options"].Value && item.TagValue("QuestionType") == (string)row.Tag));
             }
 
             return base.OnNextClick();

@@ -17,9 +17,10 @@ namespace Sage.CA.ZALVADOR.S50.Migration.S50.Pages
         {
             InitializeComponent();
             lblError.Visible = false;
-            // Default output folder is "Sage Cloud Migration" under the Public Documents folder.
-            DefaultFolder = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.CommonDocuments),
-                        "Sage Cloud Migration");
+            // Default output folder is "Sage Cloud Migration" under the Public Documents folder
+            // (Mono has none and gives "", so the folder is made absolute).
+            DefaultFolder = Path.GetFullPath(Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.CommonDocuments),
+                        "Sage Cloud Migration"));
         }
 
         public override bool OnNextClick()

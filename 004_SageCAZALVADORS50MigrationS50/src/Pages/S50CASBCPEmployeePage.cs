@@ -48,11 +48,10 @@ namespace Sage.CA.ZALVADOR.S50.Migration.S50.Pages
             RecordsScanner.Instance.GetSingleEntity<S50CompanyOth>(ref oth, null);
             if (oth != null)
             {
-                // A missing date or separator setting falls back to -1, and the same -1 pair is
-                // used when no company record is found, so FormatDate always receives defined
-                // indexes.
-                m_dateFormat = oth.ShortDateFormatIndex ?? -1;
-                m_sepFormat = oth.ShortSeparatorIndex ?? -1;
+                // The -1 pair is used when no company record is found, so FormatDate always
+                // receives defined indexes.
+                m_dateFormat = oth.ShortDateFormatIndex;
+                m_sepFormat = oth.ShortSeparatorIndex;
             }
             else
             {
@@ -86,7 +85,9 @@ namespace Sage.CA.ZALVADOR.S50.Migration.S50.Pages
         private void SetupGrid()
         {
             // Columns are rebuilt on every page entry; the cell handlers rely on this fixed order,
-            // with the checkbox at 0 and the two dates at 3 and 5.
+            // with the checkbox at 0 and the two dates at 3 and 5. Mono rebinds the same list only
+            // after the source was cleared.
+            MappingGrid.DataSource = null;
             MappingGrid.Columns.Clear();
             MappingGrid.AutoGenerateColumns = false;
 
@@ -289,6 +290,9 @@ namespace Sage.CA.ZALVADOR.S50.Migration.S50.Pages
                         MappingGrid.Rows[e.RowIndex].Cells[0].Value = true;
                     }
                 }
+                // Mono puts the check box cell in edit mode and toggles it on the click itself;
+                // the edit is dropped so the value set above is the one that stands.
+                MappingGrid.CancelEdit();
                 MappingGrid.RefreshEdit(); 
             }
             ValidateGrid();
