@@ -119,15 +119,15 @@ INSERT INTO tEmp VALUES
 -- Documents
 INSERT INTO tInvHdr VALUES
  (1, 1, 1, '2024-02-10', 'SI-1001', NULL, NULL, 0, 101, 210.00, 0, 0, 0, 2.0000, 0, 0, 'CAD', 30, 'Thank you for your business', 0, 0, 0, 0, 0, 0, 0,
-  'Maple Leaf Traders', NULL, '25 Queen Street East', 'Toronto ON M5C 1R5', NULL, NULL),
+  'Maple Leaf Traders', NULL, '25 Queen Street East', 'Toronto, ON M5C 1R5', NULL, NULL),
  (2, 1, 2, '2024-03-15', 'SI-1002', NULL, NULL, 0, 103, 392.00, 0, 0, 0, 0, 0, 0, 'CAD', 30, NULL, 1, 0, 0, 0, 0, 0, 0,
-  'Northern Lights Inc.', NULL, '800 Granville Street', 'Floor 3', 'Vancouver BC V6Z 1K3', NULL),
+  'Northern Lights Inc.', NULL, '800 Granville Street', 'Floor 3', 'Vancouver, BC V6Z 1K3', NULL),
  (3, 2, 2, '2024-04-10', 'SC-2001', NULL, NULL, 0, 105, -52.50, 0, 0, 0, 0, 0, 0, 'CAD', 30, 'Damaged widget returned', 0, 0, 0, 0, 0, 0, 0,
   NULL, NULL, NULL, NULL, NULL, NULL),
  (4, 3, 2, '2024-04-20', 'SD-3001', NULL, NULL, 0, 106, 21.00, 0, 0, 0, 0, 0, 0, 'CAD', 30, 'Extra handling', 0, 0, 0, 0, 0, 0, 0,
   NULL, NULL, NULL, NULL, NULL, NULL),
  (5, 1, 1, '2024-06-10', 'SI-1003', NULL, NULL, 0, 108, 105.00, 0, 10, 100.00, 0, 0, 0, 'CAD', 30, NULL, 0, 0, 0, 0, 0, 0, 0,
-  'Maple Leaf Traders', NULL, '25 Queen Street East', 'Toronto ON M5C 1R5', NULL, NULL),
+  'Maple Leaf Traders', NULL, '25 Queen Street East', 'Toronto, ON M5C 1R5', NULL, NULL),
  (6, 4, 2, '2024-06-20', 'DO-4001', NULL, NULL, 0, 0, 250.00, 0, 0, 0, 0, 0, 0, 'CAD', 30, 'Delivered, to be invoiced', 0, 0, 0, 0, 0, 0, 0,
   'Northern Lights Inc.', NULL, '800 Granville Street', NULL, NULL, NULL),
  (11, 11, 1, '2024-01-20', 'PI-501', NULL, NULL, 0, 201, 630.00, 0, 0, 0, 0, 0, 0, 'CAD', 30, NULL, 0, 0, 0, 0, 0, 0, 0,

@@ -155,5 +155,43 @@ namespace Security.Tests
             Assert.Equal(page.PageTitle, title);
             Assert.Contains("The company has no employees to migrate.", ((MessageToast)page.Controls.Find("mtErrorMsg", true)[0]).Message);
         }
+
+        [Fact]
+        public void EmployeeUntickedWithAClick_StaysUntickedAcrossBackAndNext_AndIsLeftOutOfTheWorkbook()
+        {
+            PluginManager plugins;
+            var wizard = _fx.Wizard("SBC Payroll", _fx.SampleCompany, out plugins);
+            _fx.Open(_fx.SampleCompany);
+            _fx.Visit(wizard, S50PageName.PAGE_SETTING1);
+            _fx.Visit(wizard, S50PageName.PAGE_PELRERA_EMPLOYEE);
+            var page = _fx.Page(wizard, S50PageName.PAGE_PELRERA_EMPLOYEE);
+            var grid = (DataGridView)page.Controls.Find("MappingGrid", true)[0];
+            // A click on George Patel's box, in the order the grid raises its events for it.
+            foreach (var raise in new[] { "OnCellClick", "OnCellContentClick" })
+                typeof(DataGridView).GetMethod(raise, System.Reflection.BindingFlags.Instance | System.Reflection.BindingFlags.NonPublic).Invoke(grid, new object[] { new DataGridViewCellEventArgs(0, 1) });
+            Assert.False((bool)grid.Rows[1].Cells[0].EditedFormattedValue);
+
+            _fx.Visit(wizard, S50PageName.PAGE_PELRERA_EMPLOYEE);
+            Assert.Equal(new object[] { true, false, true, false }, grid.Rows.Cast<DataGridViewRow>().Select(r => r.Cells[0].Value));
+            Assert.True(page.OnNextClick());
+            var output = Path.Combine(Path.GetTempPath(), "payroll-untick-" + Guid.NewGuid().ToString("N"));
+            _fx.Page(wizard, S50PageName.PAGE_OUTPUT_FOLDER).Controls.Find("txtOutputFolder", true)[0].Text = output;
+            wizard.Contents.AddContent(_fx.Page(wizard, S50PageName.PAGE_OUTPUT_FOLDER).GetContent());
+            var progress = new UpdateProgress();
+            progress.PrepareControls(new ProgressBar(), new Label());
+            Assert.True(plugins.Source.Export(wizard.Contents, progress, new CancellationTokenSource()));
+            plugins.Converter.Contents = wizard.Contents;
+            Assert.True(plugins.Converter.SetupImport(plugins.Converter.Contents));
+            Assert.True(plugins.Converter.Import(progress, new CancellationTokenSource()));
+
+            using (var document = SpreadsheetDocument.Open(((OutputFileNames)plugins.Target.FileNames).WorkbookFile, false))
+            {
+                var strings = document.WorkbookPart.SharedStringTablePart.SharedStringTable.Elements<SharedStringItem>().Select(s => s.InnerText).ToList();
+                Assert.Contains("Fiona", strings);
+                Assert.Contains("Hannah", strings);
+                Assert.DoesNotContain("George", strings);
+            }
+            Directory.Delete(output, true);
+        }
     }
 }

@@ -282,5 +282,34 @@ namespace Security.Tests
             Assert.Equal(new[] { "Fiona Gallagher", "George Patel", "Hannah Lee" }, exported.SelectNodes("/CompanyMigration/Employees/Employee").Cast<XmlElement>().Select(e => e.GetAttribute("Name")));
             Assert.Null(exported.SelectSingleNode("/CompanyMigration/GLAccounts"));
         }
+
+        [Fact]
+        public void OptionsAnswer_PickedInTheGrid_ReachesTheExport()
+        {
+            PluginManager plugins;
+            var wizard = _fx.Wizard(BelviVan, _fx.SampleCompany, out plugins);
+            _fx.Open(_fx.SampleCompany);
+            foreach (var key in new[] { S50PageName.PAGE_SETTING1, S50PageName.PAGE_SETTING2, S50PageName.PAGE_OPTION, S50PageName.PAGE_MAPPING_TAX,
+                S50PageName.PAGE_MAPPING_ACT_CATEGORY, S50PageName.PAGE_MAPPING_CONTROL_ACT, S50PageName.PAGE_MAPPING_DEFAULT_ACT })
+            {
+                _fx.Visit(wizard, key);
+                // Mono's drop-down cell holds a pick as the answer's text.
+                if (key == S50PageName.PAGE_OPTION)
+                    ((DataGridView)_fx.Page(wizard, key).Controls.Find("MappingGrid", true)[0]).Rows.Cast<DataGridViewRow>()
+                        .Single(r => (string)r.Tag == "Customer").Cells["options"].Value = "Leave out inactive records";
+                Assert.True(_fx.Page(wizard, key).OnNextClick());
+            }
+            var output = Path.Combine(Path.GetTempPath(), "sage50ca-options-" + Guid.NewGuid().ToString("N"));
+            _fx.Page(wizard, S50PageName.PAGE_OUTPUT_FOLDER).Controls.Find("txtOutputFolder", true)[0].Text = output;
+            wizard.Contents.AddContent(_fx.Page(wizard, S50PageName.PAGE_OUTPUT_FOLDER).GetContent());
+            var progress = new UpdateProgress();
+            progress.PrepareControls(new ProgressBar(), new Label());
+
+            Assert.True(plugins.Source.Export(wizard.Contents, progress, new CancellationTokenSource()));
+
+            var customers = new ExportXMLHelper().LoadContent(Path.Combine(output, "Sample Company.xml")).SelectNodes("/CompanyMigration/ContactDetails/CustomerContact");
+            Directory.Delete(output, true);
+            Assert.Equal(new[] { "Maple Leaf Traders", "Northern Lights Inc." }, customers.Cast<XmlElement>().Select(e => e.Attributes["BusinessName"]?.Value ?? e["BusinessName"]?.InnerText));
+        }
     }
 }

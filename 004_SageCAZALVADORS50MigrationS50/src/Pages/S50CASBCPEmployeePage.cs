@@ -97,6 +97,8 @@ namespace Sage.CA.ZALVADOR.S50.Migration.S50.Pages
             MappingGrid.Columns[0].ValueType = typeof(bool);
             MappingGrid.Columns[0].Width = 50;
              MappingGrid.Columns[0].DataPropertyName = "Selected";
+            // MappingGrid_CellClick sets the tick; Mono would also toggle an editable box itself.
+            MappingGrid.Columns[0].ReadOnly = true;
 
             MappingGrid.Columns.Add("EmployeeName", ResourceUtil.GetString("#EmployeePage_ColumnHeader_Name#"));
             MappingGrid.Columns[1].Width = 160;
@@ -290,9 +292,6 @@ namespace Sage.CA.ZALVADOR.S50.Migration.S50.Pages
                         MappingGrid.Rows[e.RowIndex].Cells[0].Value = true;
                     }
                 }
-                // Mono puts the check box cell in edit mode and toggles it on the click itself;
-                // the edit is dropped so the value set above is the one that stands.
-                MappingGrid.CancelEdit();
                 MappingGrid.RefreshEdit(); 
             }
             ValidateGrid();
