@@ -48,11 +48,10 @@ namespace Sage.CA.ZALVADOR.S50.Migration.S50.Pages
             RecordsScanner.Instance.GetSingleEntity<S50CompanyOth>(ref oth, null);
             if (oth != null)
             {
-                // A missing date or separator setting falls back to -1, and the same -1 pair is
-                // used when no company record is found, so FormatDate always receives defined
-                // indexes.
-                m_dateFormat = oth.ShortDateFormatIndex ?? -1;
-                m_sepFormat = oth.ShortSeparatorIndex ?? -1;
+                // The -1 pair is used when no company record is found, so FormatDate always
+                // receives defined indexes.
+                m_dateFormat = oth.ShortDateFormatIndex;
+                m_sepFormat = oth.ShortSeparatorIndex;
             }
             else
             {
@@ -86,7 +85,9 @@ namespace Sage.CA.ZALVADOR.S50.Migration.S50.Pages
         private void SetupGrid()
         {
             // Columns are rebuilt on every page entry; the cell handlers rely on this fixed order,
-            // with the checkbox at 0 and the two dates at 3 and 5.
+            // with the checkbox at 0 and the two dates at 3 and 5. Mono rebinds the same list only
+            // after the source was cleared.
+            MappingGrid.DataSource = null;
             MappingGrid.Columns.Clear();
             MappingGrid.AutoGenerateColumns = false;
 
@@ -96,6 +97,8 @@ namespace Sage.CA.ZALVADOR.S50.Migration.S50.Pages
             MappingGrid.Columns[0].ValueType = typeof(bool);
             MappingGrid.Columns[0].Width = 50;
              MappingGrid.Columns[0].DataPropertyName = "Selected";
+            // MappingGrid_CellClick sets the tick; Mono would also toggle an editable box itself.
+            MappingGrid.Columns[0].ReadOnly = true;
 
             MappingGrid.Columns.Add("EmployeeName", ResourceUtil.GetString("#EmployeePage_ColumnHeader_Name#"));
             MappingGrid.Columns[1].Width = 160;
