@@ -29,6 +29,7 @@ namespace Sage50UkImport
             SageMigration.SageDataRootPath = dataRoot;
 
             ITargetPlugin target = new ImportPlugin();
+            SageMigration.DestinationProductName = target.Properties.PluginShortName;
             var import = target.AsImportPlugin();
             target.SetupImport("Kingsbridge Garden Supplies");
             var files = (OutputFileNames)target.FileNames;
