@@ -14,7 +14,9 @@ using Sage.CA.ZALVADOR.S1.Migration.XMLImport;
 using Sage.CA.ZALVADOR.S1.Migration.XMLImport.Validation;
 using Sage.CA.ZALVADOR.S1.Migration.XMLImport.Attributes;
 using Sage.CA.ZALVADOR.S1.Migration.XMLImport.Helper;
+using Sage.CA.ZALVADOR.S1.Migration.XMLImport.DAL;
 
+using SODAL = Sage.CA.ZALVADOR.S1.Migration.XMLImport.DAL;
 using Contact = Sage.CA.ZALVADOR.S1.Migration.XMLImport.Entities.Contact;
 
 namespace Sage.Migration.Convert.S50_CA_To_Garnezo_CA

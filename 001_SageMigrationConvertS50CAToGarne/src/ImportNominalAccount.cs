@@ -10,6 +10,7 @@ using Sage.UK.ZALVADOR.Migration.Wizard;
 using Sage.CA.ZALVADOR.S1.Migration.XMLImport.Resources;
 using Sage.UK.ZALVADOR.S50.Migration.Common;
 using Sage.CA.ZALVADOR.S1.Migration.XMLImport.Helper;
+using Sage.CA.ZALVADOR.S1.Migration.XMLImport.Utility;
 using Sage.CA.ZALVADOR.S50.Migration.S50.Helper;
 using Sage.CA.ZALVADOR.S50.Migration.S50;
 using Sage.Migration.Convert.S50_CA_To_Garnezo_CA.Importers;

@@ -7,6 +7,7 @@ using System.Xml;
 using System.Xml.Linq;
 using log4net;
 using Ninject;
+using Sage.UK.ZALVADOR.S50.Migration.Common.ExportBridge;
 
 namespace Sage.UK.ZALVADOR.S50.Migration.Common
 {

@@ -1,5 +1,6 @@
 using System.Linq;
 using Sage.UK.ZALVADOR.S50.Migration.Common.Contracts;
+using Sage.UK.ZALVADOR.S50.Migration.Common.PdfReports;
 
 namespace Sage.UK.ZALVADOR.S50.Migration.Common
 {

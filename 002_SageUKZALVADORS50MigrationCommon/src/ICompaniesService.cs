@@ -2,6 +2,7 @@ using System.Collections.Generic;
 
 using System.Threading.Tasks;
 
+using Sage.UK.ZALVADOR.S50.Migration.Common.Sage50;
 
 namespace Sage.UK.ZALVADOR.S50.Migration.Common
 {

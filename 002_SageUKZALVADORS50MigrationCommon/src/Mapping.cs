@@ -3,6 +3,8 @@ using System.Globalization;
 using System.Xml;
 using System.Xml.Linq;
 using System.Xml.XPath;
+using Sage.UK.ZALVADOR.S50.Migration.Common.CodeMapping;
+using Sage.UK.ZALVADOR.S50.Migration.Common.CodeMapping.Sage50;
 
 // ReSharper disable once CheckNamespace
 namespace Sage.UK.ZALVADOR.S50.Migration.Common

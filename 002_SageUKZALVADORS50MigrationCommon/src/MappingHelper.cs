@@ -1,5 +1,11 @@
 using System;
 using System.Collections.Generic;
+using Sage.UK.ZALVADOR.S50.Migration.Departments;
+using Sage.UK.ZALVADOR.S50.Migration.CustomersSuppliers;
+using Sage.UK.ZALVADOR.S50.Migration.OpeningBalances;
+using Sage.UK.ZALVADOR.S50.Migration.Transactions;
+using Sage.UK.ZALVADOR.S50.Migration.Employees;
+using Sage.UK.ZALVADOR.S50.Migration.Contracts;
 
 namespace Sage.UK.ZALVADOR.S50.Migration.Common {
   public static class MappingHelper {

@@ -6,6 +6,7 @@ using Sage.UK.ZALVADOR.S50.Migration.Common;
 using Sage.UK.ZALVADOR.S50.Migration.Common.Contracts;
 using Sage.UK.ZALVADOR.S50.Migration.Common.Resources;
 using Sage.UK.ZALVADOR.S50.Migration.Common.XML;
+using Sage.UK.ZALVADOR.S50.Migration.Wizard.Properties;
 using Sage.UK.ZALVADOR.Migration.Wizard.Properties;
 
 namespace Sage.CA.ZALVADOR.PELRERA.Migration.XMLImport

@@ -1,9 +1,11 @@
 using Sage.CA.ZALVADOR.S1.Migration.XMLImport.Entities;
 using Sage.CA.ZALVADOR.S1.Migration.XMLImport.Serialization;
 using Sage.CA.ZALVADOR.S50.Migration.S50.Entities.XmlObjects;
+using Sage.CA.ZALVADOR.Migration.Wizard.Converters;
 using Sage.CA.ZALVADOR.S50.Migration.S50.Entities;
 using Sage.UK.ZALVADOR.S50.Migration.Common;
 using Sage.UK.ZALVADOR.S50.Migration.Common.Resources;
+using Sage.CA.ZALVADOR.Migration.Wizard.Model;
 using System;
 using System.Collections.Generic;
 using System.Linq;

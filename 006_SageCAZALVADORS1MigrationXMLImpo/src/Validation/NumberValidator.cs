@@ -6,6 +6,7 @@ using Sage.CA.ZALVADOR.S1.Migration.XMLImport.Attributes;
 using Sage.CA.ZALVADOR.S1.Migration.XMLImport.Helper;
 using Sage.UK.ZALVADOR.S50.Migration.Common;
 using Sage.UK.ZALVADOR.S50.Migration.Common.Resources;
+using Sage.UK.ZALVADOR.Migration.Wizard.Diagnostics;
 
 namespace Sage.CA.ZALVADOR.S1.Migration.XMLImport.Validation
 {

@@ -1,3 +1,4 @@
+using Sage.UK.ZALVADOR.ELRIVEX.Migration.Common.Resources;
 using Sage.UK.ZALVADOR.S50.Migration.Common.Resources;
 using System;
 using System.Collections.Generic;

@@ -5,6 +5,8 @@ using System.Drawing;
 using System.Linq;
 using System.Windows.Forms;
 using System.Xml.Linq;
+using Sage.UK.ZALVADOR.ELRIVEX.Migration.Common.Messages;
+using Sage.UK.ZALVADOR.ELRIVEX.Migration.Common.Resources;
 using Sage.UK.ZALVADOR.S50.Migration.Common.Resources;
 
 
