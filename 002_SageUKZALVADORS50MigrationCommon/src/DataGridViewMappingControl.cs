@@ -45,6 +45,7 @@ namespace Sage.UK.ZALVADOR.S50.Migration.Common
             Grid.CurrentCellDirtyStateChanged += OnCurrentCellDirtyStateChanged;
             Grid.CellToolTipTextNeeded += OnCellToolTipTextNeeded;
             Grid.EditingControlShowing += OnEditingControlShowing;
+            Grid.CellFormatting += OnCellFormatting;
             Grid.ShowCellToolTips = true; // Enable tool tip
             EnableCBToolTip = true;
         }
@@ -59,6 +60,19 @@ namespace Sage.UK.ZALVADOR.S50.Migration.Common
                // Value is dereferenced with no null check, so a cell with no value throws here.
                e.ToolTipText = Grid.Rows[e.RowIndex].Cells[e.ColumnIndex].Value.ToString();
             }
+        }
+
+        /// <summary>
+        /// Shows the option's Description for a combo cell's Key, as Windows does; Mono shows the Key
+        /// in a cell not being edited.
+        /// </summary>
+        private void OnCellFormatting(object sender, DataGridViewCellFormattingEventArgs e)
+        {
+            var lCell = e.RowIndex < 0 || e.ColumnIndex != OptionItems ? null : Grid.Rows[e.RowIndex].Cells[e.ColumnIndex] as DataGridViewComboBoxCell;
+            var lOption = (lCell?.DataSource as IEnumerable<IIndexItem>)?.FirstOrDefault(item => item.Key == e.Value as string);
+            if (lOption == null) return;
+            e.Value = lOption.Description;
+            e.FormattingApplied = true;
         }
 
         public void Clear()
@@ -393,6 +407,7 @@ namespace Sage.UK.ZALVADOR.S50.Migration.Common
             Grid.CurrentCellDirtyStateChanged -= OnCurrentCellDirtyStateChanged;
             Grid.CellToolTipTextNeeded -= OnCellToolTipTextNeeded;
             Grid.EditingControlShowing -= OnEditingControlShowing;
+            Grid.CellFormatting -= OnCellFormatting;
         }
 
         #endregion
