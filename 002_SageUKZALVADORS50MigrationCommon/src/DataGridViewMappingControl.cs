@@ -64,11 +64,11 @@ namespace Sage.UK.ZALVADOR.S50.Migration.Common
 
         /// <summary>
         /// Shows the option's Description for a combo cell's Key, as Windows does; Mono shows the Key
-        /// in a cell not being edited.
+        /// in a cell not being edited. Also the CellFormatting handler of 004's options grid.
         /// </summary>
-        private void OnCellFormatting(object sender, DataGridViewCellFormattingEventArgs e)
+        public static void OnCellFormatting(object sender, DataGridViewCellFormattingEventArgs e)
         {
-            var lCell = e.RowIndex < 0 || e.ColumnIndex != OptionItems ? null : Grid.Rows[e.RowIndex].Cells[e.ColumnIndex] as DataGridViewComboBoxCell;
+            var lCell = e.RowIndex < 0 || e.ColumnIndex < 0 ? null : ((DataGridView)sender).Rows[e.RowIndex].Cells[e.ColumnIndex] as DataGridViewComboBoxCell;
             var lOption = (lCell?.DataSource as IEnumerable<IIndexItem>)?.FirstOrDefault(item => item.Key == e.Value as string);
             if (lOption == null) return;
             e.Value = lOption.Description;

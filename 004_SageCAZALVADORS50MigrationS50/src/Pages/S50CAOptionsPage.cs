@@ -35,7 +35,7 @@ namespace Sage.CA.ZALVADOR.S50.Migration.S50.Pages
         public S50CAOptionsPage()
         {
             InitializeComponent();
-            MappingGrid.CellFormatting += MappingGrid_CellFormatting;
+            MappingGrid.CellFormatting += DataGridViewMappingControl.OnCellFormatting;
             PageTitle = "#OptionsPage_PageTitle#";
             SetupModel();
             mtInfor.Visible = true;
@@ -208,19 +208,6 @@ namespace Sage.CA.ZALVADOR.S50.Migration.S50.Pages
             }
 
             MappingGrid.ClearSelection();
-        }
-
-        /// <summary>
-        /// Shows the option's Description for a combo cell's Key, as Windows does; Mono shows the Key
-        /// in a cell not being edited.
-        /// </summary>
-        private void MappingGrid_CellFormatting(object sender, DataGridViewCellFormattingEventArgs e)
-        {
-            var cell = e.RowIndex < 0 || e.ColumnIndex < 0 ? null : MappingGrid.Rows[e.RowIndex].Cells[e.ColumnIndex] as DataGridViewComboBoxCell;
-            var option = (cell?.DataSource as IEnumerable<IIndexItem>)?.FirstOrDefault(item => item.Key == e.Value as string);
-            if (option == null) return;
-            e.Value = option.Description;
-            e.FormattingApplied = true;
         }
 
         /// <summary>
