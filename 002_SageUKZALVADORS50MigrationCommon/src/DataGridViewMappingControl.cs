@@ -46,6 +46,7 @@ namespace Sage.UK.ZALVADOR.S50.Migration.Common
             Grid.CellToolTipTextNeeded += OnCellToolTipTextNeeded;
             Grid.EditingControlShowing += OnEditingControlShowing;
             Grid.CellFormatting += OnCellFormatting;
+            Grid.EditingControlShowing += OnComboEditingControlShowing;
             Grid.ShowCellToolTips = true; // Enable tool tip
             EnableCBToolTip = true;
         }
@@ -73,6 +74,17 @@ namespace Sage.UK.ZALVADOR.S50.Migration.Common
             if (lOption == null) return;
             e.Value = lOption.Description;
             e.FormattingApplied = true;
+        }
+
+        /// <summary>
+        /// Starts the editing combo on the cell's current choice, as Windows does; Mono's starts on its
+        /// first item, which leaving the cell then stores. Also a handler of 004's options grid.
+        /// </summary>
+        public static void OnComboEditingControlShowing(object sender, DataGridViewEditingControlShowingEventArgs e)
+        {
+            var lComboBox = e.Control as ComboBox;
+            if (lComboBox == null) return;
+            lComboBox.SelectedIndex = lComboBox.FindStringExact(((DataGridView)sender).CurrentCell.FormattedValue as string);
         }
 
         public void Clear()
@@ -408,6 +420,7 @@ namespace Sage.UK.ZALVADOR.S50.Migration.Common
             Grid.CellToolTipTextNeeded -= OnCellToolTipTextNeeded;
             Grid.EditingControlShowing -= OnEditingControlShowing;
             Grid.CellFormatting -= OnCellFormatting;
+            Grid.EditingControlShowing -= OnComboEditingControlShowing;
         }
 
         #endregion

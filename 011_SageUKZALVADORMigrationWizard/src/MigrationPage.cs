@@ -183,11 +183,11 @@ namespace Sage.UK.ZALVADOR.Migration.Wizard
         {
             if (!Handler.Finished())
             {
-                // Answering No cancels the close; once the wizard reports finished the form closes
+                // Any answer but Yes cancels the close; once the wizard reports finished the form closes
                 // without asking.
                 e.Cancel = MessageBox.Show(ResourceUtil.GetString("ConfirmExit_Msg"),
                                            ResourceUtil.GetString("ConfirmExit_Caption"),
-                                           MessageBoxButtons.YesNo, MessageBoxIcon.Asterisk) == DialogResult.No;
+                                           MessageBoxButtons.YesNo, MessageBoxIcon.Asterisk) != DialogResult.Yes;
             }
         }
 

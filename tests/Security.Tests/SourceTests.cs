@@ -296,6 +296,26 @@ namespace Security.Tests
         }
 
         [Fact]
+        public void OptionsDropDown_LeftWithoutAPick_KeepsItsAnswer()
+        {
+            var wizard = _fx.Wizard(BelviVan, _fx.SampleCompany, out _);
+            _fx.Open(_fx.SampleCompany);
+            _fx.Visit(wizard, S50PageName.PAGE_SETTING1);
+            _fx.Visit(wizard, S50PageName.PAGE_OPTION);
+            var grid = (DataGridView)_fx.Page(wizard, S50PageName.PAGE_OPTION).Controls.Find("MappingGrid", true)[0];
+            using (var form = new Form())
+            {
+                form.Controls.Add(_fx.Page(wizard, S50PageName.PAGE_OPTION));
+                form.Show();
+                var inventory = grid.Rows.Cast<DataGridViewRow>().Single(r => (string)r.Tag == "Inventory").Cells["options"];
+                grid.CurrentCell = inventory;
+                grid.CurrentCell = grid.Rows[0].Cells["options"];
+
+                Assert.Equal("Include all records", inventory.FormattedValue);
+            }
+        }
+
+        [Fact]
         public void OptionsAnswer_PickedInTheGrid_ReachesTheExport()
         {
             PluginManager plugins;

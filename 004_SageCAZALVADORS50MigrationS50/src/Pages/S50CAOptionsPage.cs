@@ -36,6 +36,7 @@ namespace Sage.CA.ZALVADOR.S50.Migration.S50.Pages
         {
             InitializeComponent();
             MappingGrid.CellFormatting += DataGridViewMappingControl.OnCellFormatting;
+            MappingGrid.EditingControlShowing += DataGridViewMappingControl.OnComboEditingControlShowing;
             PageTitle = "#OptionsPage_PageTitle#";
             SetupModel();
             mtInfor.Visible = true;
