@@ -5,6 +5,7 @@
 using System;
 using System.IO;
 using System.Linq;
+using System.Xml.Linq;
 using Sage.UK.ZALVADOR.S50.Migration.Common;
 using Sage.UK.ZALVADOR.S50.Migration.Common.Contracts;
 using Sage.UK.ZALVADOR.S50.Migration.XMLImport;
@@ -31,7 +32,7 @@ namespace Sage50UkImport
             ITargetPlugin target = new ImportPlugin();
             SageMigration.DestinationProductName = target.Properties.PluginShortName;
             var import = target.AsImportPlugin();
-            target.SetupImport("Kingsbridge Garden Supplies");
+            target.SetupImport((string)XDocument.Load(middleGroundFile).Descendants("SetupData").Elements("Name").First());
             var files = (OutputFileNames)target.FileNames;
             var companyPath = Path.GetDirectoryName(files.PdfSummary);
 
