@@ -32,7 +32,7 @@ namespace Sage50UkImport
             ITargetPlugin target = new ImportPlugin();
             SageMigration.DestinationProductName = target.Properties.PluginShortName;
             var import = target.AsImportPlugin();
-            target.SetupImport((string)XDocument.Load(middleGroundFile).Descendants("SetupData").Elements("Name").First());
+            target.SetupImport((string)XDocument.Load(middleGroundFile).Descendants("ExportSummary").Elements("CompanyName").First());
             var files = (OutputFileNames)target.FileNames;
             var companyPath = Path.GetDirectoryName(files.PdfSummary);
 
