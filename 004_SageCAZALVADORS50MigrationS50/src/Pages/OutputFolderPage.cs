@@ -83,13 +83,13 @@ namespace Sage.CA.ZALVADOR.S50.Migration.S50.Pages
             this.txtOutputFolder.Font = new System.Drawing.Font("Segoe UI", 9F);
             this.txtOutputFolder.Location = new System.Drawing.Point(40, 80);
             this.txtOutputFolder.Name = "txtOutputFolder";
-            this.txtOutputFolder.Size = new System.Drawing.Size(600, 23);
+            this.txtOutputFolder.Size = new System.Drawing.Size(526, 23);
             this.txtOutputFolder.TabIndex = 2;
 
             this.btnBrowse.BackColor = System.Drawing.Color.FromArgb(((int)(((byte)(37)))), ((int)(((byte)(91)))), ((int)(((byte)(199)))));
             this.btnBrowse.FlatStyle = System.Windows.Forms.FlatStyle.Flat;
             this.btnBrowse.ForeColor = System.Drawing.Color.White;
-            this.btnBrowse.Location = new System.Drawing.Point(650, 79);
+            this.btnBrowse.Location = new System.Drawing.Point(572, 79);
             this.btnBrowse.Name = "btnBrowse";
             this.btnBrowse.Size = new System.Drawing.Size(90, 25);
             this.btnBrowse.TabIndex = 3;
