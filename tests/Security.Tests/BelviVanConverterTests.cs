@@ -9,6 +9,7 @@ using System.Windows.Forms;
 using Newtonsoft.Json.Linq;
 using Sage.CA.ZALVADOR.S50.Migration.S50.Model;
 using Sage.CA.ZALVADOR.S50.Migration.S50.Pages;
+using Sage.Migration.Convert.S50_CA_To_Garnezo_CA.Importers;
 using Sage.UK.ZALVADOR.Migration.Wizard;
 using Sage.UK.ZALVADOR.S50.Migration.Common;
 using Sage.UK.ZALVADOR.S50.Migration.Common.Contracts;
@@ -164,6 +165,24 @@ namespace Security.Tests
         }
 
         /// <summary>
+        /// The deposit D-1 of sales order SO-11, applied to SI-1003: the JSON file of the exported
+        /// sample company allocates its 100.00 from the order's prepayment to the invoice.
+        /// </summary>
+        [Fact]
+        public void Run_OnTheExportedSampleCompany_AllocatesTheOrderDepositToTheInvoiceItIsAppliedTo()
+        {
+            var exported = _source.ExportedFile("BelviVan", S50PageName.PAGE_SETTING1, S50PageName.PAGE_SETTING2, S50PageName.PAGE_OPTION, S50PageName.PAGE_MAPPING_TAX,
+                S50PageName.PAGE_MAPPING_ACT_CATEGORY, S50PageName.PAGE_MAPPING_CONTROL_ACT, S50PageName.PAGE_MAPPING_DEFAULT_ACT);
+
+            var file = Run(exported);
+
+            Assert.True(file != null, string.Join(Environment.NewLine, Status.GetErrorArray().Select(m => m.Description)));
+            Assert.DoesNotContain(Status.GetWarningArray(), m => m.Description.StartsWith("Allocation ") && m.Description.EndsWith(" was removed."));
+            var allocated = JObject.Parse(Decrypt(file)).SelectTokens("contact_allocations[*].allocated_artefacts[*]").Select(a => ((string)a["artefact_id"], (decimal)a["amount"]));
+            Assert.Equal(new[] { ("SI_SI-1003_1", 100m), ("CP_CUS_D_SO-11_1", -100m) }, allocated);
+        }
+
+        /// <summary>
         /// Imports the middle-ground file as the converter does after the wizard's output folder
         /// page; returns the JSON file written, or null.
         /// </summary>
@@ -175,6 +194,10 @@ namespace Security.Tests
                 Directory.Delete(output, true);
             }
             Directory.CreateDirectory(output);
+            // The converter keeps the taxes it reads in Global for the whole process; each run here
+            // stands for a run of the program.
+            Global.CompanyTaxList = null;
+            Global.TaxAuthorityList = null;
             _wizard.Contents.AddContent(new OutputFolderModel { PageName = S50PageName.PAGE_OUTPUT_FOLDER, OutputFolder = output });
             Status.ClearMessages();
             Assert.True(_plugins.Converter.SetupImport(_wizard.Contents));
