@@ -146,30 +146,11 @@ namespace Security.Tests
         /// <summary>
         /// The whole path on the sample company: the source plug-in's export of it, with the
         /// journals of every module that the invoices' cost of sales is taken from, converted into
-        /// the JSON file with balanced journals and the opening balances.
+        /// the JSON file with balanced journals, the opening balances, and the 100.00 of deposit D-1
+        /// of sales order SO-11 allocated from the order's prepayment to SI-1003.
         /// </summary>
         [Fact]
-        public void Run_OnTheExportedSampleCompany_WritesItsRecordsJournalsAndOpeningBalances()
-        {
-            var exported = _source.ExportedFile("BelviVan", S50PageName.PAGE_SETTING1, S50PageName.PAGE_SETTING2, S50PageName.PAGE_OPTION, S50PageName.PAGE_MAPPING_TAX,
-                S50PageName.PAGE_MAPPING_ACT_CATEGORY, S50PageName.PAGE_MAPPING_CONTROL_ACT, S50PageName.PAGE_MAPPING_DEFAULT_ACT);
-
-            var file = Run(exported);
-
-            Assert.True(file != null, string.Join(Environment.NewLine, Status.GetErrorArray().Select(m => m.Description)));
-            var business = JObject.Parse(Decrypt(file));
-            Assert.Equal(new[] { 9, 4, 3, 5, 1, 3, 8 }, new[] { "contacts", "sales_invoices", "purchase_invoices", "contact_payments", "other_payments", "stock_items", "journals" }.Select(k => business[k].Count()));
-            Assert.Equal(4, business["journals"].Count(j => ((string)j["id"]).EndsWith("_COGS")));
-            Assert.All(business["journals"], j => Assert.Equal(j["journal_lines"].Sum(l => (decimal)l["debit"]), j["journal_lines"].Sum(l => (decimal)l["credit"])));
-            Assert.Equal(12000m, (decimal)business.SelectToken("bank_opening_balances[0].debit"));
-        }
-
-        /// <summary>
-        /// The deposit D-1 of sales order SO-11, applied to SI-1003: the JSON file of the exported
-        /// sample company allocates its 100.00 from the order's prepayment to the invoice.
-        /// </summary>
-        [Fact]
-        public void Run_OnTheExportedSampleCompany_AllocatesTheOrderDepositToTheInvoiceItIsAppliedTo()
+        public void Run_OnTheExportedSampleCompany_WritesItsRecordsJournalsOpeningBalancesAndDepositAllocation()
         {
             var exported = _source.ExportedFile("BelviVan", S50PageName.PAGE_SETTING1, S50PageName.PAGE_SETTING2, S50PageName.PAGE_OPTION, S50PageName.PAGE_MAPPING_TAX,
                 S50PageName.PAGE_MAPPING_ACT_CATEGORY, S50PageName.PAGE_MAPPING_CONTROL_ACT, S50PageName.PAGE_MAPPING_DEFAULT_ACT);
@@ -178,8 +159,13 @@ namespace Security.Tests
 
             Assert.True(file != null, string.Join(Environment.NewLine, Status.GetErrorArray().Select(m => m.Description)));
             Assert.DoesNotContain(Status.GetWarningArray(), m => m.Description.StartsWith("Allocation ") && m.Description.EndsWith(" was removed."));
-            var allocated = JObject.Parse(Decrypt(file)).SelectTokens("contact_allocations[*].allocated_artefacts[*]").Select(a => ((string)a["artefact_id"], (decimal)a["amount"]));
-            Assert.Equal(new[] { ("SI_SI-1003_1", 100m), ("CP_CUS_D_SO-11_1", -100m) }, allocated);
+            var business = JObject.Parse(Decrypt(file));
+            Assert.Equal(new[] { 9, 4, 3, 5, 1, 3, 8 }, new[] { "contacts", "sales_invoices", "purchase_invoices", "contact_payments", "other_payments", "stock_items", "journals" }.Select(k => business[k].Count()));
+            Assert.Equal(4, business["journals"].Count(j => ((string)j["id"]).EndsWith("_COGS")));
+            Assert.All(business["journals"], j => Assert.Equal(j["journal_lines"].Sum(l => (decimal)l["debit"]), j["journal_lines"].Sum(l => (decimal)l["credit"])));
+            Assert.Equal(12000m, (decimal)business.SelectToken("bank_opening_balances[0].debit"));
+            Assert.Equal(new[] { ("SI_SI-1003_1", 100m), ("CP_CUS_D_SO-11_1", -100m) },
+                business.SelectTokens("contact_allocations[*].allocated_artefacts[*]").Select(a => ((string)a["artefact_id"], (decimal)a["amount"])));
         }
 
         /// <summary>
