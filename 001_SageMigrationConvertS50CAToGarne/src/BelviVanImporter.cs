@@ -70,9 +70,9 @@ namespace Sage.Migration.Convert.S50_CA_To_Garnezo_CA
                         // now start reading XmlReader for each important element...
                         while (reader.Read())
                         {
-                            // if the migration was cancelled, then break out of the read loop
+                            // if the migration was cancelled, then stop the import without writing any output
                             if (MigrationWasCancelled())
-                                break;
+                                throw new OperationCanceledException();
 
                             // import any entity that fits this XML node
                             ImportElement(ref reader);
