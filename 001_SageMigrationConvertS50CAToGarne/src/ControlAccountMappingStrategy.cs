@@ -332,7 +332,7 @@ namespace Sage.Migration.Convert.S50_CA_To_Garnezo_CA
                     // Several profiles share this tax type. Non-empty account numbers must all
                     // agree, otherwise the account is undetermined. For example, "2100", "2100"
                     // gives "2100", and "2100", "2200" gives UNDETERMINED_TAX_ACCOUNT. An empty
-                    // value is not compared, and the value from the last profile is returned.
+                    // value is not compared and does not replace the last non-empty value, which is returned.
                     string result = string.Empty;
                     foreach (KeyValuePair<IIndexItem, IIndexItem> taxProfile in
                         taxMappings.Where(x => x.Value.Key == taxType))
@@ -346,7 +346,8 @@ namespace Sage.Migration.Convert.S50_CA_To_Garnezo_CA
                                 return UNDETERMINED_TAX_ACCOUNT;
                         }
 
-                        result = tempResult;
+                        if (!string.IsNullOrEmpty(tempResult))
+                            result = tempResult;
                     }
                     return result;
                 }
