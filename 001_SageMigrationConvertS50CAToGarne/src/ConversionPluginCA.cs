@@ -166,6 +166,10 @@ namespace Sage.Migration.Convert.S50_CA_To_Garnezo_CA
                     break;
             }
             // _mappers must already exist, so Mappers should have been read before this call.
+            if (newMapper == null)
+            {
+                return _mappers.FirstOrDefault(u => u.Type == type);
+            }
             var existingMapper = _mappers.FirstOrDefault(u => u.Type == type);
             if (existingMapper == null)
             {
