@@ -230,9 +230,8 @@ namespace Sage.Migration.Convert.S50_CA_To_Garnezo_CA
 
             contact.addresses.Add(address);
 
-            // This overwrites the upper-cased type set earlier with the type exactly as it appears
-            // in the source.
-            contact.contact_type_ids = new[] { item.ContactType };
+            // This sets the type again, upper-cased as it was set earlier.
+            contact.contact_type_ids = new[] { item.ContactType.ToUpper() };
             contact.notes = item.Memo;
 
             Validate(contact, contact.id);
