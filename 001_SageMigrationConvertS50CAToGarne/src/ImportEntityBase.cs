@@ -76,6 +76,7 @@ namespace Sage.Migration.Convert.S50_CA_To_Garnezo_CA
                 try
                 {
                     // Reset counts etc..
+                    this._suspenseJournalEntry = null;
                     this.ResetEntities();
 
                     // Precondition - if rule is violated just log an Error and continue.
@@ -209,6 +210,7 @@ namespace Sage.Migration.Convert.S50_CA_To_Garnezo_CA
                 }
 
                 // Retrieve all modfiers
+                if (modify)
                 foreach (IModifier modifier in new ModifierFactory().GetModifier(info))
                 {
                     // The value is read again for each modifier so each one sees the result of the
@@ -223,6 +225,7 @@ namespace Sage.Migration.Convert.S50_CA_To_Garnezo_CA
                 }
 
                 // Retrieve all validators
+                if (validate)
                 foreach (IValidator validator in new ValidatorFactory().GetValidators(info))
                 {
                     // Validators run after all modifiers, so they check the final values; failures
