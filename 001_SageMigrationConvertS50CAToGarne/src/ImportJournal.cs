@@ -146,11 +146,11 @@ namespace Sage.Migration.Convert.S50_CA_To_Garnezo_CA
             {
                 foreach (var journal in _journalList)
                 {
-                    // The first journal with an unknown account stops the loop, so that journal
-                    // and every later cached journal are neither recorded nor offset.
+                    // A journal with an unknown account is skipped, so that journal is neither
+                    // recorded nor offset; later cached journals are still processed.
                     if (!ValidateLedgerAccounts(journal))
                     {
-                        break;
+                        continue;
                     }
 
                     // Only journal types below 128 are added to the journal entries cache; balance
@@ -170,7 +170,7 @@ namespace Sage.Migration.Convert.S50_CA_To_Garnezo_CA
             // Every line is checked before returning, so all missing accounts in the journal are
             // reported, not just the first.
             bool result = true;
-            foreach (var line in item.journal_lines)
+            foreach (var line in item.journal_lines ?? Enumerable.Empty<CA.ZALVADOR.S1.Migration.XMLImport.Entities.JournalLine>())
             {
                 if (!IsLedgerAccountExported(line.ledger_account_id))
                 {
