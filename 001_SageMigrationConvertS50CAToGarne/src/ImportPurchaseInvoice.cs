@@ -462,7 +462,7 @@ namespace Sage.Migration.Convert.S50_CA_To_Garnezo_CA
             var newBankAccountCode = ConvertHelper.ValidateBankAccount(Entity, payment.bank_account_id, data.GetIdentifiableInfo(), true);
             if (newBankAccountCode != payment.bank_account_id)
             {
-                CreateSuspenseBankAccountJournalEntry(payment.bank_account_id, payment.total_amount.Value, payment.reference, data.JournalId, data.JournalDate);
+                CreateSuspenseBankAccountJournalEntry(payment.bank_account_id, -payment.total_amount.Value, payment.reference, data.JournalId, data.JournalDate);
                 payment.bank_account_id = newBankAccountCode;
             }
 
