@@ -637,9 +637,9 @@ namespace Sage.Migration.Convert.S50_CA_To_Garnezo_CA.Importers
             {
                 decimal contactRefundRemainingAmount = contactRefund.total_amount.Value - refundUsed;
 
-                // The loop ends only when an allocation lowers the remainder. If no artefact is
-                // found, or the verified amount is zero or a negative amount on an invoice, the
-                // remainder never changes and the loop does not exit.
+                // The loop ends when the remainder is placed. If no artefact is found, or the
+                // verified amount is zero or a negative amount on an invoice, the loop stops and
+                // the rest stays unallocated.
                 while (contactRefundRemainingAmount > decimal.Zero)
                 {
                     AllocatedArtefactRefund allocatedArtefactRefund = new AllocatedArtefactRefund();
@@ -676,10 +676,13 @@ namespace Sage.Migration.Convert.S50_CA_To_Garnezo_CA.Importers
 
                         contactRefundRemainingAmount -= allocatedArtefactRefund.amount.Value;
                     }
+                    else
+                    {
+                        break;
+                    }
                 }
 
-                // Refund allocations are consolidated only after the loop has placed all of the
-                // remainder.
+                // Refund allocations are consolidated only after the loop has finished.
                 contactRefund.allocated_artefacts = ConvertHelper.ConsolidateAllocatedArtefacts(contactRefund.allocated_artefacts);
 
                 var validBankAcc = ConvertHelper.ValidateBankAccount(Entity, contactRefund.bank_account_id, data.GetIdentifiableInfo(), true);
@@ -914,11 +917,12 @@ namespace Sage.Migration.Convert.S50_CA_To_Garnezo_CA.Importers
 			// The receivable line is matched on the net amount, which is the total minus the fee.
 			string revenueAccount = FindOnlinePaymentReceivableAccount(Entity, data.JournalId, data.Date, data.Total - data.OnlineFee);
 
-			// The error is only logged. The long.Parse calls below then throw on a null account.
+			// The error is logged and no fee journal is created.
 			if(feeAccount == null || revenueAccount == null)
 			{
 				Status.Error(AreaConstants.Processing
 					, string.Format(ResourceUtil.GetString("Message_OnlineFeeError"), data.GetIdentifiableInfo()));
+				return;
 			}
 
 			// JES creation
