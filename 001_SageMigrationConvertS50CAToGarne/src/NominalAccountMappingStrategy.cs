@@ -80,9 +80,9 @@ namespace Sage.Migration.Convert.S50_CA_To_Garnezo_CA
 
         private IIndexItem GetMatchingOption(string code, IEnumerable<IIndexItem> optionList)
         {
-            // Returns null rather than an unmapped item when no code matches, so callers see two
-            // kinds of no-match.
-            return optionList.FirstOrDefault(option => string.Equals(code, option.TagValue("Code"), StringComparison.CurrentCultureIgnoreCase));
+            // Returns an unmapped item when no code matches, as for an unknown group.
+            return optionList.FirstOrDefault(option => string.Equals(code, option.TagValue("Code"), StringComparison.CurrentCultureIgnoreCase))
+                ?? new UnmappedIndexItem();
         }
     }
 }
