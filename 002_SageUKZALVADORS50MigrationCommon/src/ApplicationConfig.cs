@@ -115,7 +115,7 @@ namespace Sage.UK.ZALVADOR.S50.Migration.Common
 
         public static bool SkipAutoUpdateCheck()
         {
-            return !InDevMode || !GetBoolSetting("DebugSkipAutoUpdateCheck");
+            return InDevMode && GetBoolSetting("DebugSkipAutoUpdateCheck");
         }
 
         public static string FixedDestinationPath()
