@@ -232,7 +232,7 @@ namespace Sage.UK.ZALVADOR.S50.Migration.Common
             {
                 // The default is used when the value is absent. GetValue returns null if the whole
                 // key is missing.
-                string urlInRegistry = (string)Registry.GetValue(@"HKEY_LOCAL_MACHINE\SOFTWARE\Sage\Migration", "UpdateServerURL", "https://update.vendor.example/au/services/UpdateService");
+                string urlInRegistry = (string)Registry.GetValue(@"HKEY_LOCAL_MACHINE\SOFTWARE\Sage\Migration", "UpdateServerURL", "https://update.vendor.example/au/services/UpdateService") ?? "https://update.vendor.example/au/services/UpdateService";
                 return urlInRegistry;
             }
         }
