@@ -58,8 +58,8 @@ namespace Sage.UK.ZALVADOR.S50.Migration.Common
         {
            if (e.ColumnIndex >= 0 && e.RowIndex >= 0)
             {
-               // Value is dereferenced with no null check, so a cell with no value throws here.
-               e.ToolTipText = Grid.Rows[e.RowIndex].Cells[e.ColumnIndex].Value.ToString();
+               // A cell with no value gets an empty tool tip.
+               e.ToolTipText = Convert.ToString(Grid.Rows[e.RowIndex].Cells[e.ColumnIndex].Value);
             }
         }
 
@@ -90,6 +90,7 @@ namespace Sage.UK.ZALVADOR.S50.Migration.Common
         public void Clear()
         {
             Grid.Rows.Clear();
+            _rows.Clear();
         }
         public int RowCount()
         {
@@ -173,9 +174,8 @@ namespace Sage.UK.ZALVADOR.S50.Migration.Common
             {
                 lMapping.SelectedOption = SelectedItem(rowKey, optionItemKey);
 
-                // This is raised even when SuppressNotifications is true. It throws if nothing has
-                // subscribed.
-                MappingValueChanged(this, lMapping);
+                // MappingValueChanged is raised by OnMappingValueChanged when the grid value is set
+                // above.
             }
         }
 
@@ -317,7 +317,7 @@ namespace Sage.UK.ZALVADOR.S50.Migration.Common
             // GetRow(e.RowIndex) relies on _rows and grid rows sharing the same index. A row
             // skipped by AddRow would shift this match.
             SetSelectedOptionFromGrid(GetRow(e.RowIndex).FixedItem.Key, RowOptions(e.RowIndex).Value.ToString());
-            if (!SuppressNotifications)
+            if (!SuppressNotifications && MappingValueChanged != null)
             {
                 MappingValueChanged(this, (from row in _rows
                                            where row.FixedItem.Key == Grid.Rows[e.RowIndex].Tag.ToString()
