@@ -144,6 +144,7 @@ namespace Sage.UK.ZALVADOR.S50.Migration.Common
 			{
 				Status.Error(StatusArea.Exporter, string.Format(CultureInfo.InvariantCulture, Status.GetMessageString(1203),
 										this), ex, 1203);
+				throw;
 			}
 			finally
 			{
