@@ -397,11 +397,14 @@ namespace Sage.UK.ZALVADOR.S50.Migration.Common
 				XmlResolver = null
 			};
 
-			XmlReader reader = XmlReader.Create(new XmlTextReader(outputXmlFileName) { DtdProcessing = DtdProcessing.Prohibit, XmlResolver = null }, settings);
 			var xmlDoc = new XmlDocument();
 			xmlDoc.PreserveWhitespace = true;
 			xmlDoc.XmlResolver = null;
-			xmlDoc.Load(reader);
+			using (var textReader = new XmlTextReader(outputXmlFileName) { DtdProcessing = DtdProcessing.Prohibit, XmlResolver = null })
+			using (XmlReader reader = XmlReader.Create(textReader, settings))
+			{
+				xmlDoc.Load(reader);
+			}
 			
             XmlNode exportSummaryNode;
 
