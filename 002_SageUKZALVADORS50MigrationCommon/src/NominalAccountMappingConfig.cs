@@ -130,7 +130,7 @@ namespace Sage.UK.ZALVADOR.S50.Migration.Common
 	                switch (accountName)
 	                {
 	                    case "CAPITAL STOCK":
-	                        return "1001";
+	                        return "3000";
 	                    case "MEMBERS DRAWINGS":
 	                    case "OWNERS DRAWINGS":
 	                        return "3050";
