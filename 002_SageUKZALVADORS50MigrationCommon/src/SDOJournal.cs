@@ -256,9 +256,9 @@ namespace Sage.UK.ZALVADOR.S50.Migration.Common
             _bSingleHeader = isSingleHeader;
             _dicJnlLines = new Dictionary<string, SDOJournalData>();
 
-            // The currency key comes from MappingHelper, not from the currency argument, which is
-            // not read here.
-            _currencyKey = MappingHelper.GetCurrency();
+            // The currency key comes from the currency argument when one is given; otherwise the
+            // default from MappingHelper is used.
+            _currencyKey = (currency != 0) ? Convert.ToByte(currency) : MappingHelper.GetCurrency();
             _exchangeRate = exchangeRate;
         }
 
