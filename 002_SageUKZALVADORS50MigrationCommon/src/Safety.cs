@@ -84,14 +84,14 @@ namespace Sage.UK.ZALVADOR.S50.Migration.Common
 
             if (fieldvalue.Length > maxlength)
             {
-                // Despite the name, the value is still returned truncated rather than dropped.
+                // As the name says, the value is dropped rather than returned truncated.
                 Status.WarnOfOmission(area,
                     importtype,
                     parentcode,
                     fieldname,
                     fieldvalue,
                     maxlength);
-                return fieldvalue.SafeSubstring(0, maxlength);
+                return string.Empty;
             }
 
             return fieldvalue;
