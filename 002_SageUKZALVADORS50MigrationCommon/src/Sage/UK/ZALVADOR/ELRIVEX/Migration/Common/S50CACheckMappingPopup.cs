@@ -100,6 +100,7 @@ namespace Sage.UK.ZALVADOR.S50.Migration.Common
             Grid.UnmappedItemsOnly = this.rbNotMapped.Checked;
             Grid.Populate();
             this.GridIsPopulated = true;
+            ValidateMapping();
 
             Grid.MappingValueChanged += OnMappingValueChanged;
 
@@ -179,7 +180,7 @@ namespace Sage.UK.ZALVADOR.S50.Migration.Common
                         {
                             // Only the text before the first '-' of the description is shown; a
                             // description without '-' is shown whole.
-                            sb.AppendFormat(duplicateMappings.ElementAt(i).ItemKey.Description.Split(new char[] { '-' }, System.StringSplitOptions.None)[0].Trim());
+                            sb.Append(duplicateMappings.ElementAt(i).ItemKey.Description.Split(new char[] { '-' }, System.StringSplitOptions.None)[0].Trim());
                             // The separator depends on position, not on whether a later entry is
                             // skipped, so a trailing ", " can remain when UNMAPPED is last.
                             if ((i + 1) < duplicateMappings.Count())
