@@ -12,7 +12,7 @@ namespace Sage.UK.ZALVADOR.S50.Migration.Common
     {
         #region Private Fields
         /// <summary>
-        /// Holds the href taken from the anchor; stays empty until text containing "href" is set.
+        /// Holds the href taken from the anchor; stays empty until text holding an anchor with "href" is set.
         /// </summary>
         private string _hyperlink = string.Empty;
         private const string ANCHER_START = "<a";
@@ -29,7 +29,7 @@ namespace Sage.UK.ZALVADOR.S50.Migration.Common
             {
                 // Only the first anchor is handled. Its text must parse as XML, so an unquoted
                 // attribute or unescaped '&' makes XElement.Parse throw.
-                if (value.Contains(HERF_TAG))
+                if (value.Contains(HERF_TAG) && value.Contains(ANCHER_START) && value.Contains(ANCHER_END))
                 {
                     var start = value.IndexOf(ANCHER_START);
                     var end = value.IndexOf(ANCHER_END) + ANCHER_END.Length;
