@@ -48,8 +48,10 @@ namespace Sage.UK.ZALVADOR.S50.Migration.Common
                        };
             _progress.Parent.Controls.Add(_overlay);
             _overlay.BringToFront();
-            // A System.Timers.Timer raises Elapsed on a thread-pool thread, not the UI thread.
+            // A System.Timers.Timer raises Elapsed on a thread-pool thread unless it is given a
+            // synchronizing object, so the overlay marshals each tick onto the UI thread.
             _progressTimer = new Timer(100);
+            _progressTimer.SynchronizingObject = _overlay;
             _progressTimer.Elapsed += OnTimer;
             _progressTimer.Enabled = true;
         }
