@@ -79,10 +79,14 @@ namespace Sage.CA.ZALVADOR.S50.Migration.S50.Entities.Exporters
                         }
 
                         // The cancel entry is dropped only once it is fully offset. If it is only
-                        // partly offset, it stays with its original positive amount.
+                        // partly offset, it stays with the remaining positive amount.
                         if (totalRemainingAmount <= decimal.Zero)
                         {
                             s50ReceiptPaymentLineItems.Remove(cancelDiscountEntry);
+                        }
+                        else
+                        {
+                            cancelDiscountEntry.Amount = totalRemainingAmount;
                         }
                     }
                 }
