@@ -235,9 +235,8 @@ namespace Sage.CA.ZALVADOR.S50.Migration.S50.Entities.XmlObjects
             this.EmployeementStatus = rec.EmployeementStatus;
             this.JobCategory = rec.JobCategory;
             this.ProvNum = rec.ProvNumber;
-            // Reading .Value throws InvalidOperationException when the source date of birth is
-            // null, so a record without one cannot be mapped.
-            this.DateOfBirth = rec.DateOfBirth.Value;
+            // When the source date of birth is null, the default DateTime value is used.
+            this.DateOfBirth = rec.DateOfBirth.GetValueOrDefault();
             this.Gender = rec.Gender;
             // Phone numbers are cut to 15 characters to fit the target field.
             this.Phone1 = Utility.TruncateString(rec.PhoneNumber1, 15);
