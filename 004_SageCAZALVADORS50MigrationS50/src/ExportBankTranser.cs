@@ -57,16 +57,15 @@ namespace Sage.CA.ZALVADOR.S50.Migration.S50
 
                 if (!transaction.isPaired)
                 {
-                    // The filter also matches the current row itself, so the list includes it, and
-                    // the Add then places it in the list twice.
-                    var transferDetails = transactions.Where(dt => dt != null && !dt.isPaired && dt.JEntId == transaction.JEntId).ToList();
+                    // The filter skips the current row itself; the Add then places it in the list once.
+                    var transferDetails = transactions.Where(dt => dt != null && !dt.isPaired && dt.JEntId == transaction.JEntId && !ReferenceEquals(dt, transaction)).ToList();
                     if (transferDetails.Count > 0)
                     {
                         transferDetails.Add(transaction);
                         btXml.Add(_writer.Writer, transferDetails);
                     }
                     // Every unpaired row is counted, including rows for which nothing was written.
-                    // isPaired is never set here, so every row is counted.
+                    // Add marks both rows of a written transfer as paired, so it is counted once.
                     bankTransfers++;
                 }
             }
