@@ -51,9 +51,9 @@ namespace Sage.CA.ZALVADOR.S50.Migration.S50
 
         public IEnumerable<IIndexItem> ListOfKeys()
         {
-            // There is no null check here, so this throws when the database file was invalid,
-            // unlike Count and GetEntity.
-            return _list.ToList().OrderBy(item => item.AccountNo).Select(item =>
+            // A missing list gives an empty key list when the database file was invalid,
+            // like Count and GetEntity.
+            return (_list ?? Enumerable.Empty<S50NominalAccount>()).ToList().OrderBy(item => item.AccountNo).Select(item =>
                 new IndexItem(item.Id.ToString(), AccountDisplayName(item), CreateTags(item)));
         }
 
