@@ -233,11 +233,10 @@ namespace Sage.CA.ZALVADOR.S50.Migration.S50.Pages
                 return;
             }
             var regions = CultureInfo.GetCultures(CultureTypes.SpecificCultures)
-                             .Select(x => new RegionInfo(x.LCID));
+                             .Select(x => new RegionInfo(x.Name));
             // Matches the stored country text as a substring of the English region name; when
-            // nothing matches the model falls back to "CA". An empty Country string is contained
-            // in every name, so the first region enumerated is taken.
-            var currentRegion = regions.FirstOrDefault(region => region.EnglishName.Contains(recCompany.Country));
+            // nothing matches, or the Country is null or empty, the model falls back to "CA".
+            var currentRegion = string.IsNullOrEmpty(recCompany.Country) ? null : regions.FirstOrDefault(region => region.EnglishName.Contains(recCompany.Country));
 
             // The fiscal and session dates are read through .Value, so this assumes the scanned
             // record has all four dates set.
@@ -246,7 +245,7 @@ namespace Sage.CA.ZALVADOR.S50.Migration.S50.Pages
                 CompanyName = recCompany.Name ?? string.Empty,
                 FinancialYearMonth = recCompany.FiscalStartDate.Value.Month - 1,
                 FinancialYearYear = recCompany.FiscalStartDate.Value.Year,
-                ISOCountry = currentRegion == null ? "CA" : currentRegion.Name,
+                ISOCountry = currentRegion == null ? "CA" : currentRegion.TwoLetterISORegionName,
                 ISOBaseCurrency = Utility.CorrectBaseCurrCode(recCompany.BaseCurrCode),
                 FiscalStartDate = recCompany.FiscalStartDate.Value,
                 FiscalEndDate = recCompany.FiscalEndDate.Value,
