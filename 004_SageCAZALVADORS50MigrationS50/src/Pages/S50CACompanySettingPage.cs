@@ -120,7 +120,7 @@ namespace Sage.CA.ZALVADOR.S50.Migration.S50.Pages
                 // specific culture whose region name contains the stored text wins; a short or
                 // partial value can match more than one region.
                 country = System.Globalization.CultureInfo.GetCultures(System.Globalization.CultureTypes.SpecificCultures)
-                        .Select(x => new System.Globalization.RegionInfo(x.LCID))
+                        .Select(x => new System.Globalization.RegionInfo(x.Name))
                         .FirstOrDefault(region => region.EnglishName.Contains(company.Country));
             }
             // The fiscal, session and last transaction dates are read with .Value, so a record
@@ -130,7 +130,7 @@ namespace Sage.CA.ZALVADOR.S50.Migration.S50.Pages
                 CompanyName = company.Name ?? String.Empty,
                 FinancialYearMonth = company.FiscalStartDate.Value.Month - 1,
                 FinancialYearYear = company.FiscalStartDate.Value.Year,
-                ISOCountry = country == null ? "CA" : country.Name,
+                ISOCountry = country == null ? "CA" : country.TwoLetterISORegionName,
                 ISOBaseCurrency = Utility.CorrectBaseCurrCode(company.BaseCurrCode),
                 FiscalStartDate = company.FiscalStartDate.Value,
                 FiscalEndDate = company.FiscalEndDate.Value,
@@ -176,7 +176,7 @@ namespace Sage.CA.ZALVADOR.S50.Migration.S50.Pages
 
             // Currency Code can't be used to create RegionInfo directly
             return System.Globalization.CultureInfo.GetCultures(System.Globalization.CultureTypes.SpecificCultures)
-                .Select(x => new System.Globalization.RegionInfo(x.LCID))
+                .Select(x => new System.Globalization.RegionInfo(x.Name))
                 .Where(ri => ri != null && ri.ISOCurrencySymbol == ISOCurrencySymbol)
                 .Select(ri => ri.CurrencyNativeName)
                 .FirstOrDefault();
