@@ -58,7 +58,11 @@ namespace Sage.CA.ZALVADOR.S50.Migration.S50.Pages
 
         public override void OnPageBegin()
         {
-            PerformPreMigrationScans();
+            if (!PerformPreMigrationScans())
+            {
+                GoBack();
+                return;
+            }
 
             //Clear the log before starting the process.
             Status.ClearAreaItems(StatusArea.Migration);
