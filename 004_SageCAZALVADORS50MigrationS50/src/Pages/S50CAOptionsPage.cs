@@ -228,6 +228,7 @@ namespace Sage.CA.ZALVADOR.S50.Migration.S50.Pages
             }
             else
             {
+                SageMigration.ImportOpeningBalanceOnly = false;
                 if (cbExportYear.SelectedIndex == 0)
                     _model.ExportStartDate = _model.FiscalStartDate;
                 else
