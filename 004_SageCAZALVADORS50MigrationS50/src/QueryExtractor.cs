@@ -245,7 +245,7 @@ namespace Sage.CA.ZALVADOR.S50.Migration.S50
                 }
                 catch (Exception e)
                 {
-                    string errMessage = string.Format(ResourceUtil.GetString("ErrorReport_QueryExtractor_Exception"), e.Message, value.GetType().ToString());
+                    string errMessage = string.Format(ResourceUtil.GetString("ErrorReport_QueryExtractor_Exception"), e.Message, value == null ? "null" : value.GetType().ToString());
                     Status.Error(StatusArea.FileToArray, string.Format(CultureInfo.InvariantCulture, Status.GetMessageString(1999), this),
                         new Exception(), 1999, e.Message);
                     return null;
@@ -343,7 +343,7 @@ namespace Sage.CA.ZALVADOR.S50.Migration.S50
                     {
                         if (conversionType == typeof(int) && value.GetType() == typeof(long))
                         {
-                            value = Convert.ToInt64(value);
+                            value = Convert.ToInt32(value);
                         }
                     }
                     else if (conversionType == typeof(DateTime))
