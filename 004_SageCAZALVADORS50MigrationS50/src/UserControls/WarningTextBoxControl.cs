@@ -132,6 +132,7 @@ namespace Sage.CA.ZALVADOR.S50.Migration.S50.UserControls
             this.pictureBox1.Size = new Size(20, 20);
             this.pictureBox1.TabIndex = 1;
             this.pictureBox1.TabStop = false;
+            this.pictureBox1.Visible = false;
             // 
             // txtInput
             // 
