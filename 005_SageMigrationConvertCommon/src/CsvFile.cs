@@ -177,8 +177,11 @@ namespace Sage.Migration.Convert.Common
                 if (disposing)
                 {
                     // The stream must be closed before an empty file can be deleted.
-                    _outputStream.Close();
-                    _outputStream.Dispose();
+                    if (_outputStream != null)
+                    {
+                        _outputStream.Close();
+                        _outputStream.Dispose();
+                    }
 
                     // Only files with a header but no data rows are removed, and only when the
                     // caller asked for it.
