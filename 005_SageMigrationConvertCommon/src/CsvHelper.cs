@@ -47,7 +47,7 @@ namespace Sage.Migration.Convert.Common
 
         public string FormatAmount(Double amountAsString)
         {
-            return FormatAmount(amountAsString.ToString(CultureInfo.InvariantCulture));
+            return FormatAmount(amountAsString.ToString("R", CultureInfo.CurrentCulture));
         }
 
         public string FormatAmount(string amountAsString)
