@@ -206,7 +206,7 @@ namespace Sage.CA.ZALVADOR.S1.Migration.XMLImport.Helper
 
             foreach (CultureInfo culture in _cultures)
             {
-                RegionInfo region = new RegionInfo(culture.LCID);
+                RegionInfo region = new RegionInfo(culture.Name);
                 if ((string.Equals(country.Trim(), region.ThreeLetterISORegionName, StringComparison.OrdinalIgnoreCase)
                      || string.Equals(country.Trim(), region.TwoLetterISORegionName, StringComparison.OrdinalIgnoreCase)
                      || string.Equals(country.Trim(), region.EnglishName, StringComparison.OrdinalIgnoreCase))
