@@ -855,7 +855,12 @@ namespace Sage.CA.ZALVADOR.S1.Migration.XMLImport.Helper
                         // TaxAmount/Rate should come out the same for every line when all lines
                         // share one net amount. For example, 5.00/5 and 7.00/7 both give 1. A gap
                         // of one cent or more means the lines do not come from one base, and no
-                        // default code is returned. A zero Rate here throws DivideByZeroException.
+                        // default code is returned. A line with a zero Rate is left out of this comparison.
+                        if (taxInfo.Rate == decimal.Zero)
+                        {
+                            continue;
+                        }
+
                         var taxAmount_divide_rate = taxInfo.TaxAmount / taxInfo.Rate;
                         if (total_rate == null)
                         {
