@@ -45,7 +45,7 @@ namespace Sage.CA.ZALVADOR.S1.Migration.XMLImport.Validation
             // range.
             if (value == null)
             {
-                return true;
+                return ok;
             }
 
             // Non-numeric values are logged and reported as invalid without throwing, so the range
