@@ -11,7 +11,7 @@ namespace FenveTec {
     /// the COM server and must not be renumbered.
     /// </summary>
     [GuidAttribute("5A03E540-F148-11D0-9E61-008048AADD4E")]
-    [COMImportAttribute()]
+    [ComImportAttribute()]
     [InterfaceTypeAttribute(ComInterfaceType.InterfaceIsIDispatch)]
     [DefaultMemberAttribute("_Fields")]
     [TypeIdentifierAttribute()]
