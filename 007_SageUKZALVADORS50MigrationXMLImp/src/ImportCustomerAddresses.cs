@@ -53,11 +53,13 @@ namespace Sage.UK.ZALVADOR.S50.Migration.XMLImport
                         return LogError("Deserialization");
                     }
 
-                    s50DeliveryAddress.Update();
+                    if (!s50DeliveryAddress.Update())
+                    {
+                        return LogError("Update", s50DeliveryAddress.Reference);
+                    }
                     Status.Update("Importing Customer Addresses", s50DeliveryAddress.Reference);
 
-                    // The index is updated even when Update fails, because its result is not
-                    // checked.
+                    // The index is updated only when Update succeeds.
                     _index.AddIndex(s50DeliveryAddress.Reference, s50DeliveryAddress.Count);
                 }
 
