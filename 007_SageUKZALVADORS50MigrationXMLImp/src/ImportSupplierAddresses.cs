@@ -38,9 +38,10 @@ namespace Sage.UK.ZALVADOR.S50.Migration.XMLImport {
 
 					string currentError = pdel.ExpRef + " " + pdel.Reference;
 
-					// The result of Update is not checked, so the address is indexed even if the
-					// save fails.
-					pdel.Update();
+					// The address is indexed only if the save succeeds.
+					if (!pdel.Update()) {
+						return LogError("Update", currentError);
+					}
 					Status.Update("Importing Supplier Addresses", pdel.Reference);
 					// Each address reference is indexed to the record number it was saved under.
 					_index.AddIndex(pdel.Reference, pdel.Count);
