@@ -155,8 +155,9 @@ namespace Sage.UK.ZALVADOR.S50.Migration.XMLImport
                     GetField(sFieldName).ToString();
 
             }
-            catch (COMException)
+            catch (COMException e)
             {
+                Status.Warn(StatusArea.SDOInterface, e.Message, 9193, "");
             }
             catch (Exception e)
             {
