@@ -78,9 +78,9 @@ namespace Sage.UK.ZALVADOR.S50.Migration.XMLImport
 
         private IIndexItem CreateItem(int low, int high, string name, CategoryType category)
         {
-            // The key comes from the id field, which nothing assigns, so every item has the same
-            // key and GetEntity returns the first range.
-            var result = new IndexItem(id.ToStr(), name);
+            // The key comes from the id field, which rises by one for each item, so every range
+            // has its own key and GetEntity finds it.
+            var result = new IndexItem((++id).ToStr(), name);
             // D4 pads to four digits, so low 1 becomes "0001". That keeps text comparison of Low
             // and High in step with numeric order.
             result.AddTag("Low"       , low.ToString("D4"));
