@@ -42,8 +42,8 @@ namespace Sage.UK.ZALVADOR.S50.Migration.XMLImport
 
              do
              {
-                 // Every type 2 address on an account with no default is marked as its default, so
-                 // an account with two such addresses gets two defaults.
+                 // The first type 2 address on an account with no default is marked as its default,
+                 // and the account is then recorded so it gets only one default.
                  if (addDeliveryAddress.AddressType == 2)
                  {
                      if (!DefaultFlags.Contains(addDeliveryAddress.AccountRef))
@@ -51,6 +51,7 @@ namespace Sage.UK.ZALVADOR.S50.Migration.XMLImport
                          addDeliveryAddress.Edit();
                          addDeliveryAddress.DefaultRef = 1;
                          addDeliveryAddress.Update();
+                         DefaultFlags.Add(addDeliveryAddress.AccountRef);
                      }
                  }
              }
