@@ -1,5 +1,6 @@
 using System;
 using System.Collections.Generic;
+using System.Globalization;
 using System.Linq;
 using DocumentFormat.OpenXml;
 using DocumentFormat.OpenXml.Packaging;
@@ -44,7 +45,7 @@ namespace Sage.CA.ZALVADOR.PELRERA.Migration.XMLImport
 
         List<string> _headerFields;
         /// <summary>
-        /// Row counter for cell references. It is never reset between sheets.
+        /// Row counter for cell references. It is reset at the start of each sheet.
         /// </summary>
         int _rowCount;
 
@@ -70,6 +71,7 @@ namespace Sage.CA.ZALVADOR.PELRERA.Migration.XMLImport
             };
 
             WorkSheets.Append(sheet);
+            _rowCount = 0;
 
             // Each sheet gets its own writer, which EndSheet closes.
             Writer = OpenXmlWriter.Create(worksheetPart);
@@ -210,14 +212,14 @@ namespace Sage.CA.ZALVADOR.PELRERA.Migration.XMLImport
                 case CellValues.Number:
                     cell.DataType = CellValues.Number;
                     Writer.WriteStartElement(cell);
-                    Writer.WriteElement(new CellValue(value.ToString().AsExcelSafeString()));
+                    Writer.WriteElement(new CellValue(Convert.ToString(value, CultureInfo.InvariantCulture).AsExcelSafeString()));
                     break;
                 case CellValues.Date:
                     // No DataType is set, so the value is stored as an OLE Automation date number.
                     // For example, 1 Jan 2000 is stored as 36526.
                     cell.StyleIndex = 0x01; // style index for date
                     Writer.WriteStartElement(cell);
-                    Writer.WriteElement(new CellValue(((DateTime)value).ToOADate().ToString().AsExcelSafeString()));
+                    Writer.WriteElement(new CellValue(((DateTime)value).ToOADate().ToString(CultureInfo.InvariantCulture).AsExcelSafeString()));
                     break;
                 case CellValues.Boolean:
                     cell.DataType = CellValues.Boolean;
