@@ -40,12 +40,12 @@ namespace Sage.UK.ZALVADOR.Migration.Wizard
         /// </summary>
         private void InitializeControls()
         {
-            var currentRegionInfo = new RegionInfo(CultureInfo.CurrentCulture.LCID);
+            var currentRegionInfo = new RegionInfo(CultureInfo.CurrentCulture.Name);
             var countries = new SortedSet<string>();
             var currencies = new SortedSet<string>();
 
             foreach (var culture in CultureInfo.GetCultures(CultureTypes.SpecificCultures)) {
-                var regionInfo = new RegionInfo(culture.LCID);
+                var regionInfo = new RegionInfo(culture.Name);
 
                 // Every entry begins with the ISO code, two letters for countries and three for
                 // currencies; the Substring matching here and the properties below rely on this.
