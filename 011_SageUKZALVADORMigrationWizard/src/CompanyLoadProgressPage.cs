@@ -77,7 +77,14 @@ namespace Sage.UK.ZALVADOR.Migration.Wizard
         private void btnCancel_Click(object sender, EventArgs e)
         {
             btnCancel.Enabled = false;
-            _cancelTokenSource.Cancel();
+            try
+            {
+                _cancelTokenSource.Cancel();
+            }
+            catch (ObjectDisposedException)
+            {
+                // The tasks have already ended, so there is nothing left to cancel.
+            }
         }
     }
 }
