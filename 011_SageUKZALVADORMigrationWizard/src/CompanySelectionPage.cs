@@ -72,7 +72,7 @@ namespace Sage.UK.ZALVADOR.Migration.Wizard
         }
 
         /// <summary>
-        /// A selected grid row's name wins. Otherwise the name comes from the typed path's file
+        /// A selected grid row's name wins when its path matches the typed path. Otherwise the name comes from the typed path's file
         /// name with underscores turned into spaces, e.g. "C:\Data\My_Company.mdb" gives "My
         /// Company". Empty text gives an empty name.
         /// </summary>
@@ -81,7 +81,7 @@ namespace Sage.UK.ZALVADOR.Migration.Wizard
             var name = string.Empty;
             foreach (DataGridViewRow row in CompaniesGrid.Rows)
             {
-                if (row.Selected)
+                if (row.Selected && string.Equals(row.Cells[(int) GridColumns.PathColumn].Value.ToString().Trim(), GetCompanyPath(), StringComparison.CurrentCultureIgnoreCase))
                 {
                     name = row.Cells[(int) GridColumns.NameColumn].Value.ToString();
                     break;
@@ -442,7 +442,15 @@ namespace Sage.UK.ZALVADOR.Migration.Wizard
 
         private void btnCompanyRefresh_Click(object sender, EventArgs e)
         {
-            RefreshCompanyList();
+            try
+            {
+                RefreshCompanyList();
+            }
+            catch (Exception)
+            {
+                // LoadCompanyList has already logged the error.
+                DoButtons();
+            }
         }
 
         private void CompaniesGrid_KeyDown(object sender, KeyEventArgs e)
