@@ -203,7 +203,7 @@ namespace Sage.UK.ZALVADOR.Migration.Wizard
                 return;
             }
 
-            PageBranches.Add(LastKeyAdded, new DefaultNextPageStrategy(pageKey));
+            PageBranches[LastKeyAdded] = new DefaultNextPageStrategy(pageKey);
         }
 
         private void UpdateKeyCache(string key)
