@@ -255,7 +255,7 @@ namespace Sage.UK.ZALVADOR.Migration.Wizard
             btnCancel.TabIndex = 141;
             btnCancel.Text = "#Button_Stop#";
             btnCancel.UseVisualStyleBackColor = false;
-            btnCancel.Visible = false;
+            btnCancel.Visible = true;
             btnCancel.Click += new EventHandler(btnCancel_Click);
             // 
             // TwoBarProgressPage
