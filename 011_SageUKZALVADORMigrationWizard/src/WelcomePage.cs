@@ -102,6 +102,9 @@ namespace Sage.UK.ZALVADOR.Migration.Wizard
             ShowWarning();
 
             // This needs a converter. With no matching converter, Converter is null here.
+            if (PluginManager.Converter == null)
+                return false;
+
             PluginManager.Converter.SetCulture();
 
             // The page set is reloaded only when a short name differs from the last accepted pair.
