@@ -37,7 +37,7 @@ namespace Sage.Migration.Convert.S50_CA_To_PELRERA_CA
                         }
 
                         if (MigrationWasCancelled())
-                            break;
+                            throw new OperationCanceledException();
 
                         ImportElement(ref reader);
                     }
