@@ -181,7 +181,7 @@ namespace Sage.UK.ZALVADOR.S50.Migration.XMLImport
 		/// Read once from the registry and cached; a missing key yields the empty default and that
 		/// is cached too.
 		/// </summary>
-		public string SageDataRootPath => _sageDataRootPath ?? (_sageDataRootPath = (string) Registry.GetValue(@"HKEY_LOCAL_MACHINE\SOFTWARE\Sage\Line 50\SettingsFolder", null, ""));
+		public string SageDataRootPath => _sageDataRootPath ?? (_sageDataRootPath = (string) Registry.GetValue(@"HKEY_LOCAL_MACHINE\SOFTWARE\Sage\Line 50\SettingsFolder", null, "") ?? "");
 
 		public bool SageIsInstalled()
 		{
