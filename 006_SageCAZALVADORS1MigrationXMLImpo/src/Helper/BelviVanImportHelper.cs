@@ -531,7 +531,7 @@ namespace Sage.CA.ZALVADOR.S1.Migration.XMLImport.Helper
         {
             try
             {
-                foreach (JournalLine line in journal.journal_lines)
+                foreach (JournalLine line in journal.journal_lines ?? Enumerable.Empty<JournalLine>())
                 {
                     decimal amount = line.credit.Value - line.debit.Value;
                     // Each line's ledger account must exist exactly once, or the whole loop stops
