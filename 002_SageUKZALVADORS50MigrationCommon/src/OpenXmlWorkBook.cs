@@ -347,7 +347,7 @@ namespace Sage.UK.ZALVADOR.S50.Migration.Common
 
                 default:                                            // various Numberss
                     Writer.WriteStartElement(new Cell { DataType = GetCellValueType(value) }, attributes);
-                    Writer.WriteElement(new CellValue(ExcelSafety.AsExcelSafeString(value.ToString())));
+                    Writer.WriteElement(new CellValue(ExcelSafety.AsExcelSafeString(Convert.ToString(value, System.Globalization.CultureInfo.InvariantCulture))));
                     break;
             }
             Writer.WriteEndElement();
