@@ -169,6 +169,25 @@ namespace Security.Tests
         }
 
         /// <summary>
+        /// Credit note PC-601 refunded on posting less a 10% discount, through account 5400, which
+        /// is no bank account: the refund (10.50) and the payment of the discount invoice (1.05) go
+        /// to the suspense bank, and the suspense journal moves the net 9.45 to 5400.
+        /// </summary>
+        [Fact]
+        public void Run_OnACreditNoteRefundedLessADiscountThroughANonBankAccount_MovesTheNetRefundToThatAccount()
+        {
+            var xml = File.ReadAllText(Path.Combine(Data, "SmallCompany.xml")).Replace(
+                "PaymentMethod=\"PAY_LATER\" JournalId=\"204\" InvoiceAmount=\"-10.50\" VendorCustomerId=\"1\" VendorCustomerName=\"Great Lakes Supply\" BankAccountNo=\"0\"",
+                "PaymentMethod=\"CHEQUE\" InvoicePaidOnPost=\"true\" DiscPercent=\"10\" JournalId=\"204\" InvoiceAmount=\"-10.50\" VendorCustomerId=\"1\" VendorCustomerName=\"Great Lakes Supply\" BankAccountNo=\"5400\"");
+
+            var file = Run(Encoding.UTF8.GetBytes(xml));
+
+            Assert.True(file != null, string.Join(Environment.NewLine, Status.GetErrorArray().Select(m => m.Description)));
+            var lines = JObject.Parse(Decrypt(file))["journals"].Where(j => ((string)j["id"]).EndsWith(".SUS")).SelectMany(j => j["journal_lines"]);
+            Assert.Equal(9.45m, lines.Where(l => (string)l["ledger_account_id"] == "LA_5400").Sum(l => (decimal)l["debit"] - (decimal)l["credit"]));
+        }
+
+        /// <summary>
         /// Imports the middle-ground file as the converter does after the wizard's output folder
         /// page; returns the JSON file written, or null.
         /// </summary>
