@@ -188,6 +188,27 @@ namespace Security.Tests
         }
 
         /// <summary>
+        /// Payment OP-900 posts a line to the receivable control account, which starts a suspense
+        /// journal, and has a taxed negative line, so it is migrated as a journal entry instead:
+        /// its suspense journal goes with it and is not saved with the next payment, OP-901.
+        /// </summary>
+        [Fact]
+        public void Run_OnAPaymentMigratedAsAJournalEntry_WritesNoSuspenseJournalForIt()
+        {
+            var xml = File.ReadAllText(Path.Combine(Data, "SmallCompany.xml")).Replace("<OtherPayments>",
+                "<OtherPayments><OtherPayment Id=\"19\" JournalId=\"209\" Date=\"2024-02-20T00:00:00\" VendorCustomerId=\"1\" VendorCustomerName=\"Great Lakes Supply\" PaymentMethod=\"CHEQUE\" PaymentNo=\"OP-900\" BankAccountNo=\"1060\" Amount=\"4.75\" PaymentMethodReference=\"1000\"><LineItems>"
+                + "<OtherPaymentItem ItemDesc=\"Deposit\" LineNum=\"1\" Quantity=\"1.0000\" Price=\"10.0000\" TotalLineAmount=\"10.00\" AccountNo=\"1200\" TaxAmount=\"0\" />"
+                + "<OtherPaymentItem ItemDesc=\"Returned paper\" LineNum=\"2\" Quantity=\"-1.0000\" Price=\"5.0000\" TotalLineAmount=\"-5.25\" AccountNo=\"5690\" TaxCodeId=\"1\" TaxAmount=\"-0.25\" TaxRevision=\"1\" />"
+                + "</LineItems></OtherPayment>");
+
+            var file = Run(Encoding.UTF8.GetBytes(xml));
+
+            Assert.True(file != null, string.Join(Environment.NewLine, Status.GetErrorArray().Select(m => m.Description)));
+            Assert.Contains(Status.GetWarningArray(), m => m.Description.Contains("OP-900") && m.Description.Contains("journal entry"));
+            Assert.DoesNotContain(JObject.Parse(Decrypt(file))["journals"], j => ((string)j["id"]).StartsWith("J_209_"));
+        }
+
+        /// <summary>
         /// Imports the middle-ground file as the converter does after the wizard's output folder
         /// page; returns the JSON file written, or null.
         /// </summary>
