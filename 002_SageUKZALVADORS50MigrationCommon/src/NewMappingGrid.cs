@@ -267,8 +267,8 @@ namespace Sage.UK.ZALVADOR.S50.Migration.Common
             {
                 MappingValueChanged(sender, rowitem);
             }
-            // Runs even while notifications are suppressed, so a selection made during Populate
-            // can still show a warning.
+            // Not gated by SuppressNotifications, unlike the GridMapping update above; the grid
+            // control raises no change while notifications are suppressed.
             ShowWarning(rowitem);
         }
 
