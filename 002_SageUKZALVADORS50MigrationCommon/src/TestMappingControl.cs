@@ -50,9 +50,8 @@ namespace Sage.UK.ZALVADOR.S50.Migration.Common
                                   select item))
             {
                 row.SelectedOption = item;
-                if (!SuppressNotifications)
+                if (!SuppressNotifications && MappingValueChanged != null)
                 {
-                    // Throws if nothing has subscribed to MappingValueChanged.
                     MappingValueChanged(this, row);
                 }
             }
