@@ -1,4 +1,5 @@
 using System;
+using System.Globalization;
 using System.IO;
 using System.Linq;
 using System.Threading;
@@ -99,6 +100,44 @@ namespace Security.Tests
                     new[] { mary[0], mary[1], mary[6], mary[5], mary[10], mary[15], mary[25], mary[26] });
             }
             Assert.False(File.Exists(xml));
+        }
+
+        [Fact]
+        public void WorkBook_StartsEachSheetAtRowOne_AndWritesNumbersWithADot_InAFrenchCanadianCulture()
+        {
+            var file = Path.Combine(Path.GetTempPath(), Guid.NewGuid() + ".xlsx");
+            var culture = Thread.CurrentThread.CurrentCulture;
+            Thread.CurrentThread.CurrentCulture = new CultureInfo("fr-CA");
+            try
+            {
+                using (var book = new PELRERAOpenXmlWorkBook(file, new DefaultStyleSheet()))
+                {
+                    book.StartWorkBook();
+                    book.StartSheet("Employees");
+                    book.WriteHeaderRow(new object[] { "Name" });
+                    book.WriteDataRow(new object[] { "Ann" });
+                    book.EndSheet(null);
+                    book.StartSheet("Pay");
+                    book.WriteHeaderRow(new object[] { "Rate", "Paid" });
+                    book.WriteDataRow(new object[] { 12.5M, new DateTime(2021, 12, 31, 12, 0, 0) });
+                    book.EndSheet(null);
+                    book.EndWorkBook();
+                }
+            }
+            finally
+            {
+                Thread.CurrentThread.CurrentCulture = culture;
+            }
+
+            using (var document = SpreadsheetDocument.Open(file, false))
+            {
+                var workbook = document.WorkbookPart;
+                var pay = workbook.Workbook.Descendants<Sheet>().Single(s => s.Name.Value == "Pay");
+                var cells = ((WorksheetPart)workbook.GetPartById(pay.Id)).Worksheet.Descendants<Cell>().ToList();
+                Assert.Equal(new[] { "A1", "B1", "A2", "B2" }, cells.Select(c => c.CellReference.Value));
+                Assert.Equal(new[] { "12.5", "44561.5" }, cells.Skip(2).Select(c => c.CellValue.Text));
+            }
+            File.Delete(file);
         }
     }
 
