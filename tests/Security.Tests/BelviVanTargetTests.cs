@@ -4,6 +4,7 @@ using System.IO;
 using System.Linq;
 using Sage.CA.ZALVADOR.S1.Migration.XMLImport;
 using Sage.CA.ZALVADOR.S1.Migration.XMLImport.Entities;
+using Sage.CA.ZALVADOR.S1.Migration.XMLImport.Helper;
 using Sage.CA.ZALVADOR.S1.Migration.XMLImport.Modifier;
 using Sage.CA.ZALVADOR.S1.Migration.XMLImport.Validation;
 using Sage.UK.ZALVADOR.Migration.Wizard;
@@ -109,6 +110,19 @@ namespace Security.Tests
             var address = new ArtefactAddress { region = "Ont." };
             Check(address, "region");
             Assert.Equal("ON", address.region);
+        }
+
+        [Fact]
+        public void TaxCode_OfALineWithAZeroRateTax_IsNoDefaultCode()
+        {
+            // A BC line with GST at 5% and a PST at 0% on a net of 100.00.
+            var taxes = new List<BelviVanTax.TaxInfo>
+            {
+                new BelviVanTax.TaxInfo { Type = BelviVanTax.TaxType.GST, Rate = 5M, TaxAmount = 5M },
+                new BelviVanTax.TaxInfo { Type = BelviVanTax.TaxType.PST, Rate = 0M, TaxAmount = 0M }
+            };
+
+            Assert.Null(BelviVanTax.GetMatchingTaxCode("BC", taxes, new DateTime(2021, 6, 1), 100M));
         }
 
         [Fact]
