@@ -24,8 +24,8 @@ namespace Security.Tests
     {
         /// <summary>
         /// One import of Data/Sage50Uk/Sage50UkOneOfEach.xml, with an attachment element added that
-        /// names a folder of files, by the plug-in the plug-in manager finds in Plugins/, as the
-        /// wizard drives a target plug-in.
+        /// names a folder of files and a second delivery address of the customer, by the plug-in the
+        /// plug-in manager finds in Plugins/, as the wizard drives a target plug-in.
         /// </summary>
         public class ImportedCompany
         {
@@ -41,6 +41,7 @@ namespace Security.Tests
                 var file = Path.Combine(root, "Sage50UkOneOfEach.xml");
                 var document = XDocument.Load(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Data", "Sage50Uk", "Sage50UkOneOfEach.xml"));
                 document.Root.Element("CompanyMigration").Add(new XElement("Attachment", new XAttribute("Path", attachments), new XAttribute("SageCode", "C1"), new XAttribute("Type", "Customer")));
+                document.Root.Element("CompanyMigration").Element("SalesDeliveryAddress").AddAfterSelf(new XElement("SalesDeliveryAddress", new XAttribute("Id", "2"), new XElement("AccountRef", "C1"), new XElement("Reference", "C1-B"), new XElement("AddressType", "2")));
                 document.Save(file);
 
                 var target = new PluginManager().AvailablePlugins<ITargetPlugin>().Single(p => p.Properties.PluginIdentifier == "Sage50Uk");
@@ -130,6 +131,12 @@ namespace Security.Tests
             Assert.Equal(new[] { "C1", "1", "Invoice" }, new[] { "ACCOUNT_REF", "TYPE", "DETAILS" }.Select(n => _company.Posted("HeaderData", n)));
             Assert.Equal(new[] { "4000", "100", "20", "1" }, new[] { "NOMINAL_CODE", "NET_AMOUNT", "TAX_AMOUNT", "TAX_CODE" }.Select(n => _company.Posted("SplitData", n)));
             Assert.Equal("user1", Encoding.ASCII.GetString(File.ReadAllBytes(Path.Combine(_company.DataFolder, "ESUBMSSN.DTA")), 0x01F0, 5));
+        }
+
+        [Fact]
+        public void OnlyTheFirstDeliveryAddressOfACustomerWithoutADefaultBecomesItsDefault()
+        {
+            Assert.Equal(new[] { 1, 0 }, new[] { 1, 2 }.Select(n => (int)_company.Field("SalesDeliveryRecord", n, "DEFAULT_REF")));
         }
 
         [Fact]
