@@ -162,6 +162,38 @@ namespace Security.Tests
             Assert.Equal("C", handler.PageTitle);
         }
 
+        /// <summary>
+        /// The company page over the sample companies starts on the first one listed; a company
+        /// file typed over its path is named after that file (the export file takes the name),
+        /// while choosing a listed row still gives the row's name.
+        /// </summary>
+        [Fact]
+        public void CompanySelection_NamesTheCompanyOfThePathGiven_TypedOrChosenInTheList()
+        {
+            var plugins = new PluginManager();
+            plugins.Attach("Sage50CA", "BelviVan");
+            var page = new CompanySelectionPage();
+            page.Initialize("Company", new WizardHandler(plugins), plugins);
+            using (var form = new Form())
+            {
+                form.Controls.Add(page);
+                form.Show();
+                page.OnPageBegin();
+                var path = page.Controls.Find("txtCompanyBrowse", true)[0];
+                Assert.Equal("Cash Company", ((SelectCompanyModel)page.GetContent()).CompanyName);
+
+                var typed = Path.Combine(Path.GetTempPath(), "Other_Company.SAI");
+                path.Text = typed;
+                var content = (SelectCompanyModel)page.GetContent();
+                Assert.Equal("Other Company", content.CompanyName);
+                Assert.Equal(typed, content.CompanyPath);
+
+                var grid = (DataGridView)page.Controls.Find("CompaniesGrid", true)[0];
+                grid.CurrentCell = grid[1, 1];
+                Assert.Equal("Sample Company", ((SelectCompanyModel)page.GetContent()).CompanyName);
+            }
+        }
+
         [Fact]
         public void ConvertersChapterNames_ShowUnderTheWizardsFiveDistinctChapters()
         {
