@@ -198,7 +198,7 @@ namespace Sage.CA.ZALVADOR.S50.Migration.S50.Pages
             bool isValidCountry = false;
             foreach (CultureInfo culture in cultures)
             {
-                RegionInfo region = new RegionInfo(culture.LCID);
+                RegionInfo region = new RegionInfo(culture.Name);
                 if (string.Equals(txtCountry?.Text?.Trim(), region.TwoLetterISORegionName, StringComparison.OrdinalIgnoreCase))
                 {
                     isValidCountry = true;
