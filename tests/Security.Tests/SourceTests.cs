@@ -8,6 +8,8 @@ using System.Threading;
 using System.Windows.Forms;
 using System.Xml;
 using Sage.CA.ZALVADOR.S50.Migration.S50;
+using Sage.CA.ZALVADOR.S50.Migration.S50.Entities;
+using Sage.CA.ZALVADOR.S50.Migration.S50.Entities.Exporters;
 using Sage.CA.ZALVADOR.S50.Migration.S50.Model;
 using Sage.CA.ZALVADOR.S50.Migration.S50.Pages;
 using Sage.UK.ZALVADOR.Migration.Wizard;
@@ -15,6 +17,7 @@ using Sage.UK.ZALVADOR.S50.Migration.Common;
 using Sage.UK.ZALVADOR.S50.Migration.Common.Contracts;
 using Sage.UK.ZALVADOR.S50.Migration.Common.Resources;
 using Xunit;
+using Employee = Sage.CA.ZALVADOR.S50.Migration.S50.Entities.XmlObjects.Employee;
 
 namespace Security.Tests
 {
@@ -342,6 +345,89 @@ namespace Security.Tests
             var customers = new ExportXMLHelper().LoadContent(Path.Combine(output, "Sample Company.xml")).SelectNodes("/CompanyMigration/ContactDetails/CustomerContact");
             Directory.Delete(output, true);
             Assert.Equal(new[] { "Maple Leaf Traders", "Northern Lights Inc." }, customers.Cast<XmlElement>().Select(e => e.Attributes["BusinessName"]?.Value ?? e["BusinessName"]?.InnerText));
+        }
+
+        /// <summary>
+        /// A company record with no country: the address page still loads and lets the user go on.
+        /// </summary>
+        [Fact]
+        public void AddressPage_ForACompanyWithNoCountry_LoadsAndGoesOn()
+        {
+            var wizard = _fx.Wizard(BelviVan, _fx.SampleCompany, out _);
+            _fx.Open(_fx.SampleCompany);
+            S50CompanyRecord company = null;
+            RecordsScanner.Instance.ScanCompany(ref company);
+            company.Country = null;
+            try
+            {
+                _fx.Visit(wizard, S50PageName.PAGE_SETTING1);
+
+                Assert.True(_fx.Page(wizard, S50PageName.PAGE_SETTING1).OnNextClick());
+            }
+            finally
+            {
+                RecordsScanner.PurgeInstance();
+            }
+        }
+
+        [Fact]
+        public void EmployeeMapping_WithoutADateOfBirth_MapsTheEmployee()
+        {
+            var employee = new Employee();
+
+            employee.MapRecord(new S50Employee { Id = 5, EmployeeName = "Jana Novak", HiringDate = new DateTime(2020, 3, 2) });
+
+            Assert.Equal("Jana Novak", employee.Name);
+        }
+
+        /// <summary>
+        /// A cancelling discount of 30 against earlier discounts of -20 and -5 of the same
+        /// transaction: those two are netted out and the receipt keeps the remaining discount of 5.
+        /// </summary>
+        [Fact]
+        public void ReceiptExport_APartlyOffsetCancellingDiscount_KeepsWhatRemainsOfIt()
+        {
+            Func<int, decimal, S50ReceiptPaymentLineItemBase> discount = (line, amount) => new S50ReceiptPaymentLineItemBase
+                { TransId = 1, TransDtId = line, ChqId = 1, Amount = amount, DetailTranType = (int)S50CustomerTranType.DISCOUNT, RecordType = "S50RECEIPT" };
+
+            var receipt = new ReceiptExport(discount(1, -20m), discount(2, -5m), discount(3, 30m)).Receipts().Single();
+
+            Assert.Equal(5m, receipt.LineItems.Sum(l => l.Amount));
+        }
+
+        /// <summary>
+        /// The shared receipt export over one receipt and the given lines, handing back the
+        /// receipts it would write.
+        /// </summary>
+        private class ReceiptExport : ExportReceiptPaymentBase
+        {
+            private readonly S50ReceiptPaymentLineItemBase[] _lines;
+            private List<S50ReceiptPaymentBase> _mapped;
+
+            public ReceiptExport(params S50ReceiptPaymentLineItemBase[] lines) : base(null, null)
+            {
+                _lines = lines;
+            }
+
+            public override string SectionName => "SalesReceipts";
+
+            public override StatusArea StatusArea => StatusArea.Export;
+
+            protected override IEnumerable<S50ReceiptPaymentBase> ReceiptPayments => new[] { new S50SalesReceipt { ChqId = 1 } };
+
+            protected override IEnumerable<S50ReceiptPaymentLineItemBase> ReceiptPaymentLineItems => _lines;
+
+            public List<S50ReceiptPaymentBase> Receipts()
+            {
+                ExportEntities();
+                return _mapped;
+            }
+
+            protected override int MapEntities(IEnumerable<S50ReceiptPaymentBase> receipts)
+            {
+                _mapped = receipts.ToList();
+                return _mapped.Count;
+            }
         }
     }
 }
