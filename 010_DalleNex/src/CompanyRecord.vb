@@ -356,10 +356,6 @@ Friend NotInheritable Class CompanyRecord
     Const muOffBackUpFDDrive As Integer = 2154
     Const muOffBackUpFDCompress As Integer = 2155
     Const muOffFirstDayOfWeek As Integer = 2156
-    ''' <summary>
-    ''' Same number as the literal offset in iRemPrtLinesPerPage. If this moves, that accessor must
-    ''' move with it.
-    ''' </summary>
     Const muOffRemPrtLinesPerPage As Integer = 2158
     Const muOffShowDRANOVANForms As Integer = 2160
     Const muOffShowSageForms As Integer = 2161
@@ -2581,16 +2577,14 @@ Friend NotInheritable Class CompanyRecord
         End Set
     End Property
     ''' <summary>
-    ''' Uses the literal 2158 rather than muOffRemPrtLinesPerPage. The two hold the same number, but
-    ''' nothing links them, so a change to either must be made to both. The Short reads bytes 2158
-    ''' and 2159. The next field, muOffShowDRANOVANForms, is at 2160.
+    ''' The Short reads bytes 2158 and 2159. The next field, muOffShowDRANOVANForms, is at 2160.
     ''' </summary>
     Public Property iRemPrtLinesPerPage() As Short Implements DalleNex.IMTACENTRecord.iRemPrtLinesPerPage
         Get
-            iRemPrtLinesPerPage = _recordBuffer2.ReadInt16(2158)
+            iRemPrtLinesPerPage = _recordBuffer2.ReadInt16(muOffRemPrtLinesPerPage)
         End Get
         Set(ByVal Value As Short)
-            _recordBuffer2.WriteInt16(Value, 2158)
+            _recordBuffer2.WriteInt16(Value, muOffRemPrtLinesPerPage)
         End Set
     End Property
     Public Property sShowDRANOVANForms() As String Implements DalleNex.IMTACENTRecord.sShowDRANOVANForms
