@@ -281,7 +281,7 @@ Friend MustInherit Class TableBase
             ' Open the requested table file
             _lastError = 0
             Try
-                _lastError = BtrieveNative.BTRCALLID(0, PositionBlock, System.IntPtr.Zero, 0, FilePath, lenPath, CShort(octMode), ParamBlock)
+                _lastError = BtrieveNative.BTRCALLID(btrOp.Open, PositionBlock, System.IntPtr.Zero, 0, FilePath, lenPath, CShort(octMode), ParamBlock)
             Catch ex As Exception
                 ShowMessage(ex.Message, ResourceStrings.Lookup(1287100997), MessageBoxIcon.Hand)
                 Return False
@@ -310,7 +310,7 @@ Friend MustInherit Class TableBase
         _isOpen = False
 
         Try
-            _lastError = BtrieveNative.BTRCALLID(1, PositionBlock, System.IntPtr.Zero, CUInt(RecordBuffer.GetLength()), KeyBuffer.GetBufferPointer(), CByte(0), 0, ParamBlock)
+            _lastError = BtrieveNative.BTRCALLID(btrOp.Close, PositionBlock, System.IntPtr.Zero, CUInt(RecordBuffer.GetLength()), KeyBuffer.GetBufferPointer(), CByte(0), 0, ParamBlock)
             PositionBlock.Initialize()
         Catch ex As Exception
             ShowMessage(ex.Message, ResourceStrings.Lookup(1287100997), MessageBoxIcon.Hand)
@@ -446,10 +446,10 @@ Friend MustInherit Class TableBase
         ' The size of the layout block must fit in 16 bits.
         lenPath = CUShort(Marshal.SizeOf(tRecord))
 
-        rc = BtrieveNative.BTRCALLID(1, PositionBlock, System.IntPtr.Zero, 0, System.IntPtr.Zero, 0, 0, ParamBlock)
+        rc = BtrieveNative.BTRCALLID(btrOp.Close, PositionBlock, System.IntPtr.Zero, 0, System.IntPtr.Zero, 0, 0, ParamBlock)
         nch = IPath.Length
-        rc = BtrieveNative.BTRCALLID(14, PositionBlock, tRecord, lenPath, FilePath, CByte(nch), 0, ParamBlock)
-        rc = BtrieveNative.BTRCALLID(0, PositionBlock, System.IntPtr.Zero, 0, FilePath, CByte(nch), CShort(_openMode), ParamBlock)
+        rc = BtrieveNative.BTRCALLID(btrOp.Create, PositionBlock, tRecord, lenPath, FilePath, CByte(nch), 0, ParamBlock)
+        rc = BtrieveNative.BTRCALLID(btrOp.Open, PositionBlock, System.IntPtr.Zero, 0, FilePath, CByte(nch), CShort(_openMode), ParamBlock)
 
         ' Earlier return codes are overwritten, so the result reflects only the reopen. _isOpen is
         ' not changed.
@@ -527,7 +527,7 @@ Friend MustInherit Class TableBase
 
         nl = CUShort(Marshal.SizeOf(Record))
 
-        rc = BtrieveNative.BTRCALLID(1, PositionBlock, System.IntPtr.Zero, 0, System.IntPtr.Zero, 0, 0, ParamBlock)
+        rc = BtrieveNative.BTRCALLID(btrOp.Close, PositionBlock, System.IntPtr.Zero, 0, System.IntPtr.Zero, 0, 0, ParamBlock)
 
         For i = 0 To path.Length - 1
             ' Convert the DB path to ANSI
@@ -535,7 +535,7 @@ Friend MustInherit Class TableBase
         Next
         nch = path.Length
 
-        rc = BtrieveNative.BTRCALLID(14, PositionBlock, Record, nl, fileName, CByte(nch), 0, ParamBlock)
+        rc = BtrieveNative.BTRCALLID(btrOp.Create, PositionBlock, Record, nl, fileName, CByte(nch), 0, ParamBlock)
         rc = BtrieveNative.BTRCALLID(28, PositionBlock, System.IntPtr.Zero, 0, fileName, CByte(nch), CShort(_openMode), ParamBlock)
         ' Only the last call's code is returned.
         Return (rc = 0)
@@ -557,7 +557,7 @@ Friend MustInherit Class TableBase
         PositionBlock.Initialize()
 
         Try
-            _lastError = BtrieveNative.BTRCALLID(28, PositionBlock, System.IntPtr.Zero, CUInt(RecordBuffer.GetLength()), KeyBuffer.GetBufferPointer(), CByte(0), _activeIndex, ParamBlock)
+            _lastError = BtrieveNative.BTRCALLID(btrOp.Reset, PositionBlock, System.IntPtr.Zero, CUInt(RecordBuffer.GetLength()), KeyBuffer.GetBufferPointer(), CByte(0), _activeIndex, ParamBlock)
         Catch ex As Exception
             ShowMessage(ex.Message, ResourceStrings.Lookup(1287100997), MessageBoxIcon.Hand)
         End Try
@@ -583,7 +583,7 @@ Friend MustInherit Class TableBase
         _activeIndex = index
 
         Try
-            _lastError = BtrieveNative.BTRCALLID(15, PositionBlock, rec, l, dbPath, CByte(0), _activeIndex, ParamBlock)
+            _lastError = BtrieveNative.BTRCALLID(btrOp.GetStat, PositionBlock, rec, l, dbPath, CByte(0), _activeIndex, ParamBlock)
         Catch ex As Exception
             ShowMessage(ex.Message, ResourceStrings.Lookup(1287100997), MessageBoxIcon.Hand)
             Return False
@@ -688,11 +688,11 @@ Friend MustInherit Class TableBase
         If _activeIndex <> index Then
             ' This call must use the old _activeIndex, so the assignment below has to stay between
             ' the two calls.
-            BtrieveNative.BTRCALLID(22, PositionBlock, System.IntPtr.Zero, CUInt(RecordBuffer.GetLength()), KeyBuffer.GetBufferPointer(), CByte(KeyBuffer.GetLength()), _activeIndex, ParamBlock)
+            BtrieveNative.BTRCALLID(btrOp.GetPosition, PositionBlock, System.IntPtr.Zero, CUInt(RecordBuffer.GetLength()), KeyBuffer.GetBufferPointer(), CByte(KeyBuffer.GetLength()), _activeIndex, ParamBlock)
 
             _activeIndex = index
 
-            BtrieveNative.BTRCALLID(23, PositionBlock, System.IntPtr.Zero, CUInt(RecordBuffer.GetLength()), KeyBuffer.GetBufferPointer(), CByte(KeyBuffer.GetLength()), _activeIndex, ParamBlock)
+            BtrieveNative.BTRCALLID(btrOp.GetDirect, PositionBlock, System.IntPtr.Zero, CUInt(RecordBuffer.GetLength()), KeyBuffer.GetBufferPointer(), CByte(KeyBuffer.GetLength()), _activeIndex, ParamBlock)
 
             ' update the current key path
             KeyBuffer = New RecordBuffer(_keyPrefix & CStr(index), CInt(key))

@@ -70,10 +70,10 @@ Partial Friend NotInheritable Class TransactionTracker
                     ' Btrieve returns a nonzero status.
                     _active(trxId) = True
                 Case TrxAction.Commit
-                    operation = 20
+                    operation = btrOp.EndTransaction
                     _active(trxId) = False
                 Case TrxAction.Abort
-                    operation = 21
+                    operation = btrOp.AbortTransaction
                     _active(trxId) = False
             End Select
             Dim dataLength As UInteger = 0
