@@ -52,14 +52,12 @@ Friend NotInheritable Class Crc32Calculator
     ''' checksum differently on machines with other code pages.
     ''' </summary>
     Friend Function UpdateCrcText(ByVal text As String) As Integer
-        Dim encoding As Encoding = Encoding.Default
-        Return UpdateCrc(encoding.GetBytes(text))
+        Return UpdateCrc(Encoding.Default.GetBytes(text))
     End Function
 
     Public Function ComputeCrc(ByVal data As Byte()) As Integer
         ResetCrc()
-        Dim result As Integer = UpdateCrc(data)
-        Return result
+        Return UpdateCrc(data)
     End Function
 
     ''' <summary>
@@ -87,8 +85,7 @@ Friend NotInheritable Class Crc32Calculator
     End Function
 
     Friend Function ComputeTextCrc(ByVal text As String) As Integer
-        Dim encoding As Encoding = Encoding.Default
-        Return ComputeCrc(encoding.GetBytes(text))
+        Return ComputeCrc(Encoding.Default.GetBytes(text))
     End Function
 
     Friend Function GetCrc() As Integer
