@@ -17,8 +17,7 @@ Friend MustInherit Class RecordBase
     ''' Returns the buffer's GetLength value.
     ''' </summary>
     Friend Function GetPosition() As Integer
-        Dim position As Integer = _recordBuffer2.GetLength()
-        Return position
+        Return _recordBuffer2.GetLength()
     End Function
 End Class
 
