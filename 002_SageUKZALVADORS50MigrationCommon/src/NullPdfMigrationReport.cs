@@ -39,7 +39,7 @@ namespace Sage.UK.ZALVADOR.S50.Migration.Common
         {
         }
 
-        public void WriteCodeHeader(string entityTargetCode, string entitySourceCode, string pluginName)
+        public void WriteCodeHeader(string currentCode, string sageCode, string pluginName)
         {
         }
 

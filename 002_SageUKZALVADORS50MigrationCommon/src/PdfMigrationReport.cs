@@ -93,11 +93,11 @@ namespace Sage.UK.ZALVADOR.S50.Migration.Common
             _pdfDoc.Add(new LocalizedParagraph(value.UnescapeXML(), Fonts.UseFont(fontType)));
         }
 
-        public void WriteCodeHeader(string entityTargetCode, string entitySourceCode, string pluginName)
+        public void WriteCodeHeader(string currentCode, string sageCode, string pluginName)
         {
             WriteBlankLine();
-            var codeChange = entitySourceCode == entityTargetCode ? "remains" : "becomes";
-            var headerCode = String.Format(CultureInfo.InvariantCulture, "     {0} Code {1}: ({2} {3} in {4})", pluginName, entityTargetCode, codeChange, entitySourceCode, "Sage");
+            var codeChange = sageCode == currentCode ? "remains" : "becomes";
+            var headerCode = String.Format(CultureInfo.InvariantCulture, "     {0} Code {1}: ({2} {3} in {4})", pluginName, currentCode, codeChange, sageCode, "Sage");
             WriteParagraph(headerCode, PdfReportFonts.FontType.Bold);
         }
 
