@@ -95,42 +95,42 @@ namespace Sage.UK.ZALVADOR.S50.Migration.XMLImport
       SDOHelper.Write(tran.Header, "CURRENCY", Header.Currency);
 
       // Running totals across all splits, used only for the status log.
-      var uk = 0.00d;
-      var uk2 = 0.00d;
+      var netTotal = 0.00d;
+      var taxTotal = 0.00d;
 
       foreach (var sp in Splits)
       {
         // Each access to Add appends a new split item to the posting, so call it exactly once per
         // split.
-        SplitData dynamic = tran.Items.Add;
-        uk = (uk + sp.NetAmount);
-        uk2 = (uk2 + sp.TaxAmount);
-        SDOHelper.Write(dynamic, "TYPE", (object)sp.Type);
-        SDOHelper.Write(dynamic, "NOMINAL_CODE", sp.NominalCode);
-        SDOHelper.Write(dynamic, "DEPT_NUMBER", (object)sp.DeptNumber);
-        SDOHelper.Write(dynamic, "TAX_CODE", (object)sp.TaxCode);
-        SDOHelper.Write(dynamic, "NET_AMOUNT", (object)sp.NetAmount);
-        SDOHelper.Write(dynamic, "TAX_AMOUNT", (object)sp.TaxAmount);
-        SDOHelper.Write(dynamic, "DATE", (object)sp.Date);
-        SDOHelper.Write(dynamic, "DETAILS", sp.Details.Truncate(60));
-        SDOHelper.Write(dynamic, "BANK_FLAG", (object)sp.BankFlag);
-        SDOHelper.Write(dynamic, "INTERNAL_REF", sp.InternalRef);
-        SDOHelper.Write(dynamic, "FOREIGN_NET_AMOUNT", (object)sp.ForeignNetAmount);
-        SDOHelper.Write(dynamic, "FOREIGN_TAX_AMOUNT", (object)sp.ForeignTaxAmount);
+        SplitData split = tran.Items.Add;
+        netTotal = (netTotal + sp.NetAmount);
+        taxTotal = (taxTotal + sp.TaxAmount);
+        SDOHelper.Write(split, "TYPE", sp.Type);
+        SDOHelper.Write(split, "NOMINAL_CODE", sp.NominalCode);
+        SDOHelper.Write(split, "DEPT_NUMBER", sp.DeptNumber);
+        SDOHelper.Write(split, "TAX_CODE", sp.TaxCode);
+        SDOHelper.Write(split, "NET_AMOUNT", sp.NetAmount);
+        SDOHelper.Write(split, "TAX_AMOUNT", sp.TaxAmount);
+        SDOHelper.Write(split, "DATE", sp.Date);
+        SDOHelper.Write(split, "DETAILS", sp.Details.Truncate(60));
+        SDOHelper.Write(split, "BANK_FLAG", sp.BankFlag);
+        SDOHelper.Write(split, "INTERNAL_REF", sp.InternalRef);
+        SDOHelper.Write(split, "FOREIGN_NET_AMOUNT", sp.ForeignNetAmount);
+        SDOHelper.Write(split, "FOREIGN_TAX_AMOUNT", sp.ForeignTaxAmount);
       }
 
-      var flag = tran.Update();
-      if (flag)
+      var posted = tran.Update();
+      if (posted)
       {
         // Only a successful post is logged. The amount is gross: net plus tax over all splits,
         // e.g. nets 100 and 50 with taxes 20 and 10 give 180.
-        LogTransactionStatusItem(Header, uk + uk2);
+        LogTransactionStatusItem(Header, netTotal + taxTotal);
       }
       // The COM object is released whether or not the post succeeded, so it must not be used after
       // this line.
       if (Marshal.IsComObject(tran)) Marshal.FinalReleaseComObject(tran);
       tran = null;
-      return flag;
+      return posted;
     }
 
     private string TransactionType(S50TransType type)
