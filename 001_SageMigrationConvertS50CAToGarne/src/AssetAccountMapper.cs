@@ -12,12 +12,12 @@ namespace Sage.Migration.Convert.S50_CA_To_Garnezo_CA
         /// <summary>
         /// Returns the S1 account category code  based on the s50 account class.
         /// </summary>
-        public override string GetS1AccountCategoryCode(string s30AccountClass)
+        public override string GetS1AccountCategoryCode(string s50AccountClass)
         {
             // The class is parsed as an integer. A null string parses to 0, and text that is not
             // numeric throws FormatException. A class not listed below yields null, so the caller
             // must handle an unmapped account.
-            switch (System.Convert.ToInt32(s30AccountClass))
+            switch (System.Convert.ToInt32(s50AccountClass))
             {
                 case (Int32)Sage50AccountTypeCA.AssetCurrAssetsTradeDebtorsCA:
                 case (Int32)Sage50AccountTypeCA.AssetCurrAssetsInventoryCA:
