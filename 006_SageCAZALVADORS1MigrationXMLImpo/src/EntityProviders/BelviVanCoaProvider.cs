@@ -38,17 +38,17 @@ namespace Sage.CA.ZALVADOR.S1.Migration.XMLImport.EntityProviders
       // A NullDataRecord is returned here, while the tax profile provider returns an empty
       // DataRecord in the same case.
       if (string.IsNullOrEmpty(id) || this._s1AccountType == null)
-        return (IDataEntity)new NullDataRecord();
-      S1AccountType s1AccountType = this._s1AccountType.FirstOrDefault<S1AccountType>((Func<S1AccountType, bool>)(rate => rate.Id == id));
+        return new NullDataRecord();
+      S1AccountType s1AccountType = this._s1AccountType.FirstOrDefault<S1AccountType>(rate => rate.Id == id);
       // The record is keyed by Id, unlike the tax profile record, which is keyed by TaxType.
-      return (IDataEntity)new DataRecord(s1AccountType.Id, (object)s1AccountType);
+      return new DataRecord(s1AccountType.Id, s1AccountType);
     }
 
     public IEnumerable<IIndexItem> ListOfKeys()
     {
       if (this._s1AccountType == null)
-        return (IEnumerable<IIndexItem>)null;
-      return this._s1AccountType.Select<S1AccountType, IndexItem>((Func<S1AccountType, IndexItem>) (acct => new IndexItem(acct.Id, acct.Description, (IDictionary<string, string>) CreateTags(acct))));
+        return null;
+      return this._s1AccountType.Select<S1AccountType, IndexItem>(acct => new IndexItem(acct.Id, acct.Description, CreateTags(acct)));
     }
 
     private Dictionary<string, string> CreateTags(S1AccountType acct)

@@ -56,20 +56,20 @@ namespace Sage.CA.ZALVADOR.S1.Migration.XMLImport.EntityProviders
       
         // Null or empty ids give an empty record with no object instead of throwing.
         if (string.IsNullOrEmpty(id) || this._s1TaxProfile == null)
-          return (IDataEntity) new Sage.UK.ZALVADOR.S50.Migration.Common.DataRecord(string.Empty, (object) null);
+          return new Sage.UK.ZALVADOR.S50.Migration.Common.DataRecord(string.Empty, null);
         // The id is the enum value as a string, so GST/HST is "1" and QST is "6", or the TaxType key from ListOfKeys.
-        Sage1TaxProfileProvider.S1TaxProfile s1TaxProfile = this._s1TaxProfile.FirstOrDefault<Sage1TaxProfileProvider.S1TaxProfile>((Func<Sage1TaxProfileProvider.S1TaxProfile, bool>) (p => p.Id == id || p.TaxType == id));
+        Sage1TaxProfileProvider.S1TaxProfile s1TaxProfile = this._s1TaxProfile.FirstOrDefault<Sage1TaxProfileProvider.S1TaxProfile>(p => p.Id == id || p.TaxType == id);
         if (s1TaxProfile == null)
-          return (IDataEntity) new Sage.UK.ZALVADOR.S50.Migration.Common.DataRecord(string.Empty, (object) null);
-      return (IDataEntity) new Sage.UK.ZALVADOR.S50.Migration.Common.DataRecord(s1TaxProfile.TaxType, (object) s1TaxProfile);
+          return new Sage.UK.ZALVADOR.S50.Migration.Common.DataRecord(string.Empty, null);
+      return new Sage.UK.ZALVADOR.S50.Migration.Common.DataRecord(s1TaxProfile.TaxType, s1TaxProfile);
         }
 
     public IEnumerable<IIndexItem> ListOfKeys()
     {
       if (this._s1TaxProfile == null)
-        return (IEnumerable<IIndexItem>) null;
+        return null;
       // Keys are TaxType rather than Id; GetEntity looks profiles up by either.
-      return this._s1TaxProfile.Select<Sage1TaxProfileProvider.S1TaxProfile, IndexItem>((Func<Sage1TaxProfileProvider.S1TaxProfile, IndexItem>) (p => new IndexItem(p.TaxType, this.FormatDescription(p), (IDictionary<string, string>) CreateTags(p))));
+      return this._s1TaxProfile.Select<Sage1TaxProfileProvider.S1TaxProfile, IndexItem>(p => new IndexItem(p.TaxType, this.FormatDescription(p), CreateTags(p)));
     }
 
     private Dictionary<string, string> CreateTags(Sage1TaxProfileProvider.S1TaxProfile taxProfile)
