@@ -69,9 +69,7 @@ namespace Sage.UK.ZALVADOR.S50.Migration.XMLImport {
 				}
 			} catch (Exception e) {
 				Status.Debug(this, String.Format(CultureInfo.InvariantCulture, Status.GetMessageString(ErrorCodes.SUP_ENTITY_IMPORT_S50_ENTITY_FAILED), currentError));
-				// The error code here is the literal 7000, not the SUP_ constant used in the
-				// warning above.
-				Status.WarnOfError(StatusArea.Suppliers, String.Format(CultureInfo.InvariantCulture, Status.GetMessageString(7000), this), e, 7000, currentError, true);
+				Status.WarnOfError(StatusArea.Suppliers, String.Format(CultureInfo.InvariantCulture, Status.GetMessageString(ErrorCodes.SUP_ENTITY_IMPORT_S50_ENTITY_FAILED), this), e, ErrorCodes.SUP_ENTITY_IMPORT_S50_ENTITY_FAILED, currentError, true);
 				success = false;
 			} finally {
 				base.WrapUp();
@@ -83,7 +81,7 @@ namespace Sage.UK.ZALVADOR.S50.Migration.XMLImport {
 			return true;
 		}
 		public bool LogError(object message, string currentRef="", Exception ex=null) {
-			Status.Error(StatusArea.Suppliers, String.Format(Status.GetMessageString(7000), message), 7000, currentRef, ex);
+			Status.Error(StatusArea.Suppliers, String.Format(Status.GetMessageString(ErrorCodes.SUP_ENTITY_IMPORT_S50_ENTITY_FAILED), message), ErrorCodes.SUP_ENTITY_IMPORT_S50_ENTITY_FAILED, currentRef, ex);
 			return false;
 		}
 	}
