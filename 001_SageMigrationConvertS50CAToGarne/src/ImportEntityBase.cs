@@ -492,9 +492,9 @@ namespace Sage.Migration.Convert.S50_CA_To_Garnezo_CA
                 {
                     // Bank type 0 maps to CHECKING and 1 to SAVINGS; any other value maps to
                     // OTHER.
-                    case 0: //Checking
+                    case (int)S50BankAccountType.CHECKING:
                         return "CHECKING";
-                    case 1: //Savings
+                    case (int)S50BankAccountType.SAVING:
                         return "SAVINGS";
                     default:
                         return "OTHER";
