@@ -48,11 +48,11 @@ namespace Sage.CA.ZALVADOR.S50.Migration.S50
             // other class returns null without logging an error.
             switch (S50AccountRange.AccountClass)
             {
-                case 1: return this._assetCategory.GetAccountClassDesc(accountClass);
-                case 2: return this._liabilityCategory.GetAccountClassDesc(accountClass);
-                case 3: return this._equityCategory.GetAccountClassDesc(accountClass);
-                case 4: return this._revenueCategory.GetAccountClassDesc(accountClass);
-                case 5: return this._expenseCategory.GetAccountClassDesc(accountClass);
+                case (int)S50AccountRange.S50AccountClass.Asset: return this._assetCategory.GetAccountClassDesc(accountClass);
+                case (int)S50AccountRange.S50AccountClass.Liability: return this._liabilityCategory.GetAccountClassDesc(accountClass);
+                case (int)S50AccountRange.S50AccountClass.Equity: return this._equityCategory.GetAccountClassDesc(accountClass);
+                case (int)S50AccountRange.S50AccountClass.Revenue: return this._revenueCategory.GetAccountClassDesc(accountClass);
+                case (int)S50AccountRange.S50AccountClass.Expense: return this._expenseCategory.GetAccountClassDesc(accountClass);
                 default: return null;
             }
         }
@@ -85,11 +85,11 @@ namespace Sage.CA.ZALVADOR.S50.Migration.S50
 
             switch (S50AccountRange.AccountClass)
             {
-                case 1: return Sage50AccountGroup.ASSET;
-                case 2: return Sage50AccountGroup.LIABILITY;
-                case 3: return Sage50AccountGroup.EQUITY;
-                case 4: return Sage50AccountGroup.REVENUE;
-                case 5: return Sage50AccountGroup.EXPENSE;
+                case (int)S50AccountRange.S50AccountClass.Asset: return Sage50AccountGroup.ASSET;
+                case (int)S50AccountRange.S50AccountClass.Liability: return Sage50AccountGroup.LIABILITY;
+                case (int)S50AccountRange.S50AccountClass.Equity: return Sage50AccountGroup.EQUITY;
+                case (int)S50AccountRange.S50AccountClass.Revenue: return Sage50AccountGroup.REVENUE;
+                case (int)S50AccountRange.S50AccountClass.Expense: return Sage50AccountGroup.EXPENSE;
                 default: return null;
             }
         }
