@@ -39,7 +39,7 @@ namespace Sage.CA.ZALVADOR.S50.Migration.S50
             catch (Exception exp)
             {
                 Status.Error(StatusArea.ExportTaxRates,
-                    string.Format(CultureInfo.InvariantCulture, Status.GetMessageString(1300), this), exp, 1300, string.Empty);
+                    string.Format(CultureInfo.InvariantCulture, Status.GetMessageString(MessageBrief.ExportException), this), exp, MessageBrief.ExportException, string.Empty);
                 throw;
             }
             finally

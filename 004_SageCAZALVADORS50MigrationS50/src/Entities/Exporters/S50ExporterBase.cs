@@ -63,8 +63,8 @@ namespace Sage.CA.ZALVADOR.S50.Migration.S50.Entities.Exporters
                 // Any failure is logged against this exporter's status area with message 1300 and
                 // then rethrown, so the caller still sees the exception.
                 Status.Error(StatusArea,
-                String.Format(CultureInfo.InvariantCulture, Status.GetMessageString(1300), this),
-                ex, 1300,
+                String.Format(CultureInfo.InvariantCulture, Status.GetMessageString(MessageBrief.ExportException), this),
+                ex, MessageBrief.ExportException,
                 String.Empty);
 
                 throw;
