@@ -157,7 +157,7 @@ namespace Sage.Migration.Convert.S50_CA_To_Garnezo_CA
                     // verify the tax lines
                     paymentLine.tax_rate_id = ConvertHelper.GetS1TaxCode(Entity, lineItem, data.TaxLookupInfo, province, data.GetIdentifiableInfo());
 
-                    // see #48263, need to use totalAmount before scale, otherwise extract from net amount may result slightly different amount after scale.
+                    // need to use totalAmount before scale, otherwise extract from net amount may result slightly different amount after scale.
                     paymentLine.total_amount = lineItem.TotalLineAmount;
                     // Net is derived from the unscaled total so net plus tax equals the source
                     // total exactly; with total 113.00 and tax 13.00 the net is 100.00.
@@ -480,7 +480,7 @@ namespace Sage.Migration.Convert.S50_CA_To_Garnezo_CA
                 // if payment method is Credit Card and until now we don't find a bank account.
                 if (string.IsNullOrEmpty(bankAccountNo) && data.PaymentMethod == Sage.CA.ZALVADOR.S50.Migration.S50.S50PaymentMethod.CREDITCARD)
                 {
-                    // find the bank and fee account, #60406
+                    // find the bank and fee account
                     string cardAccountId;
                     decimal tranFee;
                     bankAccountNo = data.BankAccountNo = ConvertHelper.FindCreditCardBankAndFeeInJournalEntries(Entity, data.JournalId.ToString(), data.Date, data.Amount, out cardAccountId, out tranFee);

@@ -944,7 +944,7 @@ namespace Sage.Migration.Convert.S50_CA_To_Garnezo_CA
                 decimal lineItemVariance = lineItem.Cost;
                 if (lineItem.IsFrieght)
                 {
-                    // IG#13237 freight line taxes included in S1 invoice totals, so treat them as other invoice taxes 
+                    // freight line taxes included in S1 invoice totals, so treat them as other invoice taxes 
                     lineItemVariance = lineItem.TotalLineAmount - lineItem.TaxAmount + GetPstTaxAmount(data, lineItem.LineNum);
                 }
                 if (lineItemVariance == 0) { continue; }
@@ -1102,7 +1102,7 @@ namespace Sage.Migration.Convert.S50_CA_To_Garnezo_CA
 
             foreach (var lineItem in data.LineItems)
             {
-                // IG#13237 get GRN Gain/Loss account from the freight line
+                // get GRN Gain/Loss account from the freight line
                 if (lineItem.IsFrieght && lineItem.TotalLineAmount > 0)
                 {
                     frtLine = lineItem.AccountNo;
@@ -1114,7 +1114,7 @@ namespace Sage.Migration.Convert.S50_CA_To_Garnezo_CA
                 if (lineItem.TotalLineAmount == 0 || lineItem.TransFrom != 5) { continue; }
                 S50JournalLine jeLine = new S50JournalLine();
                 jeLine.AccountID = long.Parse(lineItem.AccountNo);
-                // IG#13237 get total line amount + pst tax
+                // get total line amount + pst tax
                 jeLine.Amount = Sage50Helper.GetJournalAmountByAccountType(jeLine.AccountID, lineItem.TotalLineAmount - lineItem.TaxAmount + GetPstTaxAmount(data, lineItem.LineNum));
                 jeLine.Amount = jeLine.Amount * -1;
                 clonedS50Journal.JournalLines.Add(jeLine);
@@ -1123,13 +1123,13 @@ namespace Sage.Migration.Convert.S50_CA_To_Garnezo_CA
             // checked.
             ConsolidateJournalLines(ref clonedS50Journal);
 
-            // IG#13237 freight gain/loss the same as GRN Gain loss account
+            // freight gain/loss the same as GRN Gain loss account
             if (!string.IsNullOrEmpty(frtLine))
             {
                 decimal total = 0;
                 foreach (var jeLine in clonedS50Journal.JournalLines)
                 {
-                    // IG#13237 S1 includes the GRN Gain loss account credit amount
+                    // S1 includes the GRN Gain loss account credit amount
                     total += Sage50Helper.GetJournalAmountByAccountType(jeLine.AccountID, jeLine.Amount);
                 }
                 if (total != 0)
@@ -1152,7 +1152,7 @@ namespace Sage.Migration.Convert.S50_CA_To_Garnezo_CA
             return je;
         }
 
-        // IG#13237 must use S50 Tax Authority account pst tax included in line amount 
+        // must use S50 Tax Authority account pst tax included in line amount 
         private decimal GetPstTaxAmount(InvoiceBase data, int lineNum)
         {
             // SingleOrDefault throws if two lines share a line number.
@@ -1191,14 +1191,14 @@ namespace Sage.Migration.Convert.S50_CA_To_Garnezo_CA
         {   
             PurchaseArtefactLine adjLine = null;
             
-            // IG#11695: Quantity may be negative in S1, modified invoice_line, not only the adjustment line
+            // Quantity may be negative in S1, modified invoice_line, not only the adjustment line
             this.Modify(invoice_line, string.Format(ResourceUtil.GetString("ErrorReport-ModifyInvoiceLine"), reference, invoice_line.id));
             // A result of zero means quantity, price, tax and total already agree.
             decimal round = BelviVanImportHelper.CalculateTotalAmountRoundOff(invoice_line.quantity, invoice_line.unit_price, invoice_line.tax_amount, invoice_line.total_amount, 0);
             // if total calculated error, add a new line for the difference
             if (round != 0)
             {
-                // IG#11695: must change the original amount as new line added for line amount calculation
+                // must change the original amount as new line added for line amount calculation
                 invoice_line.total_amount += round;
 
                 adjLine = new PurchaseArtefactLine();

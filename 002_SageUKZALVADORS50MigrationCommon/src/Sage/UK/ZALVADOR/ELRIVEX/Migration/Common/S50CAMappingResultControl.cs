@@ -54,7 +54,7 @@ namespace Sage.UK.ZALVADOR.S50.Migration.Common
         /// </summary>
         private void mappingGrid_CellEnter(object sender, DataGridViewCellEventArgs e)
         {
-            //Fix for US 13507 -Add mapping to invoice grid is giving error on Export 
+            //Fix for: add mapping to invoice grid is giving error on Export 
             bool isValidCell = e.RowIndex != -1 && e.ColumnIndex != -1;
             var gridView = sender as DataGridView;
             if (gridView.Columns[e.ColumnIndex] is DataGridViewComboBoxColumn && isValidCell)
