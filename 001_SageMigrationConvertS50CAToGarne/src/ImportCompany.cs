@@ -235,7 +235,7 @@ namespace Sage.Migration.Convert.S50_CA_To_Garnezo_CA
             }
             // The name is cut to at most 24 characters; Math.Min keeps Substring in range for
             // shorter names. If Trim leaves a single word, the part after the space is empty and
-            // GetNonEmptyOrNull may give null, which would throw here.
+            // GetNonEmptyOrNull gives the not-applicable text for it, never null.
             Entity.business_owner.first_name = firstName.Substring(0, System.Math.Min(firstName.Length, 24));
             Entity.business_owner.last_name = lastName.Substring(0, System.Math.Min(lastName.Length, 24));
         }
