@@ -155,7 +155,7 @@ namespace Sage.Migration.Convert.S50_CA_To_Garnezo_CA
             
             IGenericMapper newMapper = null;
 
-            // Only services, stock items and the first price list produce a mapper; for any other
+            // Only nominal codes, control accounts and default accounts produce a mapper; for any other
             // type newMapper stays null.
             switch (type)
             {
