@@ -105,7 +105,8 @@ namespace Sage.Migration.Convert.S50_CA_To_Garnezo_CA
 		}
 
 		/// <summary>
-		/// Numbers are zero-filled to each type's length, for example GST/HST gets nine digits plus
+		/// Numbers come from the digits of the company's tax ID, zero-filled to each type's length
+		/// where digits are missing, for example GST/HST gets nine digits plus
 		/// a four-digit suffix. MB and SK get no suffix, so it stays null.
 		/// </summary>
 		private static void GetTaxNumber(String taxType, String companyTaxNumber, out String taxNumber, out String taxNumberSuffix)
@@ -113,47 +114,58 @@ namespace Sage.Migration.Convert.S50_CA_To_Garnezo_CA
 			taxNumber = taxNumberSuffix = null;
 
 			String emptyDigit = "0";
+			String digits = companyTaxNumber == null ? String.Empty : SanitizeTaxNumber(companyTaxNumber);
 
 			switch (taxType)
 			{
 				case "CA_GST_HST":
 					{
-						taxNumber = emptyDigit.Repeat(9);
+						taxNumber = TakeDigits(digits, 0, 9, emptyDigit);
 
-						taxNumberSuffix = emptyDigit.Repeat(4);
+						taxNumberSuffix = TakeDigits(digits, 9, 4, emptyDigit);
 						break;
 					}
 
 				case "CA_PST_BC":
 					{
-						taxNumber = emptyDigit.Repeat(4) ;
-						taxNumberSuffix = emptyDigit.Repeat(4);
+						taxNumber = TakeDigits(digits, 0, 4, emptyDigit);
+						taxNumberSuffix = TakeDigits(digits, 4, 4, emptyDigit);
 						break;
 					}
 
 				case "CA_PST_MB":
 					{
-						taxNumber = emptyDigit.Repeat(9);
+						taxNumber = TakeDigits(digits, 0, 9, emptyDigit);
 						break;
 					}
 
 
 				case "CA_PST_SK":
 					{
-						taxNumber = emptyDigit.Repeat(7);
+						taxNumber = TakeDigits(digits, 0, 7, emptyDigit);
 						break;
 					}
 
 
 				case "CA_QST":
 					{
-						taxNumber = emptyDigit.Repeat(10);
-						taxNumberSuffix = emptyDigit.Repeat(4);
+						taxNumber = TakeDigits(digits, 0, 10, emptyDigit);
+						taxNumberSuffix = TakeDigits(digits, 10, 4, emptyDigit);
 						break;
 					}
 			}
 
 			return;
+		}
+
+		private static String TakeDigits(String digits, int start, int length, String emptyDigit)
+		{
+			if (digits.Length >= start + length)
+			{
+				return digits.Substring(start, length);
+			}
+
+			return emptyDigit.Repeat(length);
 		}
 
 		private static String SanitizeTaxNumber(string taxNumber)
