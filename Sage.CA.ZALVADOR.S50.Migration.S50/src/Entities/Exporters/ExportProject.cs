@@ -36,9 +36,9 @@ namespace Sage.CA.ZALVADOR.S50.Migration.S50.Entities.Exporters
                 return 0;
             }
 
-            // With || the Count check runs only when s50Values is null, and then it would throw;
+            // The Count check runs only when s50Values is not null;
             // in practice the branch runs whenever values exist.
-            if (s50Values != null || s50Values.Count() > 0)
+            if (s50Values != null && s50Values.Count() > 0)
             {
                 foreach (S50Project project in projects)
                 {
