@@ -36,13 +36,12 @@ namespace Sage.CA.ZALVADOR.S50.Migration.S50.Entities
         }
 
         /// <summary>
-        /// Returns the first rate whose Id is 1000 or more and whose Code contains the given text,
-        /// or null when none matches. Matching is by substring, so a short code can also match
-        /// longer codes.
+        /// Returns the first rate whose Id is 1000 or more and whose Code equals the given text,
+        /// or null when none matches.
         /// </summary>
         public S50TaxRate GetTaxRate(string code)
         {
-            return _taxRates.Where(r => r.Id >= 1000 && r.Code.Contains(code)).FirstOrDefault();
+            return _taxRates.Where(r => r.Id >= 1000 && string.Equals(r.Code, code)).FirstOrDefault();
         }
 
         private IEnumerable<S50TaxRate> _taxRates;
