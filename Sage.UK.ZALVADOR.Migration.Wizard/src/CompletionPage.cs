@@ -24,7 +24,7 @@ namespace Sage.UK.ZALVADOR.Migration.Wizard
 
         /// <summary>
         ///     Takes the completion screen from the target plugin, shows its header and body text, passes the plugins and
-        ///     contents to the actions of the completion items and builds a group of items for errors or warnings and for
+        ///     contents to the actions of the completion items and builds groups of items for errors, for warnings and for
         ///     notifications.
         /// </summary>
         public override void OnPageBegin()
@@ -54,15 +54,15 @@ namespace Sage.UK.ZALVADOR.Migration.Wizard
             // NewGroupTopCoordinate is not reset, so later groups are placed lower each time.
             ClearPage();
 
-            // Errors take priority: when any exist, a single group is built for the Error
-            // severity, and the warnings-only group is skipped.
+            // Errors come first: when any exist, a group is built for the Error severity,
+            // and any warnings follow in their own group.
             if (MigrationErrorsExist)
             {
                 CreateGroup(
                     @"Here are the errors and warnings that you may want to address before proceeding:",
                     CompletionScreenItemSeverity.Error, WizardResources.Error);
             }
-            else if (MigrationWarningsExist)
+            if (MigrationWarningsExist)
             {
                 CreateGroup(
                     @"Here are the warnings that you may want to address before proceeding:",
