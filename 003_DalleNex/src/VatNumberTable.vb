@@ -60,7 +60,7 @@ Friend NotInheritable Class VatNumberTable
         ' name, with the same path and open mode.
         Call DeleteIndex(StringLookup.GetString(1401997039)) 'delete the current index.
         'recreate the index.
-        Call MoveRecords(Me, New VatNumberTable(GetDBPath(), StringLookup.GetString(1401997039), geOpenMode), StringLookup.GetString(1401997039))
+        Return MoveRecords(Me, New VatNumberTable(GetDBPath(), StringLookup.GetString(1401997039), geOpenMode), StringLookup.GetString(1401997039))
     End Function
 
     Private Sub Initialise(ByVal ClientDBPath As String, ByVal OpenMode As btrOpen)
@@ -85,7 +85,7 @@ Friend NotInheritable Class VatNumberTable
             sFileName = StringLookup.GetString(1401997022)
         End If
         Call Initialise(ClientDBPath, OpenMode)
-        Call OpenFile(OpenMode, TrxID)
+        OpenWithTransaction = OpenFile(OpenMode, TrxID)
         Call SetKeyFromRecord()
     End Function
 
