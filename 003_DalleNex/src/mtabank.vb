@@ -310,7 +310,7 @@ Public Class MTABANK
     End Function
 
     Public Function Open(ByVal DataPath As String, Optional ByVal FileName As String = "", Optional ByVal OpenMode As DalleNex.btrOpen = DalleNex.btrOpen.Normal, Optional ByVal TrxID As DalleNex.TransactionIds = DalleNex.TransactionIds.eTrxNone) As Boolean Implements DalleNex.IMTABANK.Open
-        moWrapper.Open(DataPath, FileName, OpenMode, TrxID)
+        Open = moWrapper.Open(DataPath, FileName, OpenMode, TrxID)
     End Function
 
     Public Function Close() As Boolean Implements DalleNex.IMTABANK.Close
