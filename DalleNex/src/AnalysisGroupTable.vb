@@ -305,7 +305,7 @@ Public Class AnalysisGroupTable : Implements IGroupTable
     End Function
 
     Public Function Open(ByVal DataPath As String, Optional ByVal FileName As String = "", Optional ByVal OpenMode As btrOpen = btrOpen.Normal, Optional ByVal TrxID As TransactionIds = TransactionIds.eTrxNone) As Boolean Implements IGroupTable.Open
-        DataFile.OpenWithTrx(DataPath, FileName, OpenMode, TrxID)
+        Open = DataFile.OpenWithTrx(DataPath, FileName, OpenMode, TrxID)
     End Function
 
     Public Function Close() As Boolean Implements IGroupTable.Close
