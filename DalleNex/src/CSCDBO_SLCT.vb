@@ -153,7 +153,7 @@ Public Class BankReconciliation
 	''' OpenMode and TrxID are passed to the table unchanged.
 	''' </summary>
 	Public Function Open(ByVal DataPath As String, Optional ByVal FileName As String = "", Optional ByVal OpenMode As btrOpen = btrOpen.Normal, Optional ByVal TrxID As TransactionIds = TransactionIds.eTrxNone) As Boolean
-		oTable.OpenTransaction(DataPath, FileName, OpenMode, TrxID)
+		Return (oTable.OpenTransaction(DataPath, FileName, OpenMode, TrxID))
 	End Function
 	Public Function Close() As Boolean
 		Return (oTable.Close)
@@ -586,7 +586,7 @@ Public Class MTAREC
 	''' Same defaults as the other wrappers: normal mode, no transaction.
 	''' </summary>
 	Public Function Open(ByVal DataPath As String, Optional ByVal FileName As String = "", Optional ByVal OpenMode As btrOpen = btrOpen.Normal, Optional ByVal TrxID As TransactionIds = TransactionIds.eTrxNone) As Boolean Implements IMTAREC.Open
-		oTable.OpenWithTrx(DataPath, FileName, OpenMode, TrxID)
+		Return (oTable.OpenWithTrx(DataPath, FileName, OpenMode, TrxID))
 	End Function
 	Public Function Close() As Boolean Implements IMTAREC.Close
 		Return (oTable.Close)
@@ -996,7 +996,7 @@ Public Class RecurringHeader
 	End Function
 
 	Public Function Open(ByVal DataPath As String, Optional ByVal FileName As String = "", Optional ByVal OpenMode As btrOpen = btrOpen.Normal, Optional ByVal TrxID As TransactionIds = TransactionIds.eTrxNone) As Boolean Implements IMTARHDR.Open
-		oTable.OpenForTransaction(DataPath, FileName, OpenMode, TrxID)
+		Return (oTable.OpenForTransaction(DataPath, FileName, OpenMode, TrxID))
 	End Function
 	Public Function Close() As Boolean Implements IMTARHDR.Close
 		Return (oTable.Close)
@@ -1230,7 +1230,7 @@ Public Class MTARHIS
 	End Function
 
 	Public Function Open(ByVal DataPath As String, Optional ByVal FileName As String = "", Optional ByVal OpenMode As btrOpen = btrOpen.Normal, Optional ByVal TrxID As TransactionIds = TransactionIds.eTrxNone) As Boolean Implements IMTARHIS.Open
-		oTable.OpenForTransaction(DataPath, FileName, OpenMode, TrxID)
+		Return (oTable.OpenForTransaction(DataPath, FileName, OpenMode, TrxID))
 	End Function
 	Public Function Close() As Boolean Implements IMTARHIS.Close
 		Return (oTable.Close)
@@ -1463,7 +1463,7 @@ Public Class MTARIBD
 	End Function
 
 	Public Function Open(ByVal DataPath As String, Optional ByVal FileName As String = "", Optional ByVal OpenMode As btrOpen = btrOpen.Normal, Optional ByVal TrxID As TransactionIds = TransactionIds.eTrxNone) As Boolean Implements IMTARIBD.Open
-		oTable.OpenForTransaction(DataPath, FileName, OpenMode, TrxID)
+		Return (oTable.OpenForTransaction(DataPath, FileName, OpenMode, TrxID))
 	End Function
 	Public Function Close() As Boolean Implements IMTARIBD.Close
 		Return (oTable.Close)
