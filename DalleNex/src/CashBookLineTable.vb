@@ -256,7 +256,7 @@ Public Class CashBookLineTable
         '              file. Added for MTA version 1.13
         '*************************************************************************
 
-        _pvsq.OpenTransaction(DataPath, FileName, OpenMode, TrxID)
+        Open = _pvsq.OpenTransaction(DataPath, FileName, OpenMode, TrxID)
     End Function
 
     Public Function Close() As Boolean
