@@ -60,7 +60,7 @@ Friend NotInheritable Class CostCentreTable
         Me.CreateFile(ResourceStrings.Lookup(1287119667))
         ' The rebuild name goes in as JobCode, so when non-empty the new table opens that file
         ' with the same folder and mode.
-        Me.CompactInto(Me, New CostCentreTable(GetFolderPath(), ResourceStrings.Lookup(1287119667), _openMode), ResourceStrings.Lookup(1287119667))
+        ReIndex = Me.CompactInto(Me, New CostCentreTable(GetFolderPath(), ResourceStrings.Lookup(1287119667), _openMode), ResourceStrings.Lookup(1287119667))
 
     End Function
 
@@ -83,7 +83,7 @@ Friend NotInheritable Class CostCentreTable
             _fileName = ResourceStrings.Lookup(1287119650)
         End If
         Initialise(BtrvFilename, OpenMode)
-        Me.OpenWithModeAndTransaction(OpenMode, trxID)
+        OpenTransactional = Me.OpenWithModeAndTransaction(OpenMode, trxID)
         Me.WriteCurrentUniqueId()
     End Function
 
