@@ -213,7 +213,7 @@ Friend NotInheritable Class DiscountTable2
         End If
         ' CreateFile must come first, because the constructor below opens the named file at once.
         Call Me.CreateFile(ResourceStrings.Lookup(1287121633))
-        Call Me.CompactInto(Me, New DiscountTable2(Me.GetFolderPath(), ResourceStrings.Lookup(1287121633), MyBase._openMode), ResourceStrings.Lookup(1287121633))
+        Return Me.CompactInto(Me, New DiscountTable2(Me.GetFolderPath(), ResourceStrings.Lookup(1287121633), MyBase._openMode), ResourceStrings.Lookup(1287121633))
     End Function
     Private Sub CommonInit(ByVal CommissionNumber As String, ByVal Mode As btrOpen)
         '  Set up local members
@@ -258,8 +258,9 @@ Friend NotInheritable Class DiscountTable2
         ' Runs after the file name is chosen and before the open, and resets the record and key
         ' buffers.
         Me.CommonInit(CommissionNumber, Mode)
-        Me.OpenWithModeAndTransaction(Mode, eTrxId)
+        Dim bOpened As Boolean = Me.OpenWithModeAndTransaction(Mode, eTrxId)
         Me.WriteBatchNumber()
+        Return bOpened
     End Function
 
     Public Sub PutBatchNumber(ByVal lBatch As Integer)
