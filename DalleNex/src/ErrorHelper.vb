@@ -756,10 +756,10 @@ Friend Class ErrorHelper
 		Return New System.ArgumentOutOfRangeException(sMessage, ResourceStrings.Lookup(1287102230) & iValue.ToString & ResourceStrings.Lookup(1287100657) & iMinMax.ToString)
 	End Function
 	''' <summary>
-	''' ArgumentException takes the message first. So, unlike the two helpers above, sMessage is the
-	''' Message, and the composed string with sMessage and iValue lands in ParamName.
+	''' ArgumentException takes the message first. So, as in the two helpers above, sMessage becomes
+	''' ParamName, and the composed string with sMessage and iValue is the Message.
 	''' </summary>
 	Protected Shared Function CreateArgumentException(ByVal sMessage As String, ByVal iValue As Integer) As System.ArgumentException
-		Return New System.ArgumentException(sMessage, sMessage & ResourceStrings.Lookup(1287100613) & iValue.ToString & ResourceStrings.Lookup(1287100634))
+		Return New System.ArgumentException(sMessage & ResourceStrings.Lookup(1287100613) & iValue.ToString & ResourceStrings.Lookup(1287100634), sMessage)
 	End Function
 End Class
