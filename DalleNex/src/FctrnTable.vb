@@ -75,7 +75,7 @@ Friend NotInheritable Class FctrnTable
     CreateFile(ResourceStrings.Lookup(1287119919))
     ' Records are copied into a new table opened on the rebuild file name, in the same folder and
     ' open mode.
-    CompactInto(Me, New FctrnTable(GetFolderPath(), ResourceStrings.Lookup(1287119919), _openMode), ResourceStrings.Lookup(1287119919))
+    Return CompactInto(Me, New FctrnTable(GetFolderPath(), ResourceStrings.Lookup(1287119919), _openMode), ResourceStrings.Lookup(1287119919))
   End Function
 
 
