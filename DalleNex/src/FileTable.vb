@@ -74,7 +74,7 @@ Friend NotInheritable Class FileTable
     CreateFile(ResourceStrings.Lookup(1287120297))
     ' Records are copied into a new table opened on the rebuild file name, in the same folder and
     ' open mode.
-    CompactInto(Me, New FileTable(GetFolderPath(), ResourceStrings.Lookup(1287120297), _openMode), ResourceStrings.Lookup(1287120297))
+    Return CompactInto(Me, New FileTable(GetFolderPath(), ResourceStrings.Lookup(1287120297), _openMode), ResourceStrings.Lookup(1287120297))
   End Function
 
 
@@ -102,7 +102,7 @@ Friend NotInheritable Class FileTable
 
     ' InitRecord creates a new record, dropping any record given to SetRecord before.
     InitRecord(sData, eMode)
-    OpenWithModeAndTransaction(eMode, eTrxID)
+    OpenWithTransaction = OpenWithModeAndTransaction(eMode, eTrxID)
     RefreshKey()
   End Function
 
