@@ -77,7 +77,7 @@ Friend NotInheritable Class FixedAssetTable2
         End If
 
         Call CreateFile(ResourceStrings.Lookup(1287120243))
-        Call CompactInto(Me, New FixedAssetTable2(GetFolderPath(), ResourceStrings.Lookup(1287120243), Me._openMode), ResourceStrings.Lookup(1287120243))
+        ReIndex = CompactInto(Me, New FixedAssetTable2(GetFolderPath(), ResourceStrings.Lookup(1287120243), Me._openMode), ResourceStrings.Lookup(1287120243))
 
     End Function
 
