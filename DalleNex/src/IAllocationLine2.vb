@@ -318,7 +318,7 @@ Public Class IAllocationLine2
                          Optional ByVal TrxID As TransactionIds = TransactionIds.eTrxNone) As Boolean Implements IAllocationLine.Open
         ' DataPath is the folder only. An empty FileName and the defaults Normal and eTrxNone are
         ' handed on unchanged.
-        mMyDAO.OpenTransaction(DataPath, FileName, OpenMode, TrxID)
+        Return mMyDAO.OpenTransaction(DataPath, FileName, OpenMode, TrxID)
     End Function
     ''' -----------------------------------------------------------------------------
     ''' Close: closes the table.
