@@ -655,7 +655,7 @@ Public Class IPurchaseOrderHeader2
                          Optional ByVal TrxID As TransactionIds = TransactionIds.eTrxNone) As Boolean Implements IPurchaseOrderHeader.Open
         ' DataPath is the folder only. An empty FileName and the defaults Normal and eTrxNone are
         ' handed on unchanged.
-        mMyDAO.OpenWithTransaction(DataPath, FileName, OpenMode, TrxID)
+        Return mMyDAO.OpenWithTransaction(DataPath, FileName, OpenMode, TrxID)
     End Function
     ''' -----------------------------------------------------------------------------
     ''' Close: closes the table.
