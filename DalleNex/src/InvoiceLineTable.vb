@@ -53,7 +53,7 @@ Friend NotInheritable Class InvoiceLineTable
         CreateFile(ResourceStrings.Lookup(1287124369))
         ' Copies this table into a second instance opened on the work file with the same open
         ' mode.
-        CompactInto(Me, New InvoiceLineTable(GetFolderPath(), ResourceStrings.Lookup(1287124369), _openMode), ResourceStrings.Lookup(1287124369))
+        Return CompactInto(Me, New InvoiceLineTable(GetFolderPath(), ResourceStrings.Lookup(1287124369), _openMode), ResourceStrings.Lookup(1287124369))
     End Function
     Private Sub Initialise(ByVal DataPath As String, ByVal Mode As btrOpen)
         _keyPrefix = ResourceStrings.Lookup(1287124335)
