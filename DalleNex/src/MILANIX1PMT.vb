@@ -134,7 +134,7 @@ Public Class MILANIX1PMT
 
     Public Function Open(ByVal DataPath As String, Optional FileName As String = "", Optional OpenMode As btrOpen = btrOpen.Normal, Optional TrxID As TransactionIds = TransactionIds.eTrxNone) As Boolean Implements IPaymentAllocationTableOne.Open
         ' All four arguments are passed unchanged to OpenTable, including TrxID.
-        Me.ORM.OpenTable(DataPath, FileName, OpenMode, TrxID)
+        Return Me.ORM.OpenTable(DataPath, FileName, OpenMode, TrxID)
     End Function
 
     Public Function Close() As Boolean Implements IPaymentAllocationTableOne.Close
