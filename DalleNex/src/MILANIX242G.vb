@@ -110,7 +110,7 @@ Public Class MILANIX242G
     End Function
 
     Public Overloads Function Open(ByVal DataPath As String, Optional ByVal FileName As String = "", Optional ByVal OpenMode As btrOpen = btrOpen.Normal, Optional ByVal TrxID As TransactionIds = TransactionIds.eTrxNone) As Boolean
-        Table.OpenWithTrx(DataPath, FileName, OpenMode, TrxID)
+        Open = Table.OpenWithTrx(DataPath, FileName, OpenMode, TrxID)
     End Function
 
     Public Overloads Function Close() As Boolean
