@@ -149,7 +149,7 @@ Public Class MILANIX2PMT
     End Function
 
     Public Overloads Function Open(ByVal DataPath As String, Optional ByVal FileName As String = "", Optional ByVal OpenMode As btrOpen = btrOpen.Normal, Optional ByVal TrxID As TransactionIds = TransactionIds.eTrxNone) As Boolean Implements IPaymentAllocationTableTwo.Open
-        Table.OpenTransaction(DataPath, FileName, OpenMode, TrxID)
+        Open = Table.OpenTransaction(DataPath, FileName, OpenMode, TrxID)
     End Function
 
     Public Overloads Function Close() As Boolean Implements IPaymentAllocationTableTwo.Close
