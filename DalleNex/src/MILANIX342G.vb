@@ -46,7 +46,7 @@ Public Class MILANIX342G
             sCustCat = _customerGroupRecord.Code()
         End Get
         Set(ByVal Value As String)
-            _customerGroupRecord.Key(Value)
+            _customerGroupRecord.Code(Value)
         End Set
     End Property
 
@@ -55,7 +55,7 @@ Public Class MILANIX342G
             sCustCode = _customerGroupRecord.Name()
         End Get
         Set(ByVal Value As String)
-            _customerGroupRecord.Sequence(Value)
+            _customerGroupRecord.Name(Value)
         End Set
     End Property
 
@@ -108,7 +108,7 @@ Public Class MILANIX342G
     End Function
 
     Public Overloads Function Open(ByVal DataPath As String, Optional ByVal FileName As String = "", Optional ByVal OpenMode As btrOpen = btrOpen.Normal, Optional ByVal TrxID As TransactionIds = TransactionIds.eTrxNone) As Boolean
-        Table.OpenWithTransaction(DataPath, FileName, OpenMode, TrxID)
+        Open = Table.OpenWithTransaction(DataPath, FileName, OpenMode, TrxID)
     End Function
 
     Public Overloads Function Close() As Boolean
