@@ -173,7 +173,7 @@ Public Class MILANIX441
     End Function
 
     Public Overloads Function Open(ByVal DataPath As String, Optional ByVal FileName As String = "", Optional ByVal OpenMode As btrOpen = btrOpen.Normal, Optional ByVal TrxID As TransactionIds = TransactionIds.eTrxNone) As Boolean Implements IReconciliationEntryTable.Open
-        Table.OpenWithTransaction(DataPath, FileName, OpenMode, TrxID)
+        Open = Table.OpenWithTransaction(DataPath, FileName, OpenMode, TrxID)
     End Function
 
     Public Overloads Function Close() As Boolean Implements IReconciliationEntryTable.Close
