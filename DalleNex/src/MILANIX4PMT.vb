@@ -95,7 +95,7 @@ Public Class MILANIX4PMT
     End Function
 
     Public Overloads Function Open(ByVal DataPath As String, Optional ByVal FileName As String = "", Optional ByVal OpenMode As btrOpen = btrOpen.Normal, Optional ByVal TrxID As TransactionIds = TransactionIds.eTrxNone) As Boolean Implements IPaymentInvoiceKeyTable.Open
-        Table.OpenTable(DataPath, FileName, OpenMode, TrxID)
+        Open = Table.OpenTable(DataPath, FileName, OpenMode, TrxID)
     End Function
 
     Public Overloads Function Close() As Boolean Implements IPaymentInvoiceKeyTable.Close
