@@ -202,7 +202,7 @@ Public Class MTACFLOW
 
     Public Function Open(ByVal DataPath As String, Optional ByVal FileName As String = "", Optional ByVal OpenMode As btrOpen = btrOpen.Normal, Optional ByVal TrxID As TransactionIds = TransactionIds.eTrxNone) As Boolean
 
-        Call _cashFlowTable.OpenTableFile(DataPath, FileName, OpenMode, TrxID)
+        Open = _cashFlowTable.OpenTableFile(DataPath, FileName, OpenMode, TrxID)
 
     End Function
 
