@@ -424,7 +424,7 @@ Public Class MTACISSC
 
     Public Function Open(ByVal DataPath As String, Optional ByVal FileName As String = "", Optional ByVal OpenMode As btrOpen = btrOpen.Normal, Optional ByVal TrxID As TransactionIds = TransactionIds.eTrxNone) As Boolean Implements IMTACISSC.Open
 
-        Call _contractorTable.OpenWithTransaction(DataPath, FileName, OpenMode, TrxID)
+        Open = _contractorTable.OpenWithTransaction(DataPath, FileName, OpenMode, TrxID)
 
     End Function
 
