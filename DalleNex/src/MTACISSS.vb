@@ -251,7 +251,7 @@ Public Class MTACISSS
 
     Public Function Open(ByVal DataPath As String, Optional ByVal FileName As String = "", Optional ByVal OpenMode As btrOpen = btrOpen.Normal, Optional ByVal TrxID As TransactionIds = TransactionIds.eTrxNone) As Boolean Implements IMTACISSS.Open
 
-        Call _submissionTable.OpenWithTransaction(DataPath, FileName, OpenMode, TrxID)
+        Open = _submissionTable.OpenWithTransaction(DataPath, FileName, OpenMode, TrxID)
 
     End Function
 
