@@ -216,7 +216,7 @@ Public Class MTACISST
 
     Public Function Open(ByVal DataPath As String, Optional ByVal FileName As String = "", Optional ByVal OpenMode As btrOpen = btrOpen.Normal, Optional ByVal TrxID As TransactionIds = TransactionIds.eTrxNone) As Boolean Implements IMTACISST.Open
 
-        Call _paymentTable.OpenWithTransaction(DataPath, FileName, OpenMode, TrxID)
+        Open = _paymentTable.OpenWithTransaction(DataPath, FileName, OpenMode, TrxID)
 
     End Function
 
