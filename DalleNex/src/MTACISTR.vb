@@ -138,7 +138,7 @@ Public Class MTACISTR
 
     Public Function Open(ByVal DataPath As String, Optional ByVal FileName As String = "", Optional ByVal OpenMode As btrOpen = btrOpen.Normal, Optional ByVal TrxID As TransactionIds = TransactionIds.eTrxNone) As Boolean Implements IMTACISTR.Open
 
-        Call _rateTable.OpenWithTransaction(DataPath, FileName, OpenMode, TrxID)
+        Open = _rateTable.OpenWithTransaction(DataPath, FileName, OpenMode, TrxID)
 
     End Function
 
