@@ -137,7 +137,7 @@ Public Class MTACISTS
 
     Public Function Open(ByVal DataPath As String, Optional ByVal FileName As String = "", Optional ByVal OpenMode As btrOpen = btrOpen.Normal, Optional ByVal TrxID As TransactionIds = TransactionIds.eTrxNone) As Boolean Implements IMTACISTS.Open
 
-        Call _statusTable.OpenWithTransaction(DataPath, FileName, OpenMode, TrxID)
+        Open = _statusTable.OpenWithTransaction(DataPath, FileName, OpenMode, TrxID)
 
     End Function
 
