@@ -185,7 +185,7 @@ Public Class MTAITRN : Implements IMTAITRN
     End Function
 
     Public Function Open(ByVal DataPath As String, Optional ByVal FileName As String = "", Optional ByVal OpenMode As btrOpen = btrOpen.Normal, Optional ByVal TrxID As TransactionIds = TransactionIds.eTrxNone) As Boolean Implements IMTAITRN.Open
-        DataFile.OpenForTransaction(DataPath, FileName, OpenMode, TrxID)
+        Open = DataFile.OpenForTransaction(DataPath, FileName, OpenMode, TrxID)
     End Function
 
     Public Function Close() As Boolean Implements IMTAITRN.Close
