@@ -105,7 +105,7 @@ Public Class MTALOOKP : Implements IMTALOOKP
     End Function
 
     Public Function Open(ByVal DataPath As String, Optional ByVal FileName As String = "", Optional ByVal OpenMode As btrOpen = btrOpen.Normal, Optional ByVal TrxID As TransactionIds = TransactionIds.eTrxNone) As Boolean Implements IMTALOOKP.Open
-        DataFile.OpenTable(DataPath, FileName, OpenMode, TrxID)
+        Open = DataFile.OpenTable(DataPath, FileName, OpenMode, TrxID)
     End Function
 
     Public Function Close() As Boolean Implements IMTALOOKP.Close
