@@ -140,7 +140,7 @@ Public Class MTAMRP
 
 #Region " Standard Methods "
 	Public Function Open(ByVal DataPath As String,Optional ByVal FileName As String = "",Optional ByVal OpenMode As btrOpen = btrOpen.Normal,Optional ByVal TrxID As TransactionIds = TransactionIds.eTrxNone) As Boolean Implements IOrderPrintTable.Open
-		_MTAMRP.OpenTransaction(DataPath, FileName, OpenMode, TrxID)
+		Return _MTAMRP.OpenTransaction(DataPath, FileName, OpenMode, TrxID)
 	End Function
 	Public Function Close() As Boolean Implements IOrderPrintTable.Close
 		Return _MTAMRP.Close()
