@@ -263,7 +263,7 @@ Public Class MTAMSUM
 	Public Function Open(ByVal DataPath As String,Optional ByVal FileName As String = "",Optional ByVal OpenMode As btrOpen = btrOpen.Normal,Optional ByVal TrxID As TransactionIds = TransactionIds.eTrxNone) As Boolean Implements IMTAMSUM.Open
 		' Passes the path, file name, open mode and transaction id to OpenWithTransaction
 		' unchanged. The other two tables use differently named open calls.
-		_MTAMSUM.OpenWithTransaction(DataPath, FileName, OpenMode, TrxID)
+		Return _MTAMSUM.OpenWithTransaction(DataPath, FileName, OpenMode, TrxID)
 	End Function
 	Public Function Close() As Boolean Implements IMTAMSUM.Close
 		Return _MTAMSUM.Close()
