@@ -169,7 +169,7 @@ Public Class MTAMTRN
 
 #Region " Standard Methods "
 	Public Function Open(ByVal DataPath As String,Optional ByVal FileName As String = "",Optional ByVal OpenMode As btrOpen = btrOpen.Normal,Optional ByVal TrxID As TransactionIds = TransactionIds.eTrxNone) As Boolean Implements ITransactionTable.Open
-		_MTAMTRN.OpenForTransaction(DataPath, FileName, OpenMode, TrxID)
+		Return _MTAMTRN.OpenForTransaction(DataPath, FileName, OpenMode, TrxID)
 	End Function
 	Public Function Close() As Boolean Implements ITransactionTable.Close
 		Return _MTAMTRN.Close()
