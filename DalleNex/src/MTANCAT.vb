@@ -252,7 +252,7 @@ Public Class MTANCAT
                          Optional ByVal FileName As String = "", _
                          Optional ByVal OpenMode As btrOpen = btrOpen.Normal, _
                          Optional ByVal TrxID As TransactionIds = TransactionIds.eTrxNone) As Boolean Implements IMTANCAT.Open
-        _Manager.OpenTable(DataPath, FileName, OpenMode, TrxID)
+        Return _Manager.OpenTable(DataPath, FileName, OpenMode, TrxID)
     End Function
 #End Region
 
