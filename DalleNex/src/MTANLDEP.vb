@@ -202,7 +202,7 @@ Public Class MTANLDEP
                          Optional ByVal FileName As String = "", _
                          Optional ByVal OpenMode As btrOpen = btrOpen.Normal, _
                          Optional ByVal TrxID As TransactionIds = TransactionIds.eTrxNone) As Boolean Implements IMTANLDEP.Open
-        _Manager.OpenTable(DataPath, FileName, OpenMode, TrxID)
+        Return _Manager.OpenTable(DataPath, FileName, OpenMode, TrxID)
     End Function
 #End Region
 
