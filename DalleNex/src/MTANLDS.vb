@@ -256,7 +256,7 @@ Public Class MTANLDS
                          Optional ByVal FileName As String = "", _
                          Optional ByVal OpenMode As btrOpen = btrOpen.Normal, _
                          Optional ByVal TrxID As TransactionIds = TransactionIds.eTrxNone) As Boolean Implements IMTANLDS.Open
-        _Manager.OpenWithTrx(DataPath, FileName, OpenMode, TrxID)
+        Return _Manager.OpenWithTrx(DataPath, FileName, OpenMode, TrxID)
     End Function
 #End Region
 
