@@ -233,7 +233,7 @@ Public Class MTANOTEV
                          Optional ByVal FileName As String = "", _
                          Optional ByVal OpenMode As btrOpen = btrOpen.Normal, _
                          Optional ByVal TrxID As TransactionIds = TransactionIds.eTrxNone) As Boolean
-        _Manager.OpenWithTransaction(DataPath, FileName, OpenMode, TrxID)
+        Return _Manager.OpenWithTransaction(DataPath, FileName, OpenMode, TrxID)
     End Function
 #End Region
 
