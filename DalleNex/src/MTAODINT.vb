@@ -238,7 +238,7 @@ Public Class MTAODINT
                          Optional ByVal FileName As String = "", _
                          Optional ByVal OpenMode As btrOpen = btrOpen.Normal, _
                          Optional ByVal TrxID As TransactionIds = TransactionIds.eTrxNone) As Boolean Implements IMTAODINT.Open
-        _Manager.OpenWithTransaction(DataPath, FileName, OpenMode, TrxID)
+        Return _Manager.OpenWithTransaction(DataPath, FileName, OpenMode, TrxID)
     End Function
 #End Region
 
