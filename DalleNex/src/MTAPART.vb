@@ -236,7 +236,7 @@ Public Class MTAPART
                          Optional ByVal FileName As String = "", _
                          Optional ByVal OpenMode As btrOpen = btrOpen.Normal, _
                          Optional ByVal TrxID As TransactionIds = TransactionIds.eTrxNone) As Boolean Implements IMTAPART.Open
-        _Manager.OpenTransactional(DataPath, FileName, OpenMode, TrxID)
+        Return _Manager.OpenTransactional(DataPath, FileName, OpenMode, TrxID)
     End Function
 #End Region
 
