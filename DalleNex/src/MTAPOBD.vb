@@ -424,7 +424,7 @@ Public Class MTAPOBD
                          Optional ByVal TrxID As TransactionIds = TransactionIds.eTrxNone) As Boolean Implements IMTAPOBD.Open
         ' DataPath is the folder only. An empty FileName and the defaults Normal and eTrxNone are
         ' handed on unchanged.
-        mMyDAO.OpenWithTransaction(DataPath, FileName, OpenMode, TrxID)
+        Return mMyDAO.OpenWithTransaction(DataPath, FileName, OpenMode, TrxID)
     End Function
     ''' -----------------------------------------------------------------------------
     ''' Close: closes the table.
