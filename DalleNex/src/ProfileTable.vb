@@ -61,7 +61,7 @@ Friend NotInheritable Class ProfileTable
             Zap()
         End If
         CreateFile(ResourceStrings.Lookup(1287126853))
-        CompactInto(Me, New ProfileTable(GetFolderPath(), ResourceStrings.Lookup(1287126853), _openMode), ResourceStrings.Lookup(1287126853))
+        ReIndex = CompactInto(Me, New ProfileTable(GetFolderPath(), ResourceStrings.Lookup(1287126853), _openMode), ResourceStrings.Lookup(1287126853))
     End Function
 
     Private Sub Initialize(ByVal folder As String, ByVal mode As DalleNex.btrOpen)
@@ -87,7 +87,7 @@ Friend NotInheritable Class ProfileTable
         End If
         ' Initialize replaces _record, which drops any record set earlier with SetRecord.
         Initialize(folder, mode)
-        OpenWithModeAndTransaction(mode, transactionId)
+        OpenWithTransaction = OpenWithModeAndTransaction(mode, transactionId)
         WriteUserAndProgramFromRecord()
     End Function
 
