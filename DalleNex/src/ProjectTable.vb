@@ -485,7 +485,7 @@ Friend NotInheritable Class ProjectTable
             Zap()
         End If
         CreateFile(ResourceStrings.Lookup(1287126785))
-        CompactInto(Me, New ProjectTable(GetFolderPath(), ResourceStrings.Lookup(1287126785), _openMode), ResourceStrings.Lookup(1287126785))
+        ReIndex = CompactInto(Me, New ProjectTable(GetFolderPath(), ResourceStrings.Lookup(1287126785), _openMode), ResourceStrings.Lookup(1287126785))
     End Function
 
     Private Sub Initialize(ByVal folder As String, ByVal mode As DalleNex.btrOpen)
