@@ -389,7 +389,7 @@ Public Class [MTARADV]
         '              file. Added for MTA version 1.13
         '*************************************************************************
 
-        _pvsq.OpenWithTransaction(DataPath, FileName, OpenMode, TrxID)
+        Open = _pvsq.OpenWithTransaction(DataPath, FileName, OpenMode, TrxID)
 
     End Function
 
