@@ -353,7 +353,7 @@ Public Class [MTARBT]
         '              file. Added for MTA version 1.13
         '*************************************************************************
 
-        _pvsq.OpenWithTransaction(DataPath, FileName, OpenMode, TrxID)
+        Open = _pvsq.OpenWithTransaction(DataPath, FileName, OpenMode, TrxID)
 
     End Function
 
