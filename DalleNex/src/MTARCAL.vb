@@ -184,7 +184,7 @@ Public Class [MTARCAL]
         '              file. Added for MTA version 1.13
         '*************************************************************************
 
-        _pvsq.OpenTransaction(DataPath, FileName, OpenMode, TrxID)
+        Open = _pvsq.OpenTransaction(DataPath, FileName, OpenMode, TrxID)
 
     End Function
 
