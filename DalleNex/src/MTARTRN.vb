@@ -131,7 +131,7 @@ Public Class MTARTRN
 	End Function
 
 	Public Function Open(ByVal DataPath As String, Optional ByVal FileName As String = "", Optional ByVal OpenMode As BTRCTLLib.btrOpen = btrOpen.Normal, Optional ByVal TrxID As TransactionIds = TransactionIds.eTrxNone) As Boolean Implements IMTARTRN.Open
-		Call FileObj.OpenTransaction(DataPath, FileName, OpenMode, TrxID)
+		Open = FileObj.OpenTransaction(DataPath, FileName, OpenMode, TrxID)
 	End Function
 
 	Public Function Close() As Boolean Implements IMTARTRN.Close
