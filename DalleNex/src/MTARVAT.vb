@@ -241,7 +241,7 @@ Public Class MTARVAT
 	End Function
 
 	Public Function Open(ByVal DataPath As String, Optional ByVal FileName As String = "", Optional ByVal OpenMode As BTRCTLLib.btrOpen = btrOpen.Normal, Optional ByVal TrxID As TransactionIds = TransactionIds.eTrxNone) As Boolean Implements IMTARVAT.Open
-		Call FileObj.OpenTransaction(DataPath, FileName, OpenMode, TrxID)
+		Open = FileObj.OpenTransaction(DataPath, FileName, OpenMode, TrxID)
 	End Function
 
 	Public Function Close() As Boolean Implements IMTARVAT.Close
