@@ -141,7 +141,7 @@ Public Class MTASKORD
 	End Function
 
 	Public Function Open(ByVal DataPath As String, Optional ByVal FileName As String = "", Optional ByVal OpenMode As BTRCTLLib.btrOpen = btrOpen.Normal, Optional ByVal TrxID As TransactionIds = TransactionIds.eTrxNone) As Boolean Implements IMTASKORD.Open
-		Call FileObj.OpenForTransaction(DataPath, FileName, OpenMode, TrxID)
+		Open = FileObj.OpenForTransaction(DataPath, FileName, OpenMode, TrxID)
 	End Function
 
 	Public Function Close() As Boolean Implements IMTASKORD.Close
