@@ -199,7 +199,7 @@ Public Class MTATAG
     Public Function Open(ByVal DataPath As String, Optional ByVal FileName As String = "", Optional ByVal OpenMode As btrOpen = btrOpen.Normal, Optional ByVal TrxID As TransactionIds = TransactionIds.eTrxNone) As Boolean Implements IMTATAG.Open
         ' All four arguments go to OpenForTransaction, so the TrxID given here (eTrxNone by
         ' default) reaches the table together with the path and mode.
-        p_StructureObject.OpenForTransaction(DataPath, FileName, OpenMode, TrxID)
+        Open = p_StructureObject.OpenForTransaction(DataPath, FileName, OpenMode, TrxID)
     End Function
     ''' <summary>Call this method to close the table before getting a new connection.</summary>
     ''' <remarks>All tables are automatically closed when the object is destroyed.</remarks>
