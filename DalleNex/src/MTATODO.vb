@@ -156,7 +156,7 @@ Public Class MTATODO
     Public Function Open(ByVal DataPath As String, Optional ByVal FileName As String = "", Optional ByVal OpenMode As btrOpen = btrOpen.Normal, Optional ByVal TrxID As TransactionIds = TransactionIds.eTrxNone) As Boolean Implements IMTATODO.Open
         ' Forwards the path, file name, open mode and TrxID unchanged to OpenForTransaction, with
         ' eTrxNone as the default transaction.
-        p_StructureObject.OpenForTransaction(DataPath, FileName, OpenMode, TrxID)
+        Open = p_StructureObject.OpenForTransaction(DataPath, FileName, OpenMode, TrxID)
     End Function
     ''' <summary>Call this method to close the table before getting a new connection.</summary>
     ''' <remarks>All tables are automatically closed when the object is destroyed.</remarks>
