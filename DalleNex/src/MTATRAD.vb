@@ -510,7 +510,7 @@ Public Class MTATRAD
     Public Function Open(ByVal DataPath As String, Optional ByVal FileName As String = "", Optional ByVal OpenMode As btrOpen = btrOpen.Normal, Optional ByVal TrxID As TransactionIds = TransactionIds.eTrxNone) As Boolean Implements IMTATRAD.Open
         ' Unlike the tag and to-do wrappers, this one opens through OpenTable. The four arguments
         ' are passed unchanged, with eTrxNone as the default transaction.
-        p_StructureObject.OpenTable(DataPath, FileName, OpenMode, TrxID)
+        Open = p_StructureObject.OpenTable(DataPath, FileName, OpenMode, TrxID)
     End Function
     ''' <summary>Call this method to close the table before getting a new connection.</summary>
     ''' <remarks>All tables are automatically closed when the object is destroyed.</remarks>
