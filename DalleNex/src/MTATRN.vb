@@ -511,7 +511,7 @@ Public Class MTATRN
     Public Function Open(ByVal DataPath As String, Optional ByVal FileName As String = "", Optional ByVal OpenMode As btrOpen = btrOpen.Normal, Optional ByVal TrxID As TransactionIds = TransactionIds.eTrxNone) As Boolean Implements IMTATRN.Open
         ' Opens through OpenTable, passing all four arguments unchanged, with eTrxNone as the
         ' default transaction.
-        p_StructureObject.OpenTable(DataPath, FileName, OpenMode, TrxID)
+        Open = p_StructureObject.OpenTable(DataPath, FileName, OpenMode, TrxID)
     End Function
     ''' <summary>Call this method to close the table before getting a new connection.</summary>
     ''' <remarks>All tables are automatically closed when the object is destroyed.</remarks>
