@@ -100,7 +100,7 @@ Public Class MTAVATFR
     Public Function Open(ByVal DataPath As String, Optional ByVal FileName As String = "", Optional ByVal OpenMode As btrOpen = btrOpen.Normal, Optional ByVal TrxID As TransactionIds = TransactionIds.eTrxNone) As Boolean Implements IMTAVATFR.Open
         ' The defaults are normal open mode and no transaction. This wrapper calls Open, where
         ' the other wrappers in this library call OpenWithTransaction.
-        MyTable.Open(DataPath, FileName, OpenMode, TrxID)
+        Return MyTable.Open(DataPath, FileName, OpenMode, TrxID)
     End Function
     Public Function Close() As Boolean Implements IMTAVATFR.Close
         Return MyTable.Close()
