@@ -132,7 +132,7 @@ Public Class MTAVATR
     Public Function Open(ByVal DataPath As String, Optional ByVal FileName As String = "", Optional ByVal OpenMode As btrOpen = btrOpen.Normal, Optional ByVal TrxID As TransactionIds = TransactionIds.eTrxNone) As Boolean Implements IMTAVATR.Open
         ' Opens through OpenWithTransaction, so TrxID reaches the table. The default is
         ' eTrxNone.
-        MyTable.OpenWithTransaction(DataPath, FileName, OpenMode, TrxID)
+        Return MyTable.OpenWithTransaction(DataPath, FileName, OpenMode, TrxID)
     End Function
     Public Function Close() As Boolean Implements IMTAVATR.Close
         Return MyTable.Close()
