@@ -115,7 +115,7 @@ Public Class MTAVAUD
     Public Function Open(ByVal DataPath As String, Optional ByVal FileName As String = "", Optional ByVal OpenMode As btrOpen = btrOpen.Normal, Optional ByVal TrxID As TransactionIds = TransactionIds.eTrxNone) As Boolean Implements IMTAVAUD.Open
         ' Passes TrxID to the table, so audit writes can join a caller's transaction. The
         ' default is eTrxNone.
-        MyTable.OpenWithTransaction(DataPath, FileName, OpenMode, TrxID)
+        Return MyTable.OpenWithTransaction(DataPath, FileName, OpenMode, TrxID)
     End Function
     Public Function Close() As Boolean Implements IMTAVAUD.Close
         Return MyTable.Close()
