@@ -123,7 +123,7 @@ Public Class MTAVER
     End Function
     Public Function Open(ByVal DataPath As String, Optional ByVal FileName As String = "", Optional ByVal OpenMode As btrOpen = btrOpen.Normal, Optional ByVal TrxID As TransactionIds = TransactionIds.eTrxNone) As Boolean Implements IMTAVER.Open
         ' Opens with normal mode and no transaction unless the caller says otherwise.
-        MyTable.OpenWithTransaction(DataPath, FileName, OpenMode, TrxID)
+        Return MyTable.OpenWithTransaction(DataPath, FileName, OpenMode, TrxID)
     End Function
     Public Function Close() As Boolean Implements IMTAVER.Close
         Return MyTable.Close()
