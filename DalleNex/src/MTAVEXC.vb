@@ -95,7 +95,7 @@ Public Class MTAVEXC
     End Function
     Public Function Open(ByVal DataPath As String, Optional ByVal FileName As String = "", Optional ByVal OpenMode As btrOpen = btrOpen.Normal, Optional ByVal TrxID As TransactionIds = TransactionIds.eTrxNone) As Boolean Implements IMTAVEXC.Open
         ' Opens with normal mode and no transaction by default.
-        MyTable.OpenWithTransaction(DataPath, FileName, OpenMode, TrxID)
+        Return MyTable.OpenWithTransaction(DataPath, FileName, OpenMode, TrxID)
     End Function
     Public Function Close() As Boolean Implements IMTAVEXC.Close
         Return MyTable.Close()
