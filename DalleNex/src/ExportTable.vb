@@ -139,7 +139,7 @@ Friend NotInheritable Class ExportTable
             Zap()
         End If
         CreateFile(ResourceStrings.Lookup(1287123948))
-        CompactInto(Me, New ExportTable(GetFolderPath(), ResourceStrings.Lookup(1287123948), _openMode), ResourceStrings.Lookup(1287123948))
+        ReIndex = CompactInto(Me, New ExportTable(GetFolderPath(), ResourceStrings.Lookup(1287123948), _openMode), ResourceStrings.Lookup(1287123948))
     End Function
 
     Private Sub Initialize(ByVal folder As String, ByVal mode As DalleNex.btrOpen)
@@ -164,7 +164,7 @@ Friend NotInheritable Class ExportTable
         End If
         ' Initialize replaces _record, which drops any record set earlier with SetRecord.
         Initialize(folder, mode)
-        OpenWithModeAndTransaction(mode, transactionId)
+        OpenWithTransaction = OpenWithModeAndTransaction(mode, transactionId)
         WriteDateAndBatchFromRecord()
     End Function
 
