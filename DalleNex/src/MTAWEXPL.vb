@@ -433,7 +433,7 @@ Public Class MTAWEXPL
           Optional ByVal OpenMode As btrOpen = btrOpen.Normal, _
           Optional ByVal TrxID As TransactionIds = TransactionIds.eTrxNone) As Boolean Implements IMTAWEXPL.Open
       ' Forwards to OpenWithTransaction; the defaults are Normal mode and eTrxNone.
-      tr.OpenWithTransaction(DataPath, FileName, OpenMode, TrxID)
+      Open = tr.OpenWithTransaction(DataPath, FileName, OpenMode, TrxID)
    End Function
    Public Function Close() As Boolean Implements IMTAWEXPL.Close
       Close = tr.Close
