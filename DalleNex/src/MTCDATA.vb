@@ -343,7 +343,7 @@ Public Class MTCDATA
           Optional ByVal FileName As String = "", _
           Optional ByVal OpenMode As btrOpen = btrOpen.Normal, _
           Optional ByVal TrxID As TransactionIds = TransactionIds.eTrxNone) As Boolean
-      tr.OpenWithTransaction(DataPath, FileName, OpenMode, TrxID)
+      Open = tr.OpenWithTransaction(DataPath, FileName, OpenMode, TrxID)
    End Function
    Public Function Close() As Boolean
       Close = tr.Close
