@@ -164,7 +164,7 @@ Public Class MTCSLOG
 
         ' All four arguments reach the table unchanged. The defaults are Normal open mode and no
         ' transaction.
-        d_MTCSLOG.OpenForTransaction(DataPath, FileName, OpenMode, TrxID)
+        Return d_MTCSLOG.OpenForTransaction(DataPath, FileName, OpenMode, TrxID)
 
     End Function
     
