@@ -104,7 +104,7 @@ Public Class MTCSTAT
 
         ' The arguments pass through unchanged. The defaults are Normal open mode and no
         ' transaction.
-        d_MTCSTAT.OpenWithTransaction(DataPath, FileName, OpenMode, TrxID)
+        Return d_MTCSTAT.OpenWithTransaction(DataPath, FileName, OpenMode, TrxID)
 
     End Function
     
