@@ -104,7 +104,7 @@ Public Class MTCUACC
 
         ' The arguments pass through unchanged. The defaults are Normal open mode and no
         ' transaction.
-        d_MTCUACC.OpenWithTransaction(DataPath, FileName, OpenMode, TrxID)
+        Open = d_MTCUACC.OpenWithTransaction(DataPath, FileName, OpenMode, TrxID)
 
     End Function
     
