@@ -379,7 +379,7 @@ Public Class MTCUPF
 
         ' The arguments pass through unchanged. The defaults are Normal open mode and no
         ' transaction.
-        d_MTCUPF.OpenWithTransaction(DataPath, FileName, OpenMode, TrxID)
+        Return d_MTCUPF.OpenWithTransaction(DataPath, FileName, OpenMode, TrxID)
 
     End Function
     
