@@ -136,7 +136,7 @@ Public Class MTCVER
 
         ' The arguments pass through unchanged. The defaults are Normal open mode and no
         ' transaction.
-        d_MTCVER.OpenWithTransaction(DataPath, FileName, OpenMode, TrxID)
+        Open = d_MTCVER.OpenWithTransaction(DataPath, FileName, OpenMode, TrxID)
 
     End Function
     
