@@ -141,7 +141,7 @@ Public Class MTDBLOG
 
         ' The arguments pass through unchanged. The defaults are Normal open mode and no
         ' transaction.
-        d_MTDBLOG.OpenTransaction(DataPath, FileName, OpenMode, TrxID)
+        Return d_MTDBLOG.OpenTransaction(DataPath, FileName, OpenMode, TrxID)
 
     End Function
     
