@@ -747,7 +747,7 @@ Public Class MTNETTST
     End Function
 
     Public Function Open(ByVal DataPath As String, Optional FileName As String = "", Optional OpenMode As btrOpen = btrOpen.Normal, Optional TrxID As TransactionIds = TransactionIds.eTrxNone) As Boolean Implements IMTNETTST.Open
-        Me.ORM.OpenWithTransaction(DataPath, FileName, OpenMode, TrxID)
+        Return Me.ORM.OpenWithTransaction(DataPath, FileName, OpenMode, TrxID)
     End Function
 
     Public Function Close() As Boolean Implements IMTNETTST.Close
