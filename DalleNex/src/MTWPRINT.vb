@@ -125,8 +125,7 @@ Friend Record As PrintRecord
     End Function
 
     Public Overloads Function Open(ByVal DataPath As String, Optional ByVal FileName As String = "", Optional ByVal OpenMode As btrOpen = btrOpen.Normal, Optional ByVal TrxID As TransactionIds = TransactionIds.eTrxNone) As Boolean Implements IMTWPRINT.Open
-        mClass.OpenTransactional(DataPath, FileName, OpenMode, TrxID)
-        Return  Nothing
+        Return mClass.OpenTransactional(DataPath, FileName, OpenMode, TrxID)
 
     End Function
 
