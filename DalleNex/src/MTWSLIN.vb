@@ -406,8 +406,7 @@ Friend Record As SalesLineRecord
     End Function
 
     Public Overloads Function Open(ByVal DataPath As String, Optional ByVal FileName As String = "", Optional ByVal OpenMode As btrOpen = btrOpen.Normal, Optional ByVal TrxID As TransactionIds = TransactionIds.eTrxNone) As Boolean Implements IMTWSLIN.Open
-        mClass.OpenForTransaction(DataPath, FileName, OpenMode, TrxID)
-        Return  Nothing
+        Return mClass.OpenForTransaction(DataPath, FileName, OpenMode, TrxID)
 
     End Function
 
