@@ -1099,13 +1099,13 @@ Friend NotInheritable Class MrpOrderTable
     End Function
 
     ''' <summary>
-    ''' The key buffer is created with 5 bytes, the length of the index 0 key.
+    ''' The key buffer is created with 12 bytes, the length of the longest key, index 2.
     ''' </summary>
     Private Sub Initialise(ByVal datapath As String, ByVal prmMode As DalleNex.btrOpen)
         _keyPrefix = ResourceStrings.Lookup(1287118924)
         mrec = New MrpOrderRecord
         RecordBuffer = mrec._recordBuffer2
-        KeyBuffer = New RecordBuffer(_keyPrefix & CStr(0), 5)
+        KeyBuffer = New RecordBuffer(_keyPrefix & CStr(0), 12)
         SetFolderPath(datapath)
         _openMode = prmMode
     End Sub
@@ -1125,8 +1125,8 @@ Friend NotInheritable Class MrpOrderTable
     End Function
 
     ''' <summary>
-    ''' The status byte comes first, then the order number at key byte 1: 1 + 4 = 5, the key buffer
-    ''' length set in Initialise.
+    ''' The status byte comes first, then the order number at key byte 1: 1 + 4 = 5, the length
+    ''' passed to SetIndex.
     ''' </summary>
     Public Sub SetStatusOrder(ByVal sStatus As String, ByVal lOrdNo As Integer)
         SetIndex(0, 5)
@@ -1216,7 +1216,7 @@ Friend NotInheritable Class ReferenceRecord
         Code = _recordBuffer2.ReadStringRaw(8, 10)
     End Function
 
-    Public Sub Key(ByVal Value As String)
+    Public Sub Code(ByVal Value As String)
         _recordBuffer2.WriteStringRaw(Value, 8, 10)
     End Sub
 
@@ -1224,7 +1224,7 @@ Friend NotInheritable Class ReferenceRecord
         Name = _recordBuffer2.ReadStringRaw(18, 10)
     End Function
 
-    Public Sub Sequence(ByVal Value As String)
+    Public Sub Name(ByVal Value As String)
         _recordBuffer2.WriteStringRaw(Value, 18, 10)
     End Sub
 
