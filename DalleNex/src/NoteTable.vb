@@ -44,7 +44,7 @@ Friend NotInheritable Class NoteTable
         End If
         ' Created before the constructor on the next line opens it.
         CreateFile(ResourceStrings.Lookup(1287119507))
-        CompactInto(Me, New NoteTable(GetFolderPath(), ResourceStrings.Lookup(1287119507), _openMode), ResourceStrings.Lookup(1287119507))
+        Return CompactInto(Me, New NoteTable(GetFolderPath(), ResourceStrings.Lookup(1287119507), _openMode), ResourceStrings.Lookup(1287119507))
     End Function
     Private Sub Initialise(ByVal DataPath As String, ByVal Mode As btrOpen)
         _keyPrefix = ResourceStrings.Lookup(1287119470)
