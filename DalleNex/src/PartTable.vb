@@ -62,7 +62,7 @@ Friend NotInheritable Class PartTable
         Me.CreateFile(ResourceStrings.Lookup(1287119789))
         ' The target table receives the rebuild name as its JobCode, so a non-empty name makes it
         ' open that file in this table's folder and mode.
-        Me.CompactInto(Me, New PartTable(GetFolderPath(), ResourceStrings.Lookup(1287119789), _openMode), ResourceStrings.Lookup(1287119789))
+        ReIndex = Me.CompactInto(Me, New PartTable(GetFolderPath(), ResourceStrings.Lookup(1287119789), _openMode), ResourceStrings.Lookup(1287119789))
 
 
     End Function
