@@ -184,7 +184,7 @@ Public Class PaymentTable
     ''' By default this uses normal open mode and no transaction id.
     ''' </summary>
     Public Function Open(ByVal DataPath As String, Optional ByVal FileName As String = "", Optional ByVal OpenMode As btrOpen = btrOpen.Normal, Optional ByVal TrxID As TransactionIds = TransactionIds.eTrxNone) As Boolean Implements IPaymentTable.Open
-        m_DE.Open(DataPath, FileName, OpenMode, TrxID)
+        Return m_DE.Open(DataPath, FileName, OpenMode, TrxID)
     End Function
     Public Function Close() As Boolean Implements IPaymentTable.Close
         Return m_DE.Close()
