@@ -71,7 +71,7 @@ Friend NotInheritable Class PeriodTable
             Zap()
         End If
         CreateFile(ResourceStrings.Lookup(1287114716))
-        CompactInto(Me, New PeriodTable(GetFolderPath(), ResourceStrings.Lookup(1287114716), _openMode), ResourceStrings.Lookup(1287114716))
+        ReIndex = CompactInto(Me, New PeriodTable(GetFolderPath(), ResourceStrings.Lookup(1287114716), _openMode), ResourceStrings.Lookup(1287114716))
         Exit Function
 
     End Function
