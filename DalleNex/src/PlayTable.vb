@@ -143,8 +143,8 @@ Friend Record As PlayRecord
     End Function
 
     Public Overloads Function Open(ByVal DataPath As String, Optional ByVal FileName As String = "", Optional ByVal OpenMode As btrOpen = btrOpen.Normal, Optional ByVal TrxID As TransactionIds = TransactionIds.eTrxNone) As Boolean Implements IParameterTable.Open
-        mClass.OpenTransactional(DataPath, FileName, OpenMode, TrxID)
-        Return  Nothing
+        Open = mClass.OpenTransactional(DataPath, FileName, OpenMode, TrxID)
+        Record = mClass.CurrentRecord()
 
     End Function
 
