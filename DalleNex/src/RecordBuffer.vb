@@ -166,6 +166,7 @@ Friend NotInheritable Class RecordBuffer
         Catch ex As OutOfMemoryException
             ' _buffer was reset before the attempt, so it stays IntPtr.Zero after this message.
             Me.ShowMessage(ex.Message, ResourceStrings.Lookup(1287101121), MessageBoxIcon.Hand)
+            Throw
         End Try
     End Sub
 
@@ -209,7 +210,7 @@ Friend NotInheritable Class RecordBuffer
             upperBound = originalUpper + 1
         End If
         lowerBound = Me.AdjustIndex(lowerBound, lowerBound, upperBound)
-        If index < lowerBound Or index > upperBound Then
+        If index < lowerBound Or index >= upperBound Then
             ' The error reports the bounds as the caller gave them, not the adjusted ones.
             Throw ErrorHelper.CreateRangeOutOfRange(name, originalLower, originalUpper)
         End If
@@ -438,12 +439,12 @@ Friend NotInheritable Class RecordBuffer
 
     Public Function ReadStringAt(ByVal offset As Integer, ByVal index1 As Integer, ByVal index2 As Integer, ByVal size As Integer, ByVal name1 As String, ByVal lower1 As Integer, ByVal upper1 As Integer, ByVal name2 As String, ByVal lower2 As Integer, ByVal upper2 As Integer) As String
         Me.ValidateIndices(name1, index1, lower1, upper1, name2, index2, lower2, upper2)
-        Return ReadStringValue(Me.ComputeOffset(offset, size, index1, index2, upper2), size)
+        Return ReadStringValue(Me.ComputeOffset(offset, size, index1, index2, upper1), size)
     End Function
 
     Public Sub WriteStringAt(ByVal value As String, ByVal offset As Integer, ByVal index1 As Integer, ByVal index2 As Integer, ByVal size As Integer, ByVal name1 As String, ByVal lower1 As Integer, ByVal upper1 As Integer, ByVal name2 As String, ByVal lower2 As Integer, ByVal upper2 As Integer)
         Me.ValidateIndices(name1, index1, lower1, upper1, name2, index2, lower2, upper2)
-        Me.WriteStringValue(value, Me.ComputeOffset(offset, size, index1, index2, upper2), size)
+        Me.WriteStringValue(value, Me.ComputeOffset(offset, size, index1, index2, upper1), size)
     End Sub
 
 End Class
