@@ -81,7 +81,7 @@ Friend NotInheritable Class SalespersonOrderTable
         _keyPrefix = ResourceStrings.Lookup(1287113211)
         _record = New SalespersonOrderRecord
         RecordBuffer = _record._recordBuffer2
-        KeyBuffer = New RecordBuffer(_keyPrefix & 0, 7)
+        KeyBuffer = New RecordBuffer(_keyPrefix & 0, 8)
         SetFolderPath(p_strDatabasePath)
         _openMode = p_eTrxOpen
 
