@@ -79,7 +79,7 @@ Friend NotInheritable Class SalesOrderDetailFile
         End If
         CreateFile(ResourceStrings.Lookup(1287124641))
         'Re-index the table
-        CompactInto(Me, New SalesOrderDetailFile(GetFolderPath(), ResourceStrings.Lookup(1287124641), _openMode), ResourceStrings.Lookup(1287124641))
+        ReIndex = CompactInto(Me, New SalesOrderDetailFile(GetFolderPath(), ResourceStrings.Lookup(1287124641), _openMode), ResourceStrings.Lookup(1287124641))
     End Function
 #Region "Private Functions"
     ''' <summary>Init table variables</summary>
