@@ -404,7 +404,7 @@ Friend MustInherit Class TableBase
         End If
 
         Try
-            _lastError = BtrieveNative.BTRCALLID(27, PositionBlock, RecordBuffer.GetBufferPointer(), CUInt(RecordBuffer.GetLength()), KeyBuffer.GetBufferPointer(), CByte(KeyBuffer.GetLength()), _activeIndex, ParamBlock)
+            _lastError = BtrieveNative.BTRCALLID(btrOp.Delete, PositionBlock, RecordBuffer.GetBufferPointer(), CUInt(RecordBuffer.GetLength()), KeyBuffer.GetBufferPointer(), CByte(KeyBuffer.GetLength()), _activeIndex, ParamBlock)
         Catch ex As Exception
             ShowMessage(ex.Message, ResourceStrings.Lookup(1287100997), MessageBoxIcon.Hand)
         End Try
@@ -669,7 +669,7 @@ Friend MustInherit Class TableBase
         Try
             pchcnt = 255
 
-            _lastError = BtrieveNative.BTRCALLID(4, PositionBlock, System.IntPtr.Zero, CUInt(RecordBuffer.GetLength()), KeyBuffer.GetBufferPointer(), CByte(KeyBuffer.GetLength()), _activeIndex, ParamBlock)
+            _lastError = BtrieveNative.BTRCALLID(btrOp.GetPosition, PositionBlock, System.IntPtr.Zero, CUInt(RecordBuffer.GetLength()), KeyBuffer.GetBufferPointer(), CByte(KeyBuffer.GetLength()), _activeIndex, ParamBlock)
         Catch ex As Exception
             ShowMessage(ex.Message, ResourceStrings.Lookup(1287100997), MessageBoxIcon.Hand)
         End Try
