@@ -58,7 +58,7 @@ Friend NotInheritable Class TransactionTable
             Call Zap()
         End If
         Call CreateFile(ResourceStrings.Lookup(1287124217))
-        Call CompactInto(Me, New TransactionTable(GetFolderPath(), ResourceStrings.Lookup(1287124217), _openMode), ResourceStrings.Lookup(1287124217))
+        Return CompactInto(Me, New TransactionTable(GetFolderPath(), ResourceStrings.Lookup(1287124217), _openMode), ResourceStrings.Lookup(1287124217))
     End Function
 
     Private Sub Init(ByVal strFile As String, ByVal intOpenMode As DalleNex.btrOpen)
