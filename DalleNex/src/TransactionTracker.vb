@@ -101,15 +101,14 @@ Partial Friend NotInheritable Class TransactionTracker
                  TransactionIds.eTrx364, TransactionIds.eTrxAddNewSupplier
                 mask = 4
             Case TransactionIds.eTrx420, TransactionIds.eTrx421, TransactionIds.eTrx422, _
-                 TransactionIds.eTrx423, TransactionIds.eTrxMoneyAdjustment
+                 TransactionIds.eTrx423, TransactionIds.eTrxAddNewStockOBal
                 mask = 8
-            Case TransactionIds.eTrx521, TransactionIds.eTrx522, TransactionIds.eTrx582, _
-                 TransactionIds.eTrxAddNewStockOBal
+            Case TransactionIds.eTrx521, TransactionIds.eTrx522, TransactionIds.eTrx582
                 mask = 16
             Case TransactionIds.eTrx614, TransactionIds.eTrx625Print, TransactionIds.eTrx625Post
                 mask = 32
             Case TransactionIds.eTrxAssetDepreciation, TransactionIds.eTrxConsolidation, _
-                 TransactionIds.eTrxPacioliClientDataChange
+                 TransactionIds.eTrxMoneyAdjustment, TransactionIds.eTrxPacioliClientDataChange
                 mask = 128
         End Select
         Return (mask And _trxFlags) <> 0
