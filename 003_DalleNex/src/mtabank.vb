@@ -311,6 +311,7 @@ Public Class MTABANK
 
     Public Function Open(ByVal DataPath As String, Optional ByVal FileName As String = "", Optional ByVal OpenMode As DalleNex.btrOpen = DalleNex.btrOpen.Normal, Optional ByVal TrxID As DalleNex.TransactionIds = DalleNex.TransactionIds.eTrxNone) As Boolean Implements DalleNex.IMTABANK.Open
         Open = moWrapper.Open(DataPath, FileName, OpenMode, TrxID)
+        _bankRecord = moWrapper.GetBase
     End Function
 
     Public Function Close() As Boolean Implements DalleNex.IMTABANK.Close

@@ -109,6 +109,7 @@ Public Class MILANIX342G
 
     Public Overloads Function Open(ByVal DataPath As String, Optional ByVal FileName As String = "", Optional ByVal OpenMode As btrOpen = btrOpen.Normal, Optional ByVal TrxID As TransactionIds = TransactionIds.eTrxNone) As Boolean
         Open = Table.OpenWithTransaction(DataPath, FileName, OpenMode, TrxID)
+        _customerGroupRecord = Table.GetRecord()
     End Function
 
     Public Overloads Function Close() As Boolean
