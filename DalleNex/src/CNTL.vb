@@ -94,7 +94,7 @@ Friend NotInheritable Class LedgerCodeTable : Inherits TableBase
         CreateFile(ResourceStrings.Lookup(1287119239))
         ' The target table reuses this folder and open mode but is opened under the alternate name
         ' given to CreateFile. All three uses of that name must stay the same.
-        CompactInto(Me, New LedgerCodeTable(GetFolderPath(), ResourceStrings.Lookup(1287119239), _openMode), ResourceStrings.Lookup(1287119239))
+        Return CompactInto(Me, New LedgerCodeTable(GetFolderPath(), ResourceStrings.Lookup(1287119239), _openMode), ResourceStrings.Lookup(1287119239))
     End Function
 
     ''' <summary>
@@ -142,7 +142,7 @@ Friend NotInheritable Class LedgerCodeTable : Inherits TableBase
         Initialize(dataFolder, mode)
 
         ' Do the Standard Table setup
-        OpenWithModeAndTransaction(mode, transaction)
+        OpenTable = OpenWithModeAndTransaction(mode, transaction)
 
         ' This leaves index 0 active, with a key taken from the fresh record.
         WriteSlCodeFromRecord()
@@ -712,7 +712,7 @@ Friend NotInheritable Class LookupTable : Inherits TableBase
         End If
 
         CreateFile(ResourceStrings.Lookup(1287120683))
-        CompactInto(Me, New LookupTable(GetFolderPath(), ResourceStrings.Lookup(1287120683), _openMode), ResourceStrings.Lookup(1287120683))
+        Return CompactInto(Me, New LookupTable(GetFolderPath(), ResourceStrings.Lookup(1287120683), _openMode), ResourceStrings.Lookup(1287120683))
     End Function
 
     ''' <summary>
@@ -754,7 +754,7 @@ Friend NotInheritable Class LookupTable : Inherits TableBase
         Initialize(dataFolder, mode)
 
         ' Do the Standard Table setup
-        OpenWithModeAndTransaction(mode, transaction)
+        OpenTable = OpenWithModeAndTransaction(mode, transaction)
 
         WriteKeyAndUserCodeFromRecord()
     End Function
@@ -881,7 +881,7 @@ Friend NotInheritable Class W1PaymentTable : Inherits TableBase
         End If
 
         CreateFile(ResourceStrings.Lookup(1287114320))
-        CompactInto(Me, New W1PaymentTable(GetFolderPath(), ResourceStrings.Lookup(1287114320), _openMode), ResourceStrings.Lookup(1287114320))
+        Return CompactInto(Me, New W1PaymentTable(GetFolderPath(), ResourceStrings.Lookup(1287114320), _openMode), ResourceStrings.Lookup(1287114320))
     End Function
 
     ''' <summary>
@@ -920,7 +920,7 @@ Friend NotInheritable Class W1PaymentTable : Inherits TableBase
         Initialize(dataFolder, mode)
 
         ' Do the Standard Table setup
-        OpenWithModeAndTransaction(mode, transaction)
+        OpenTable = OpenWithModeAndTransaction(mode, transaction)
 
         WritePayBatchFromRecord()
     End Function
@@ -1056,7 +1056,7 @@ Friend NotInheritable Class PaymentAllocationTable : Inherits TableBase
         End If
 
         CreateFile(ResourceStrings.Lookup(1287112812))
-        CompactInto(Me, New PaymentAllocationTable(GetFolderPath(), ResourceStrings.Lookup(1287112812), _openMode), ResourceStrings.Lookup(1287112812))
+        Return CompactInto(Me, New PaymentAllocationTable(GetFolderPath(), ResourceStrings.Lookup(1287112812), _openMode), ResourceStrings.Lookup(1287112812))
     End Function
 
     Private Sub Initialize(ByVal dataFolder As String, ByVal mode As btrOpen)
@@ -1092,7 +1092,7 @@ Friend NotInheritable Class PaymentAllocationTable : Inherits TableBase
         Initialize(dataFolder, mode)
 
         ' Do the Standard Table setup
-        OpenWithModeAndTransaction(mode, transaction)
+        OpenTable = OpenWithModeAndTransaction(mode, transaction)
 
         WriteBatchPairFromRecord()
     End Function
@@ -1218,7 +1218,7 @@ Friend NotInheritable Class CategoryTable : Inherits TableBase
         End If
 
         CreateFile(ResourceStrings.Lookup(1287119173))
-        CompactInto(Me, New CategoryTable(GetFolderPath(), ResourceStrings.Lookup(1287119173), _openMode), ResourceStrings.Lookup(1287119173))
+        Return CompactInto(Me, New CategoryTable(GetFolderPath(), ResourceStrings.Lookup(1287119173), _openMode), ResourceStrings.Lookup(1287119173))
     End Function
 
     Private Sub Initialize(ByVal dataFolder As String, ByVal mode As btrOpen)
@@ -1254,7 +1254,7 @@ Friend NotInheritable Class CategoryTable : Inherits TableBase
         Initialize(dataFolder, mode)
 
         ' Do the Standard Table setup
-        OpenWithModeAndTransaction(mode, transaction)
+        OpenTable = OpenWithModeAndTransaction(mode, transaction)
 
         WriteCategoryCodeFromRecord()
     End Function
@@ -1411,7 +1411,7 @@ Friend NotInheritable Class DepartmentTable : Inherits TableBase
         End If
 
         CreateFile(ResourceStrings.Lookup(1287119119))
-        CompactInto(Me, New DepartmentTable(GetFolderPath(), ResourceStrings.Lookup(1287119119), _openMode), ResourceStrings.Lookup(1287119119))
+        Return CompactInto(Me, New DepartmentTable(GetFolderPath(), ResourceStrings.Lookup(1287119119), _openMode), ResourceStrings.Lookup(1287119119))
     End Function
 
     Private Sub Initialize(ByVal dataFolder As String, ByVal mode As btrOpen)
@@ -1447,7 +1447,7 @@ Friend NotInheritable Class DepartmentTable : Inherits TableBase
         Initialize(dataFolder, mode)
 
         ' Do the Standard Table setup
-        OpenWithModeAndTransaction(mode, transaction)
+        OpenTable = OpenWithModeAndTransaction(mode, transaction)
 
         WriteDeptCodeFromRecord()
     End Function
@@ -1570,7 +1570,7 @@ Friend NotInheritable Class OrderTable : Inherits TableBase
         End If
 
         CreateFile(ResourceStrings.Lookup(1287112746))
-        CompactInto(Me, New OrderTable(GetFolderPath(), ResourceStrings.Lookup(1287112746), _openMode), ResourceStrings.Lookup(1287112746))
+        Return CompactInto(Me, New OrderTable(GetFolderPath(), ResourceStrings.Lookup(1287112746), _openMode), ResourceStrings.Lookup(1287112746))
     End Function
 
     Private Sub Initialize(ByVal dataFolder As String, ByVal mode As btrOpen)
@@ -1606,7 +1606,7 @@ Friend NotInheritable Class OrderTable : Inherits TableBase
         Initialize(dataFolder, mode)
 
         ' Do the Standard Table setup
-        OpenWithModeAndTransaction(mode, transaction)
+        OpenTable = OpenWithModeAndTransaction(mode, transaction)
 
         WriteCustomerCodeAndOrderNumberFromRecord()
     End Function
@@ -1777,7 +1777,7 @@ Friend NotInheritable Class BatchTable : Inherits TableBase
         End If
 
         CreateFile(ResourceStrings.Lookup(1287114270))
-        CompactInto(Me, New BatchTable(GetFolderPath(), ResourceStrings.Lookup(1287114270), _openMode), ResourceStrings.Lookup(1287114270))
+        Return CompactInto(Me, New BatchTable(GetFolderPath(), ResourceStrings.Lookup(1287114270), _openMode), ResourceStrings.Lookup(1287114270))
     End Function
 
     ''' <summary>
@@ -1816,7 +1816,7 @@ Friend NotInheritable Class BatchTable : Inherits TableBase
         Initialize(dataFolder, mode)
 
         ' Do the Standard Table setup
-        OpenWithModeAndTransaction(mode, transaction)
+        OpenTable = OpenWithModeAndTransaction(mode, transaction)
 
         WriteSalesPersonCustomerAndBatchDateFromRecord()
     End Function
@@ -1945,7 +1945,7 @@ Friend NotInheritable Class CodeTable : Inherits TableBase
         End If
 
         CreateFile(ResourceStrings.Lookup(1287119093))
-        CompactInto(Me, New CodeTable(GetFolderPath(), ResourceStrings.Lookup(1287119093), _openMode), ResourceStrings.Lookup(1287119093))
+        Return CompactInto(Me, New CodeTable(GetFolderPath(), ResourceStrings.Lookup(1287119093), _openMode), ResourceStrings.Lookup(1287119093))
     End Function
 
     Private Sub Initialize(ByVal dataFolder As String, ByVal mode As btrOpen)
@@ -1981,7 +1981,7 @@ Friend NotInheritable Class CodeTable : Inherits TableBase
         Initialize(dataFolder, mode)
 
         ' Do the Standard Table setup
-        OpenWithModeAndTransaction(mode, transaction)
+        OpenTable = OpenWithModeAndTransaction(mode, transaction)
 
         WriteCodeFromRecord()
     End Function

@@ -473,7 +473,7 @@ Friend MustInherit Class TableBase
             i = i + 1
         End While
 
-        OpenTable()
+        CompactInto = OpenTable()
 
         Dim percent As Integer
         Dim nRecords As Integer
@@ -483,7 +483,7 @@ Friend MustInherit Class TableBase
             Do
                 ' The raw bytes are copied, so both tables must share one record layout.
                 RTable.RecordBuffer.CopyFrom(ATable.RecordBuffer)
-                RTable.Insert()
+                If Not RTable.Insert() Then CompactInto = False
                 nRecords = nRecords + 1
                 ' The division is floating-point and CInt rounds to even. With Count = 400, record
                 ' 2 gives 0.5, which becomes 0, and record 3 gives 0.75, which becomes 1. Progress
