@@ -135,7 +135,7 @@ Public Class MTAIR35P : Implements IMTAIR35P
         ReIndex = DataFile.ReIndex()
     End Function
     Public Function Open(ByVal DataPath As String, Optional ByVal FileName As String = "", Optional ByVal OpenMode As DalleNex.btrOpen = DalleNex.btrOpen.Normal, Optional ByVal TrxID As DalleNex.TransactionIds = DalleNex.TransactionIds.eTrxNone) As Boolean Implements IMTAIR35P.Open
-        DataFile.OpenForTransaction(DataPath, FileName, OpenMode, TrxID)
+        Open = DataFile.OpenForTransaction(DataPath, FileName, OpenMode, TrxID)
     End Function
     Public Function Close() As Boolean Implements IMTAIR35P.Close
         Close = DataFile.Close

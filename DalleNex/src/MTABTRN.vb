@@ -103,7 +103,7 @@ Public Class MTABTRN : Implements IMTABTRN
         ReIndex = DataFile.ReIndex()
     End Function
     Public Function Open(ByVal DataPath As String, Optional ByVal FileName As String = "", Optional ByVal OpenMode As btrOpen = btrOpen.Normal, Optional ByVal TrxID As eTrxIDs = eTrxIDs.eTrxNone) As Boolean Implements IMTABTRN.Open
-        DataFile.OpenWithTransaction(DataPath, FileName, OpenMode, TrxID)
+        Open = DataFile.OpenWithTransaction(DataPath, FileName, OpenMode, TrxID)
     End Function
     Public Function Close() As Boolean Implements IMTABTRN.Close
         Close = DataFile.Close

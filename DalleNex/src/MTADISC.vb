@@ -119,7 +119,7 @@ Public Class MTADISC : Implements IMTADISC
         ReIndex = DataFile.ReIndex()
     End Function
     Public Function Open(ByVal DataPath As String, Optional ByVal FileName As String = "", Optional ByVal OpenMode As DalleNex.btrOpen = btrOpen.Normal, Optional ByVal TrxID As DalleNex.TransactionIds = TransactionIds.eTrxNone) As Boolean Implements IMTADISC.Open
-        DataFile.OpenTable(DataPath, FileName, OpenMode, TrxID)
+        Open = DataFile.OpenTable(DataPath, FileName, OpenMode, TrxID)
     End Function
     Public Function Close() As Boolean Implements IMTADISC.Close
         Close = DataFile.Close

@@ -87,7 +87,7 @@ Public Class MTADISP : Implements IMTADISP
         ReIndex = DataFile.ReIndex()
     End Function
     Public Function Open(ByVal DataPath As String, Optional ByVal FileName As String = "", Optional ByVal OpenMode As DalleNex.btrOpen = btrOpen.Normal, Optional ByVal TrxID As DalleNex.TransactionIds = TransactionIds.eTrxNone) As Boolean Implements IMTADISP.Open
-        DataFile.OpenTable(DataPath, FileName, OpenMode, TrxID)
+        Open = DataFile.OpenTable(DataPath, FileName, OpenMode, TrxID)
     End Function
     Public Function Close() As Boolean Implements IMTADISP.Close
         Close = DataFile.Close

@@ -127,7 +127,7 @@ Public Class MTWFLOW : Implements ICashFlowTable
         ReIndex = DataFile.ReIndex()
     End Function
     Public Function Open(ByVal DataPath As String, Optional ByVal FileName As String = "", Optional ByVal OpenMode As btrOpen = btrOpen.Normal, Optional ByVal TrxID As TransactionIds = TransactionIds.eTrxNone) As Boolean Implements ICashFlowTable.Open
-        DataFile.OpenTransactional(DataPath, FileName, OpenMode, TrxID)
+        Open = DataFile.OpenTransactional(DataPath, FileName, OpenMode, TrxID)
     End Function
     Public Function Close() As Boolean Implements ICashFlowTable.Close
         Close = DataFile.Close
