@@ -121,7 +121,7 @@ Friend NotInheritable Class BatchLineTable
         ' name, with this table's path and open mode.
         Call DeleteIndex(StringLookup.GetString(1401996975)) 'delete the current index.
         'recreate the index.
-        Call MoveRecords(Me, New BatchLineTable(GetDBPath(), StringLookup.GetString(1401996975), geOpenMode), StringLookup.GetString(1401996975))
+        ReIndex = MoveRecords(Me, New BatchLineTable(GetDBPath(), StringLookup.GetString(1401996975), geOpenMode), StringLookup.GetString(1401996975))
     End Function
 
     Private Sub Initialise(ByVal ClientDBPath As String, ByVal OpenMode As btrOpen)

@@ -59,7 +59,7 @@ Friend NotInheritable Class BankTransactionTable
         ' name, with the same path and open mode.
         Call DeleteIndex(StringLookup.GetString(1401997167)) 'delete the current index.
         'recreate the index.
-        Call MoveRecords(Me, New BankTransactionTable(GetDBPath(), StringLookup.GetString(1401997167), geOpenMode), StringLookup.GetString(1401997167))
+        ReIndex = MoveRecords(Me, New BankTransactionTable(GetDBPath(), StringLookup.GetString(1401997167), geOpenMode), StringLookup.GetString(1401997167))
     End Function
 
     Private Sub Initialise(ByVal ClientDBPath As String, ByVal OpenMode As btrOpen)

@@ -216,7 +216,7 @@ Friend NotInheritable Class SalesOrderLineTable
 
         Call DeleteIndex(StringLookup.GetString(1401997103)) 'delete the current index.
         'recreate the index.
-        Call MoveRecords(Me, New SalesOrderLineTable(GetDBPath(), StringLookup.GetString(1401997103), geOpenMode), StringLookup.GetString(1401997103))
+        ReIndex = MoveRecords(Me, New SalesOrderLineTable(GetDBPath(), StringLookup.GetString(1401997103), geOpenMode), StringLookup.GetString(1401997103))
     End Function
 
     Private Sub Initialise(ByVal ClientDBPath As String, ByVal OpenMode As btrOpen)

@@ -107,7 +107,7 @@ Friend NotInheritable Class CalendarTable
         ' index name, with the same path and open mode as this one.
         Call DeleteIndex(StringLookup.GetString(1402008456)) 'delete the current index.
         'recreate the index.
-        Call MoveRecords(Me, New CalendarTable(GetDBPath(), StringLookup.GetString(1402008456), geOpenMode), StringLookup.GetString(1402008456))
+        ReIndex = MoveRecords(Me, New CalendarTable(GetDBPath(), StringLookup.GetString(1402008456), geOpenMode), StringLookup.GetString(1402008456))
     End Function
 
     Private Sub Initialise(ByVal ClientDBPath As String, ByVal OpenMode As btrOpen)

@@ -58,7 +58,7 @@ Friend NotInheritable Class AccountingPeriodCostTable
         ' The file must exist before the constructor on the next line opens it. The copy keeps
         ' this table's open mode.
         CreateFile(ResourceStrings.Lookup(1287126267))
-        CompactInto(Me, New AccountingPeriodCostTable(GetFolderPath(), ResourceStrings.Lookup(1287126267), _openMode), ResourceStrings.Lookup(1287126267))
+        Return CompactInto(Me, New AccountingPeriodCostTable(GetFolderPath(), ResourceStrings.Lookup(1287126267), _openMode), ResourceStrings.Lookup(1287126267))
     End Function
 
 #End Region

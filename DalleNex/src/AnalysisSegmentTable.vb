@@ -73,7 +73,7 @@ Friend NotInheritable Class AnalysisSegmentTable
             Zap()
         End If
         CreateFile(ResourceStrings.Lookup(1287119561))
-        CompactInto(Me, New AnalysisSegmentTable(GetFolderPath(), ResourceStrings.Lookup(1287119561), _openMode), ResourceStrings.Lookup(1287119561))
+        ReIndex = CompactInto(Me, New AnalysisSegmentTable(GetFolderPath(), ResourceStrings.Lookup(1287119561), _openMode), ResourceStrings.Lookup(1287119561))
         Exit Function
 
     End Function

@@ -80,7 +80,7 @@ Friend NotInheritable Class AuditLogTable
         End If
 
         Call CreateFile(ResourceStrings.Lookup(1287113912))
-        Call CompactInto(Me, New AuditLogTable(GetFolderPath(), ResourceStrings.Lookup(1287113912), Me._openMode), ResourceStrings.Lookup(1287113912))
+        ReIndex = CompactInto(Me, New AuditLogTable(GetFolderPath(), ResourceStrings.Lookup(1287113912), Me._openMode), ResourceStrings.Lookup(1287113912))
 
     End Function
 

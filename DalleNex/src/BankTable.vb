@@ -58,7 +58,7 @@ Friend NotInheritable Class BankTable
         End If
 
         Me.CreateFile(ResourceStrings.Lookup(1287122129))
-        MyBase.CompactInto(Me, New BankTable(Me.GetFolderPath(), ResourceStrings.Lookup(1287122129), Me._openMode), ResourceStrings.Lookup(1287122129))
+        Return MyBase.CompactInto(Me, New BankTable(Me.GetFolderPath(), ResourceStrings.Lookup(1287122129), Me._openMode), ResourceStrings.Lookup(1287122129))
     End Function
 
     Private Sub InitializeTable(ByVal dbDir As String, ByVal octMode As btrOpen)

@@ -65,9 +65,8 @@ Friend NotInheritable Class BankTransactionTable
         MyBase.CreateFile(ResourceStrings.Lookup(1287121953))
         ' The target table is opened on the new file, in the same folder and open mode as this
         ' one.
-        MyBase.CompactInto(Me, New BankTransactionTable(Me.GetFolderPath(), ResourceStrings.Lookup(1287121953), Me._openMode), _
+        Return MyBase.CompactInto(Me, New BankTransactionTable(Me.GetFolderPath(), ResourceStrings.Lookup(1287121953), Me._openMode), _
                                         ResourceStrings.Lookup(1287121953))
-        Return False
     End Function
     '*---------------------------------------------------------------------------------
     '* Object      : PrivInit

@@ -72,10 +72,8 @@ Friend NotInheritable Class BatchAuditTable
         MyBase.CreateFile(ResourceStrings.Lookup(1287122021))
         ' The target table is opened on the newly created file, in the same folder and with the
         ' same open mode as this one.
-        MyBase.CompactInto(Me, New BatchAuditTable(Me.GetFolderPath(), ResourceStrings.Lookup(1287122021), Me._openMode), _
+        Return MyBase.CompactInto(Me, New BatchAuditTable(Me.GetFolderPath(), ResourceStrings.Lookup(1287122021), Me._openMode), _
                                         ResourceStrings.Lookup(1287122021))
-        ' Every path that reaches here returns False.
-        Return False
     End Function
     '*---------------------------------------------------------------------------------
     '* Object      : PrivInit

@@ -58,7 +58,7 @@ Friend NotInheritable Class BatchHeaderTable
             Call Zap()
         End If
         Call CreateFile(ResourceStrings.Lookup(1287125665))
-        Call CompactInto(Me, New BatchHeaderTable(GetFolderPath(), ResourceStrings.Lookup(1287125665), _openMode), ResourceStrings.Lookup(1287125665))
+        Return CompactInto(Me, New BatchHeaderTable(GetFolderPath(), ResourceStrings.Lookup(1287125665), _openMode), ResourceStrings.Lookup(1287125665))
     End Function
 
     Private Sub Init(ByVal strFile As String, ByVal intOpenMode As DalleNex.btrOpen)

@@ -63,7 +63,7 @@ Friend NotInheritable Class BatchClearTable
         CreateFile(ResourceStrings.Lookup(1287113078))
         ' The target table is opened in the same _openMode as this one. Its constructor opens the
         ' file and sets key 0 before CompactInto runs.
-        CompactInto(Me, New BatchClearTable(GetFolderPath(), ResourceStrings.Lookup(1287113078), _openMode), ResourceStrings.Lookup(1287113078))
+        Return CompactInto(Me, New BatchClearTable(GetFolderPath(), ResourceStrings.Lookup(1287113078), _openMode), ResourceStrings.Lookup(1287113078))
     End Function
 
     Private Sub INIT(ByVal databaseFilePath As String, ByVal deletedRecords As btrOpen)
@@ -199,7 +199,7 @@ Friend NotInheritable Class AccountPeriodTable
             Zap()
         End If
         CreateFile(ResourceStrings.Lookup(1287119451))
-        CompactInto(Me, New AccountPeriodTable(GetFolderPath(), ResourceStrings.Lookup(1287119451), _openMode), ResourceStrings.Lookup(1287119451))
+        Return CompactInto(Me, New AccountPeriodTable(GetFolderPath(), ResourceStrings.Lookup(1287119451), _openMode), ResourceStrings.Lookup(1287119451))
     End Function
 
     Private Sub INIT(ByVal databaseFilePath As String, ByVal deletedRecords As btrOpen)
@@ -320,7 +320,7 @@ Friend NotInheritable Class EffectiveDateTable
             Zap()
         End If
         CreateFile(ResourceStrings.Lookup(1287119843))
-        CompactInto(Me, New EffectiveDateTable(GetFolderPath(), ResourceStrings.Lookup(1287119843), _openMode), ResourceStrings.Lookup(1287119843))
+        Return CompactInto(Me, New EffectiveDateTable(GetFolderPath(), ResourceStrings.Lookup(1287119843), _openMode), ResourceStrings.Lookup(1287119843))
     End Function
 
     Private Sub INIT(ByVal databaseFilePath As String, ByVal deletedRecords As btrOpen)
@@ -425,7 +425,7 @@ Friend NotInheritable Class ChartOfAccountsTable
             Zap()
         End If
         CreateFile(ResourceStrings.Lookup(1287113014))
-        CompactInto(Me, New ChartOfAccountsTable(GetFolderPath(), ResourceStrings.Lookup(1287113014), _openMode), ResourceStrings.Lookup(1287113014))
+        Return CompactInto(Me, New ChartOfAccountsTable(GetFolderPath(), ResourceStrings.Lookup(1287113014), _openMode), ResourceStrings.Lookup(1287113014))
     End Function
 
     Private Sub INIT(ByVal databaseFilePath As String, ByVal deletedRecords As btrOpen)
@@ -1109,7 +1109,7 @@ Friend NotInheritable Class SalespersonTable
             Zap()
         End If
         CreateFile(ResourceStrings.Lookup(1287124317))
-        CompactInto(Me, New SalespersonTable(GetFolderPath(), ResourceStrings.Lookup(1287124317), _openMode), ResourceStrings.Lookup(1287124317))
+        Return CompactInto(Me, New SalespersonTable(GetFolderPath(), ResourceStrings.Lookup(1287124317), _openMode), ResourceStrings.Lookup(1287124317))
     End Function
 
     Private Sub INIT(ByVal databaseFilePath As String, ByVal deletedRecords As btrOpen)
@@ -1690,7 +1690,7 @@ Friend NotInheritable Class SalesLedgerTotalsTable
             Zap()
         End If
         CreateFile(ResourceStrings.Lookup(1287124711))
-        CompactInto(Me, New SalesLedgerTotalsTable(GetFolderPath(), ResourceStrings.Lookup(1287124711), _openMode), ResourceStrings.Lookup(1287124711))
+        Return CompactInto(Me, New SalesLedgerTotalsTable(GetFolderPath(), ResourceStrings.Lookup(1287124711), _openMode), ResourceStrings.Lookup(1287124711))
     End Function
 
     Private Sub INIT(ByVal databaseFilePath As String, ByVal deletedRecords As btrOpen)

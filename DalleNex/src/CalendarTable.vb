@@ -61,7 +61,7 @@ Friend NotInheritable Class CalendarTable
             Call Zap()
         End If
         Call CreateFile(ResourceStrings.Lookup(1287125733))
-        Call CompactInto(Me, New CalendarTable(GetFolderPath(), ResourceStrings.Lookup(1287125733), _openMode), ResourceStrings.Lookup(1287125733))
+        Return CompactInto(Me, New CalendarTable(GetFolderPath(), ResourceStrings.Lookup(1287125733), _openMode), ResourceStrings.Lookup(1287125733))
     End Function
 
     Private Sub Init(ByVal strFile As String, ByVal intOpenMode As DalleNex.btrOpen)

@@ -63,7 +63,7 @@ Friend NotInheritable Class CategoryTable3
 		Me.CreateFile(ResourceStrings.Lookup(1287119721))
 		' The rebuild name is passed as JobCode, so a non-empty name makes the target open that
 		' file in this folder and mode.
-		Me.CompactInto(Me, New CategoryTable3(GetFolderPath(), ResourceStrings.Lookup(1287119721), _openMode), ResourceStrings.Lookup(1287119721))
+		ReIndex = Me.CompactInto(Me, New CategoryTable3(GetFolderPath(), ResourceStrings.Lookup(1287119721), _openMode), ResourceStrings.Lookup(1287119721))
 
 
     End Function

@@ -73,8 +73,7 @@ Friend NotInheritable Class CisContractorTable
         MyBase.CreateFile(ResourceStrings.Lookup(1287122535))
         ' The target table is opened on the new file, in the same folder and open mode as this
         ' one.
-        MyBase.CompactInto(Me, New CisContractorTable(Me.GetFolderPath(), ResourceStrings.Lookup(1287122535), Me._openMode), ResourceStrings.Lookup(1287122535))
-        Return False
+        Return MyBase.CompactInto(Me, New CisContractorTable(Me.GetFolderPath(), ResourceStrings.Lookup(1287122535), Me._openMode), ResourceStrings.Lookup(1287122535))
     End Function
 
     ' <summary>

@@ -45,7 +45,7 @@ Friend NotInheritable Class CisRateTable
         ' Must come before the constructor on the next line, which opens the work file as it is
         ' created.
         CreateFile(ResourceStrings.Lookup(1287122879))
-        CompactInto(Me, New CisRateTable(GetFolderPath(), ResourceStrings.Lookup(1287122879), _openMode), ResourceStrings.Lookup(1287122879))
+        Return CompactInto(Me, New CisRateTable(GetFolderPath(), ResourceStrings.Lookup(1287122879), _openMode), ResourceStrings.Lookup(1287122879))
     End Function
     Private Sub Initialise(ByVal DataPath As String, ByVal Mode As btrOpen)
         _keyPrefix = ResourceStrings.Lookup(1287122826)

@@ -45,7 +45,7 @@ Friend NotInheritable Class CisStatementTable
         End If
         ' Created first because the constructor on the next line opens the work file immediately.
         CreateFile(ResourceStrings.Lookup(1287122935))
-        CompactInto(Me, New CisStatementTable(GetFolderPath(), ResourceStrings.Lookup(1287122935), _openMode), ResourceStrings.Lookup(1287122935))
+        Return CompactInto(Me, New CisStatementTable(GetFolderPath(), ResourceStrings.Lookup(1287122935), _openMode), ResourceStrings.Lookup(1287122935))
     End Function
     Private Sub Initialise(ByVal DataPath As String, ByVal Mode As btrOpen)
         _keyPrefix = ResourceStrings.Lookup(1287122882)

@@ -44,7 +44,7 @@ Friend NotInheritable Class CisStatusTable
         End If
         ' Created before the constructor on the next line opens it.
         CreateFile(ResourceStrings.Lookup(1287122759))
-        CompactInto(Me, New CisStatusTable(GetFolderPath(), ResourceStrings.Lookup(1287122759), _openMode), ResourceStrings.Lookup(1287122759))
+        Return CompactInto(Me, New CisStatusTable(GetFolderPath(), ResourceStrings.Lookup(1287122759), _openMode), ResourceStrings.Lookup(1287122759))
     End Function
     Private Sub Initialise(ByVal DataPath As String, ByVal Mode As btrOpen)
         _keyPrefix = ResourceStrings.Lookup(1287122770)

@@ -70,8 +70,7 @@ Friend NotInheritable Class CisSubmissionTable
         MyBase.CreateFile(ResourceStrings.Lookup(1287122479))
         ' The target table is opened on the new file, in the same folder and open mode as this
         ' one.
-        MyBase.CompactInto(Me, New CisSubmissionTable(Me.GetFolderPath(), ResourceStrings.Lookup(1287122479), Me._openMode), ResourceStrings.Lookup(1287122479))
-        Return False
+        Return MyBase.CompactInto(Me, New CisSubmissionTable(Me.GetFolderPath(), ResourceStrings.Lookup(1287122479), Me._openMode), ResourceStrings.Lookup(1287122479))
     End Function
 
     ' <summary>

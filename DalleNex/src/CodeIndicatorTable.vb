@@ -71,9 +71,8 @@ Friend NotInheritable Class CodeIndicatorTable
         MyBase.CreateFile(ResourceStrings.Lookup(1287114386))
         ' The target table is opened on the new file, in the same folder and open mode as this
         ' one.
-        MyBase.CompactInto(Me, New CodeIndicatorTable(Me.GetFolderPath(), ResourceStrings.Lookup(1287114386), Me._openMode), _
+        Return MyBase.CompactInto(Me, New CodeIndicatorTable(Me.GetFolderPath(), ResourceStrings.Lookup(1287114386), Me._openMode), _
                                         ResourceStrings.Lookup(1287114386))
-        Return False
     End Function
     '*---------------------------------------------------------------------------------
     '* Object      : PrivInit

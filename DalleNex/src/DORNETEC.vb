@@ -82,7 +82,7 @@ Friend NotInheritable Class TrnTable
 		Call CreateFile("t_ImtAITRN.$$$")
 		' The target is built with the three-argument constructor, so the copy is already open
 		' when CompactInto runs.
-		Call CompactInto(Me, New TrnTable(GetFolderPath(), "t_ImtAITRN.$$$", _openMode), "t_ImtAITRN.$$$")
+		ReIndex = CompactInto(Me, New TrnTable(GetFolderPath(), "t_ImtAITRN.$$$", _openMode), "t_ImtAITRN.$$$")
 	End Function
 
 #Region " Declarations "
@@ -310,7 +310,7 @@ Friend NotInheritable Class MtrnTable
 		End If
 		Call CreateFile("t_ImtAMTRN.$$$")
 		' The copy is opened in the same mode as this table.
-		Call CompactInto(Me, New MtrnTable(GetFolderPath(), "t_ImtAMTRN.$$$", _openMode), "t_ImtAMTRN.$$$")
+		ReIndex = CompactInto(Me, New MtrnTable(GetFolderPath(), "t_ImtAMTRN.$$$", _openMode), "t_ImtAMTRN.$$$")
 	End Function
 
 #Region " Declarations "
@@ -563,7 +563,7 @@ Friend NotInheritable Class PayMtrTable
 			Call Zap()
 		End If
 		Call CreateFile("t_ImtW3PMT.$$$")
-		Call CompactInto(Me, New PayMtrTable(GetFolderPath(), "t_ImtW3PMT.$$$", _openMode), "t_ImtW3PMT.$$$")
+		ReIndex = CompactInto(Me, New PayMtrTable(GetFolderPath(), "t_ImtW3PMT.$$$", _openMode), "t_ImtW3PMT.$$$")
 	End Function
 
 #Region " Declarations "

@@ -135,7 +135,7 @@ Friend NotInheritable Class DispatchTable
         End If
         Call Me.CreateFile(ResourceStrings.Lookup(1287121581))
         ' CreateFile runs first because this constructor opens the named file immediately.
-        Call Me.CompactInto(Me, New DispatchTable(Me.GetFolderPath(), ResourceStrings.Lookup(1287121581), MyBase._openMode), ResourceStrings.Lookup(1287121581))
+        Return Me.CompactInto(Me, New DispatchTable(Me.GetFolderPath(), ResourceStrings.Lookup(1287121581), MyBase._openMode), ResourceStrings.Lookup(1287121581))
     End Function
     Private Sub CommonInit(ByVal CommissionNumber As String, ByVal Mode As btrOpen)
         '  Set up local members

@@ -186,7 +186,7 @@ Friend NotInheritable Class LedgerTable2
         ' The file is created before the target table is constructed, because that constructor
         ' opens it immediately.
         Call Me.CreateFile(ResourceStrings.Lookup(1287121527))
-        Call Me.CompactInto(Me, New LedgerTable2(Me.GetFolderPath(), ResourceStrings.Lookup(1287121527), MyBase._openMode), ResourceStrings.Lookup(1287121527))
+        Return Me.CompactInto(Me, New LedgerTable2(Me.GetFolderPath(), ResourceStrings.Lookup(1287121527), MyBase._openMode), ResourceStrings.Lookup(1287121527))
     End Function
     Private Sub CommonInit(ByVal CommissionNumber As String, ByVal Mode As btrOpen)
         MyBase._keyPrefix = ResourceStrings.Lookup(1287121474)

@@ -237,7 +237,7 @@ Friend NotInheritable Class TransactionTable3
         End If
         ' CreateFile comes first because the constructor opens the named file at once.
         Call Me.CreateFile(ResourceStrings.Lookup(1287126371))
-        Call Me.CompactInto(Me, New TransactionTable3(Me.GetFolderPath(), ResourceStrings.Lookup(1287126371), MyBase._openMode), ResourceStrings.Lookup(1287126371))
+        Return Me.CompactInto(Me, New TransactionTable3(Me.GetFolderPath(), ResourceStrings.Lookup(1287126371), MyBase._openMode), ResourceStrings.Lookup(1287126371))
     End Function
     Private Sub CommonInit(ByVal CommissionNumber As String, ByVal Mode As btrOpen)
         '  Set up local members

@@ -35,7 +35,7 @@ Friend NotInheritable Class DataTableFile
 			Zap()
 		End If
 		CreateFile(ResourceStrings.Lookup(1287122197))
-		CompactInto(Me, New DataTableFile(GetFolderPath(), ResourceStrings.Lookup(1287122197), _openMode), ResourceStrings.Lookup(1287122197))
+		ReIndex = CompactInto(Me, New DataTableFile(GetFolderPath(), ResourceStrings.Lookup(1287122197), _openMode), ResourceStrings.Lookup(1287122197))
 	End Function
 	Public Sub New(ByVal sPath As String)
 		_fileName = ResourceStrings.Lookup(1287122181)

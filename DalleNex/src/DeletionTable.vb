@@ -65,7 +65,7 @@ Friend NotInheritable Class DeletionTable
             Zap()
         End If
         Call Me.CreateFile(ResourceStrings.Lookup(1287126317))
-        Call Me.CompactInto(Me, New DeletionTable(Me.GetFolderPath(), ResourceStrings.Lookup(1287126317), MyBase._openMode), ResourceStrings.Lookup(1287126317))
+        Return Me.CompactInto(Me, New DeletionTable(Me.GetFolderPath(), ResourceStrings.Lookup(1287126317), MyBase._openMode), ResourceStrings.Lookup(1287126317))
     End Function
     Private Sub CommonInit(ByVal CommissionNumber As String, ByVal Mode As btrOpen)
         '  Set up local members

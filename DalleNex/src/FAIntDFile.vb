@@ -193,7 +193,7 @@ Friend NotInheritable Class FixedAssetDefTable
     Public Overrides Function ReIndex() As Boolean
         If _fileName.StartsWith(ResourceStrings.Lookup(1287122123)) Then Zap()
         CreateFile(ResourceStrings.Lookup(1287121915))
-        CompactInto(Me, New FixedAssetDefTable(GetFolderPath(), ResourceStrings.Lookup(1287121915), _openMode), ResourceStrings.Lookup(1287121915))
+        ReIndex = CompactInto(Me, New FixedAssetDefTable(GetFolderPath(), ResourceStrings.Lookup(1287121915), _openMode), ResourceStrings.Lookup(1287121915))
     End Function
     ''' <summary>
     ''' The suffix is added only if missing. The unique-id key is then built from the newly created

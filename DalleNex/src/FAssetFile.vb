@@ -519,7 +519,7 @@ Friend NotInheritable Class AssetMasterTable
     Public Overrides Function ReIndex() As Boolean
         If _fileName.StartsWith(ResourceStrings.Lookup(1287122123)) Then Zap()
         CreateFile(ResourceStrings.Lookup(1287121795))
-        CompactInto(Me, New AssetMasterTable(GetFolderPath(), ResourceStrings.Lookup(1287121795), _openMode), ResourceStrings.Lookup(1287121795))
+        ReIndex = CompactInto(Me, New AssetMasterTable(GetFolderPath(), ResourceStrings.Lookup(1287121795), _openMode), ResourceStrings.Lookup(1287121795))
     End Function
     ''' <summary>
     ''' The suffix is appended only when absent. After opening, the unique-id key comes from the

@@ -73,7 +73,7 @@ Friend NotInheritable Class FinStmtCalcTable
         End If
 
         Call CreateFile(ResourceStrings.Lookup(1287120187))
-        Call CompactInto(Me, New FinStmtCalcTable(GetFolderPath(), ResourceStrings.Lookup(1287120187), Me._openMode), ResourceStrings.Lookup(1287120187))
+        ReIndex = CompactInto(Me, New FinStmtCalcTable(GetFolderPath(), ResourceStrings.Lookup(1287120187), Me._openMode), ResourceStrings.Lookup(1287120187))
 
     End Function
 

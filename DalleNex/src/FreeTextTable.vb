@@ -74,7 +74,7 @@ Friend NotInheritable Class FreeTextTable
     CreateFile(ResourceStrings.Lookup(1287120363))
     ' Records are copied into a new table opened on the rebuild file name, in the same folder and
     ' open mode.
-    CompactInto(Me, New FreeTextTable(GetFolderPath(), ResourceStrings.Lookup(1287120363), _openMode), ResourceStrings.Lookup(1287120363))
+    Return CompactInto(Me, New FreeTextTable(GetFolderPath(), ResourceStrings.Lookup(1287120363), _openMode), ResourceStrings.Lookup(1287120363))
   End Function
 
 

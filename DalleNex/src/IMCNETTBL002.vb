@@ -63,7 +63,7 @@ Friend NotInheritable Class Air35Table2
         CreateFile(ResourceStrings.Lookup(1287120415))
         ' The target table is built with the three-argument constructor, so it is already open and
         ' keyed before CompactInto runs.
-        CompactInto(Me, New Air35Table2(GetFolderPath(), ResourceStrings.Lookup(1287120415), _openMode), ResourceStrings.Lookup(1287120415))
+        Return CompactInto(Me, New Air35Table2(GetFolderPath(), ResourceStrings.Lookup(1287120415), _openMode), ResourceStrings.Lookup(1287120415))
     End Function
 
     Private Sub Initialize(ByVal folder As String, ByVal mode As DalleNex.btrOpen)
@@ -197,7 +197,7 @@ Friend NotInheritable Class SummaryTable
             Zap()
         End If
         CreateFile(ResourceStrings.Lookup(1287118909))
-        CompactInto(Me, New SummaryTable(GetFolderPath(), ResourceStrings.Lookup(1287118909), _openMode), ResourceStrings.Lookup(1287118909))
+        Return CompactInto(Me, New SummaryTable(GetFolderPath(), ResourceStrings.Lookup(1287118909), _openMode), ResourceStrings.Lookup(1287118909))
     End Function
 
     Private Sub Initialize(ByVal folder As String, ByVal mode As DalleNex.btrOpen)
@@ -302,7 +302,7 @@ Friend NotInheritable Class AllocationTable
             Zap()
         End If
         CreateFile(ResourceStrings.Lookup(1287114532))
-        CompactInto(Me, New AllocationTable(GetFolderPath(), ResourceStrings.Lookup(1287114532), _openMode), ResourceStrings.Lookup(1287114532))
+        Return CompactInto(Me, New AllocationTable(GetFolderPath(), ResourceStrings.Lookup(1287114532), _openMode), ResourceStrings.Lookup(1287114532))
     End Function
 
     Private Sub Initialize(ByVal folder As String, ByVal mode As DalleNex.btrOpen)
@@ -425,7 +425,7 @@ Friend NotInheritable Class SalesOrderTable
             Zap()
         End If
         CreateFile(ResourceStrings.Lookup(1287114006))
-        CompactInto(Me, New SalesOrderTable(GetFolderPath(), ResourceStrings.Lookup(1287114006), _openMode), ResourceStrings.Lookup(1287114006))
+        Return CompactInto(Me, New SalesOrderTable(GetFolderPath(), ResourceStrings.Lookup(1287114006), _openMode), ResourceStrings.Lookup(1287114006))
     End Function
 
     Private Sub Initialize(ByVal folder As String, ByVal mode As DalleNex.btrOpen)
@@ -670,7 +670,7 @@ Friend NotInheritable Class BatchKeyTable
             Zap()
         End If
         CreateFile(ResourceStrings.Lookup(1287114450))
-        CompactInto(Me, New BatchKeyTable(GetFolderPath(), ResourceStrings.Lookup(1287114450), _openMode), ResourceStrings.Lookup(1287114450))
+        Return CompactInto(Me, New BatchKeyTable(GetFolderPath(), ResourceStrings.Lookup(1287114450), _openMode), ResourceStrings.Lookup(1287114450))
     End Function
 
     Private Sub Initialize(ByVal folder As String, ByVal mode As DalleNex.btrOpen)

@@ -76,7 +76,7 @@ Friend NotInheritable Class Ir35PaymentTable
         End If
 
         Call CreateFile(ResourceStrings.Lookup(1287120527))
-        Call CompactInto(Me, New Ir35PaymentTable(GetFolderPath(), ResourceStrings.Lookup(1287120527), Me._openMode), ResourceStrings.Lookup(1287120527))
+        ReIndex = CompactInto(Me, New Ir35PaymentTable(GetFolderPath(), ResourceStrings.Lookup(1287120527), Me._openMode), ResourceStrings.Lookup(1287120527))
 
     End Function
 

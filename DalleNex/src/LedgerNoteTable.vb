@@ -59,7 +59,7 @@ Friend NotInheritable Class LedgerNoteTable
         ' The file is created first because the constructor on the next line opens it. The copy
         ' reuses this table's open mode.
         CreateFile(ResourceStrings.Lookup(1287120923))
-        CompactInto(Me, New LedgerNoteTable(GetFolderPath(), ResourceStrings.Lookup(1287120923), _openMode), ResourceStrings.Lookup(1287120923))
+        Return CompactInto(Me, New LedgerNoteTable(GetFolderPath(), ResourceStrings.Lookup(1287120923), _openMode), ResourceStrings.Lookup(1287120923))
     End Function
 
 #End Region

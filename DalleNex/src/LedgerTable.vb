@@ -63,7 +63,7 @@ Friend NotInheritable Class LedgerTable
         End If
 
         Me.CreateFile(ResourceStrings.Lookup(1287122655))
-        MyBase.CompactInto(Me, New LedgerTable(Me.GetFolderPath(), ResourceStrings.Lookup(1287122655), Me._openMode), ResourceStrings.Lookup(1287122655))
+        Return MyBase.CompactInto(Me, New LedgerTable(Me.GetFolderPath(), ResourceStrings.Lookup(1287122655), Me._openMode), ResourceStrings.Lookup(1287122655))
     End Function
 
     Private Sub InitializeTable(ByVal dbDir As String, ByVal octMode As btrOpen)

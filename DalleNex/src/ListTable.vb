@@ -64,9 +64,8 @@ Friend NotInheritable Class ListTable
         MyBase.CreateFile(ResourceStrings.Lookup(1287120739))
         ' The target table is opened on the new file, in the same folder and open mode as this
         ' one.
-        MyBase.CompactInto(Me, New ListTable(Me.GetFolderPath(), ResourceStrings.Lookup(1287120739), Me._openMode), _
+        Return MyBase.CompactInto(Me, New ListTable(Me.GetFolderPath(), ResourceStrings.Lookup(1287120739), Me._openMode), _
                                         ResourceStrings.Lookup(1287120739))
-        Return False
     End Function
     '*---------------------------------------------------------------------------------
     '* Object      : PrivInit

@@ -60,7 +60,7 @@ Friend NotInheritable Class LogTable
             Call Zap()
         End If
         Call CreateFile(ResourceStrings.Lookup(1287125821))
-        Call CompactInto(Me, New LogTable(GetFolderPath(), ResourceStrings.Lookup(1287125821), _openMode), ResourceStrings.Lookup(1287125821))
+        Return CompactInto(Me, New LogTable(GetFolderPath(), ResourceStrings.Lookup(1287125821), _openMode), ResourceStrings.Lookup(1287125821))
 
     End Function
 
