@@ -1582,7 +1582,7 @@ Friend NotInheritable Class OrderTable : Inherits TableBase
         RecordBuffer = mobjRecord._recordBuffer2
 
         ' Key Definitions
-        KeyBuffer = New RecordBuffer(_keyPrefix & CStr(0), 7)
+        KeyBuffer = New RecordBuffer(_keyPrefix & CStr(0), 24)
 
         ' Initialize DataFolder
         SetFolderPath(dataFolder)
