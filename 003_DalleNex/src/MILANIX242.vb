@@ -144,7 +144,7 @@ Friend NotInheritable Class BatchLineTable
             sFileName = StringLookup.GetString(1401996958)
         End If
         Call Initialise(ClientDBPath, OpenMode)
-        Call OpenFile(OpenMode, TrxID)
+        OpenWithTransaction = OpenFile(OpenMode, TrxID)
         Call SetKeyFromRecord()
     End Function
 

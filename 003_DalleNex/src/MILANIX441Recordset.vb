@@ -82,7 +82,7 @@ Friend NotInheritable Class BankTransactionTable
             sFileName = StringLookup.GetString(1401997150)
         End If
         Call Initialise(ClientDBPath, OpenMode)
-        Call OpenFile(OpenMode, TrxID)
+        OpenWithTransaction = OpenFile(OpenMode, TrxID)
         Call SetKeyFromRecord()
     End Function
 

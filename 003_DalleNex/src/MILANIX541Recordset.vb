@@ -239,7 +239,7 @@ Friend NotInheritable Class SalesOrderLineTable
             sFileName = StringLookup.GetString(1401997086)
         End If
         Call Initialise(ClientDBPath, OpenMode)
-        Call OpenFile(OpenMode, TrxID)
+        OpenWithTransaction = OpenFile(OpenMode, TrxID)
         Call SetCustomerSoKeyFromRecord()
     End Function
 

@@ -133,7 +133,7 @@ Friend NotInheritable Class CalendarTable
             sFileName = StringLookup.GetString(1402008568)
         End If
         Call Initialise(ClientDBPath, OpenMode)
-        Call OpenFile(OpenMode, TrxID)
+        OpenWithTransaction = OpenFile(OpenMode, TrxID)
         Call SetKeyFromRecord()
     End Function
 

@@ -116,7 +116,7 @@ Friend NotInheritable Class AuditLogTable
         ' initFile must follow the _fileName assignment and precede the open, because it resets
         ' the record and key buffers the open works with.
         Call initFile(sFilename, OpenMode)
-        Call OpenWithModeAndTransaction(OpenMode, TrxID)
+        OpenForTransaction = OpenWithModeAndTransaction(OpenMode, TrxID)
         Call WriteCurrentGuidKey()
 
     End Function

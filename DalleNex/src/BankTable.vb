@@ -87,7 +87,7 @@ Friend NotInheritable Class BankTable
             _fileName = ResourceStrings.Lookup(1287122171)
         End If
         InitializeTable(path, eOpen)
-        OpenWithModeAndTransaction(eOpen, eTrxId)
+        OpenTableFile = OpenWithModeAndTransaction(eOpen, eTrxId)
         SetKeyOneFromRecord()
     End Function
 

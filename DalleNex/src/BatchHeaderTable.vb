@@ -80,7 +80,7 @@ Friend NotInheritable Class BatchHeaderTable
         End If
         ' Init replaces the record, so a record set earlier through SetRecord is discarded.
         Call Init(strFile, intOpenMode)
-        Call OpenWithModeAndTransaction(intOpenMode, TrxID)
+        OpenTransaction = OpenWithModeAndTransaction(intOpenMode, TrxID)
         Call Me.SaveKey()
     End Function
 

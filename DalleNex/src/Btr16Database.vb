@@ -91,7 +91,7 @@ Friend NotInheritable Class BatchClearTable
         INIT(databaseFilePath, deletedRecords)
         ' This opens with the given mode and transaction origin instead of calling OpenTable, so
         ' the constructors' plain open is not used on this path.
-        OpenWithModeAndTransaction(deletedRecords, origin)
+        OpenWithTransaction = OpenWithModeAndTransaction(deletedRecords, origin)
         ' The key is rebuilt after the open, from the freshly created record, just as in the
         ' constructors.
         RefreshBatchDate()
@@ -219,7 +219,7 @@ Friend NotInheritable Class AccountPeriodTable
             _fileName = ResourceStrings.Lookup(1287119434)
         End If
         INIT(databaseFilePath, deletedRecords)
-        OpenWithModeAndTransaction(deletedRecords, origin)
+        OpenWithTransaction = OpenWithModeAndTransaction(deletedRecords, origin)
         RefreshAccountPeriod()
     End Function
 
@@ -340,7 +340,7 @@ Friend NotInheritable Class EffectiveDateTable
             _fileName = ResourceStrings.Lookup(1287119378)
         End If
         INIT(databaseFilePath, deletedRecords)
-        OpenWithModeAndTransaction(deletedRecords, origin)
+        OpenWithTransaction = OpenWithModeAndTransaction(deletedRecords, origin)
         RefreshEffectiveDate()
     End Function
 
@@ -447,7 +447,7 @@ Friend NotInheritable Class ChartOfAccountsTable
             _fileName = "IMTWCOA"
         End If
         INIT(databaseFilePath, deletedRecords)
-        OpenWithModeAndTransaction(deletedRecords, origin)
+        OpenWithTransaction = OpenWithModeAndTransaction(deletedRecords, origin)
         RefreshAccountDept()
     End Function
 
@@ -1130,7 +1130,7 @@ Friend NotInheritable Class SalespersonTable
             _fileName = "IMTASLSP"
         End If
         INIT(databaseFilePath, deletedRecords)
-        OpenWithModeAndTransaction(deletedRecords, origin)
+        OpenWithTransaction = OpenWithModeAndTransaction(deletedRecords, origin)
         RefreshSalespersonCode()
     End Function
 
@@ -1712,7 +1712,7 @@ Friend NotInheritable Class SalesLedgerTotalsTable
             _fileName = "IMTASLTOP"
         End If
         INIT(databaseFilePath, deletedRecords)
-        OpenWithModeAndTransaction(deletedRecords, origin)
+        OpenWithTransaction = OpenWithModeAndTransaction(deletedRecords, origin)
         RefreshLedgerCode()
     End Function
 

@@ -87,7 +87,7 @@ Friend NotInheritable Class CalendarTable
             _fileName = ResourceStrings.Lookup(1287125269)
         End If
         Call Init(strFile, intOpenMode)
-        Call OpenWithModeAndTransaction(intOpenMode, TrxID)
+        OpenTransaction = OpenWithModeAndTransaction(intOpenMode, TrxID)
         Call Me.SaveKeys()
 
     End Function

@@ -87,7 +87,7 @@ Friend NotInheritable Class CategoryTable3
             _fileName = ResourceStrings.Lookup(1287119769)
         End If
         Initialise(BtrvFilename, OpenMode)
-        Me.OpenWithModeAndTransaction(OpenMode, trxID)
+        OpenTransactional = Me.OpenWithModeAndTransaction(OpenMode, trxID)
         Me.WriteCurrentCategory()
     End Function
 

@@ -72,7 +72,7 @@ Friend NotInheritable Class CisRateTable
             _fileName = ResourceStrings.Lookup(1287122862)
         End If
         Initialise(DataPath, Mode)
-        OpenWithModeAndTransaction(Mode, TransactionId)
+        OpenWithTransaction = OpenWithModeAndTransaction(Mode, TransactionId)
         WriteCurrentDateKey()
     End Function
     Public Sub WriteDateKey(ByVal dActiveDate As Integer)

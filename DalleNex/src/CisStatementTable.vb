@@ -71,7 +71,7 @@ Friend NotInheritable Class CisStatementTable
             _fileName = ResourceStrings.Lookup(1287122918)
         End If
         Initialise(DataPath, Mode)
-        OpenWithModeAndTransaction(Mode, TransactionId)
+        OpenWithTransaction = OpenWithModeAndTransaction(Mode, TransactionId)
         WriteCurrentUniqueIdKey()
     End Function
     Public Sub WriteUniqueIdKey(ByVal lUniqueID As Integer)

@@ -71,7 +71,7 @@ Friend NotInheritable Class CisStatusTable
             _fileName = ResourceStrings.Lookup(1287122806)
         End If
         Initialise(DataPath, Mode)
-        OpenWithModeAndTransaction(Mode, TransactionId)
+        OpenWithTransaction = OpenWithModeAndTransaction(Mode, TransactionId)
         WriteCurrentNamDateKey()
     End Function
     Public Sub WriteNamDateKey(ByVal lNamID As Integer, ByVal dActiveDate As Integer)

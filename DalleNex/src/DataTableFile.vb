@@ -71,7 +71,7 @@ Friend NotInheritable Class DataTableFile
 			_fileName = ResourceStrings.Lookup(1287122181)
 		End If
 		Class_Open(sPath, eOpenMode)
-		OpenWithModeAndTransaction(eOpenMode, eTrxId)
+		OpenWithTransaction = OpenWithModeAndTransaction(eOpenMode, eTrxId)
 		ApplyRecordName()
 	End Function
 	Public Sub SetFileName(ByVal sName As String)

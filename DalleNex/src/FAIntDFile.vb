@@ -209,7 +209,7 @@ Friend NotInheritable Class FixedAssetDefTable
             _fileName = ResourceStrings.Lookup(1287121898)
         End If
         InitTable(fileName, openMode)
-        OpenWithModeAndTransaction(openMode, trxId)
+        Open = OpenWithModeAndTransaction(openMode, trxId)
         WriteRecordUniqueId()
     End Function
     Public Sub WriteUniqueId(ByVal lUniqueID As Integer)

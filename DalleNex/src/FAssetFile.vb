@@ -535,7 +535,7 @@ Friend NotInheritable Class AssetMasterTable
             _fileName = ResourceStrings.Lookup(1287121842)
         End If
         InitTable(fileName, openMode)
-        OpenWithModeAndTransaction(openMode, trxId)
+        Open = OpenWithModeAndTransaction(openMode, trxId)
         WriteRecordUniqueId()
     End Function
     ''' <summary>

@@ -105,7 +105,7 @@ Friend NotInheritable Class FctrnTable
     ' InitRecord replaces _record with a new record, so any record passed to SetRecord earlier is
     ' dropped.
     InitRecord(sData, eMode)
-    OpenWithModeAndTransaction(eMode, eTrxID)
+    OpenWithTransaction = OpenWithModeAndTransaction(eMode, eTrxID)
     RefreshBatch()
   End Function
 

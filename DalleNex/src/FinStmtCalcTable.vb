@@ -106,7 +106,7 @@ Friend NotInheritable Class FinStmtCalcTable
         End If
 
         Call initFile(sFilename, OpenMode)
-        Call OpenWithModeAndTransaction(OpenMode, TrxID)
+        OpenForTransaction = OpenWithModeAndTransaction(OpenMode, TrxID)
         Call WriteCurrentNameAndLine()
 
     End Function

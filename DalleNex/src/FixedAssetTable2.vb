@@ -111,7 +111,7 @@ Friend NotInheritable Class FixedAssetTable2
         End If
 
         Call initFile(sFilename, OpenMode)
-        Call OpenWithModeAndTransaction(OpenMode, TrxID)
+        OpenForTransaction = OpenWithModeAndTransaction(OpenMode, TrxID)
         Call WriteCurrentUniqueId()
 
     End Function

@@ -101,7 +101,7 @@ Friend NotInheritable Class FreeTextTable
 
     ' InitRecord creates a new record, dropping any record given to SetRecord before.
     InitRecord(sData, eMode)
-    OpenWithModeAndTransaction(eMode, eTrxID)
+    OpenWithTransaction = OpenWithModeAndTransaction(eMode, eTrxID)
     RefreshCode()
   End Function
 

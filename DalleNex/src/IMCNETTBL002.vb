@@ -92,7 +92,7 @@ Friend NotInheritable Class Air35Table2
         Initialize(folder, mode)
         ' This path opens through OpenWithModeAndTransaction instead of OpenTable, but it still
         ' builds the period key afterwards, as the constructors do.
-        OpenWithModeAndTransaction(mode, transactionId)
+        OpenWithTransaction = OpenWithModeAndTransaction(mode, transactionId)
         WritePeriodKey()
     End Function
 
@@ -220,7 +220,7 @@ Friend NotInheritable Class SummaryTable
             _fileName = ResourceStrings.Lookup(1287118893)
         End If
         Initialize(folder, mode)
-        OpenWithModeAndTransaction(mode, transactionId)
+        OpenWithTransaction = OpenWithModeAndTransaction(mode, transactionId)
         WriteSummaryKey()
     End Function
 
@@ -325,7 +325,7 @@ Friend NotInheritable Class AllocationTable
             _fileName = ResourceStrings.Lookup(1287114580)
         End If
         Initialize(folder, mode)
-        OpenWithModeAndTransaction(mode, transactionId)
+        OpenWithTransaction = OpenWithModeAndTransaction(mode, transactionId)
         WriteAllocationKey()
     End Function
 
@@ -447,7 +447,7 @@ Friend NotInheritable Class SalesOrderTable
             _fileName = ResourceStrings.Lookup(1287114041)
         End If
         Initialize(folder, mode)
-        OpenWithModeAndTransaction(mode, transactionId)
+        OpenWithTransaction = OpenWithModeAndTransaction(mode, transactionId)
         WriteCustomerKey()
     End Function
 
@@ -692,7 +692,7 @@ Friend NotInheritable Class BatchKeyTable
             _fileName = ResourceStrings.Lookup(1287114435)
         End If
         Initialize(folder, mode)
-        OpenWithModeAndTransaction(mode, transactionId)
+        OpenWithTransaction = OpenWithModeAndTransaction(mode, transactionId)
         WriteBatchKey()
     End Function
 

@@ -79,7 +79,7 @@ Friend NotInheritable Class InvoiceLineTable
             _fileName = ResourceStrings.Lookup(1287124353)
         End If
         Initialise(DataPath, Mode)
-        OpenWithModeAndTransaction(Mode, TransactionId)
+        OpenWithTransaction = OpenWithModeAndTransaction(Mode, TransactionId)
         WriteCurrentSupplierInvoiceKey()
     End Function
     Public Sub WriteSupplierInvoiceKey(ByVal sSlsp As String, ByVal lDate As Integer, ByVal lNum As Integer)

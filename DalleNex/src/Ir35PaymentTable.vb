@@ -110,7 +110,7 @@ Friend NotInheritable Class Ir35PaymentTable
         End If
 
         Call initFile(sFilename, OpenMode)
-        Call OpenWithModeAndTransaction(OpenMode, TrxID)
+        OpenForTransaction = OpenWithModeAndTransaction(OpenMode, TrxID)
         Call WriteCurrentCurrencyPaymentBatch()
 
     End Function

@@ -97,7 +97,7 @@ Friend NotInheritable Class LedgerTable
 
         ' This replaces the record and the key buffer, discarding the current record.
         InitializeTable(path, eOpen)
-        OpenWithModeAndTransaction(eOpen, eTrxId)
+        OpenTableFile = OpenWithModeAndTransaction(eOpen, eTrxId)
         SetKeyOneFromRecord()
     End Function
 
