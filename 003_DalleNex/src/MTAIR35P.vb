@@ -114,7 +114,7 @@ Public Class MTAIR35P : Implements IMTAIR35P
         Clone = cloned
     End Function
     Public Function CRC() As Integer Implements IMTAIR35P.CRC
-        CRC = Record.GetPosition()
+        CRC = Record.GetLength()
     End Function
     Public ReadOnly Property TableName() As String Implements IMTAIR35P.TableName
         Get

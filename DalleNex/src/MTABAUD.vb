@@ -178,7 +178,7 @@ Public Class MTABAUD : Implements IMTABAUD
         Clone = cloned
     End Function
     Public Function CRC() As Integer Implements IMTABAUD.CRC
-        CRC = Record.GetPosition()
+        CRC = Record.GetLength()
     End Function
     Public ReadOnly Property TableName() As String Implements IMTABAUD.TableName
         Get

@@ -82,7 +82,7 @@ Public Class MTABTRN : Implements IMTABTRN
         Clone = cloned
     End Function
     Public Function CRC() As Integer Implements IMTABTRN.CRC
-        CRC = Record.GetPosition()
+        CRC = Record.GetLength()
     End Function
     Public ReadOnly Property TableName() As String Implements IMTABTRN.TableName
         Get

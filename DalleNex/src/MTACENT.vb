@@ -3218,7 +3218,7 @@ Public Class MTACENT : Implements IMTACENT
         Clone = cloned
     End Function
     Public Function CRC() As Integer Implements IMTACENT.CRC
-        CRC = Record.GetPosition()
+        CRC = Record.CountRecords()
     End Function
     Public ReadOnly Property TableName() As String Implements IMTACENT.TableName
         Get

@@ -98,7 +98,7 @@ Public Class MTADISC : Implements IMTADISC
         Clone = cloned
     End Function
     Public Function CRC() As Integer Implements IMTADISC.CRC
-        CRC = Record.GetPosition()
+        CRC = Record.RecordSize()
     End Function
     Public ReadOnly Property TableName() As String Implements IMTADISC.TableName
         Get

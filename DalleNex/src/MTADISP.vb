@@ -66,7 +66,7 @@ Public Class MTADISP : Implements IMTADISP
         Clone = cloned
     End Function
     Public Function CRC() As Integer Implements IMTADISP.CRC
-        CRC = Record.GetPosition()
+        CRC = Record.RecordSize()
     End Function
     Public ReadOnly Property TableName() As String Implements IMTADISP.TableName
         Get

@@ -82,7 +82,7 @@ Public Class MTAFART : Implements IMTAFART
         Clone = cloned
     End Function
     Public Function CRC() As Integer Implements IMTAFART.CRC
-        CRC = Record.GetPosition()
+        CRC = Record.AssetJournalRecordSize()
     End Function
     Public ReadOnly Property TableName() As String Implements IMTAFART.TableName
         Get

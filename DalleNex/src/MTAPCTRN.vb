@@ -162,7 +162,7 @@ Public Class MTAPCTRN : Implements IMTAPCTRN
         Clone = cloned
     End Function
     Public Function CRC() As Integer Implements IMTAPCTRN.CRC
-        CRC = Record.GetPosition()
+        CRC = Record.RecordSize()
     End Function
     Public ReadOnly Property TableName() As String Implements IMTAPCTRN.TableName
         Get

@@ -146,7 +146,7 @@ Public Class MTAPDEL : Implements IMTAPDEL
         Clone = cloned
     End Function
     Public Function CRC() As Integer Implements IMTAPDEL.CRC
-        CRC = Record.GetPosition()
+        CRC = Record.Checksum()
     End Function
     Public ReadOnly Property TableName() As String Implements IMTAPDEL.TableName
         Get

@@ -82,7 +82,7 @@ Public Class MTAPRSUM : Implements IMTAPRSUM
         Clone = cloned
     End Function
     Public Function CRC() As Integer Implements IMTAPRSUM.CRC
-        CRC = Record.GetPosition()
+        CRC = Record.GetLength()
     End Function
     Public ReadOnly Property TableName() As String Implements IMTAPRSUM.TableName
         Get

@@ -74,7 +74,7 @@ Public Class MTAPRTOP : Implements IMTAPRTOP
         Clone = cloned
     End Function
     Public Function CRC() As Integer Implements IMTAPRTOP.CRC
-        CRC = Record.GetPosition()
+        CRC = Record.GetLength()
     End Function
     Public ReadOnly Property TableName() As String Implements IMTAPRTOP.TableName
         Get

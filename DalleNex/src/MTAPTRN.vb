@@ -122,7 +122,7 @@ Public Class MTAPTRN : Implements IMTAPTRN
         Clone = cloned
     End Function
     Public Function CRC() As Integer Implements IMTAPTRN.CRC
-        CRC = Record.GetPosition()
+        CRC = Record.GetLength()
     End Function
     Public ReadOnly Property TableName() As String Implements IMTAPTRN.TableName
         Get

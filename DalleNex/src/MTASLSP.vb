@@ -226,7 +226,7 @@ Public Class MTASLSP : Implements IMTASLSP
         Clone = cloned
     End Function
     Public Function CRC() As Integer Implements IMTASLSP.CRC
-        CRC = Record.GetPosition()
+        CRC = Record.GetSalespersonRecordSize()
     End Function
     Public ReadOnly Property TableName() As String Implements IMTASLSP.TableName
         Get

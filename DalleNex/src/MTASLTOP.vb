@@ -66,7 +66,7 @@ Public Class MTASLTOP : Implements IMTASLTOP
         Clone = cloned
     End Function
     Public Function CRC() As Integer Implements IMTASLTOP.CRC
-        CRC = Record.GetPosition()
+        CRC = Record.GetLedgerTotalsRecordSize()
     End Function
     Public ReadOnly Property TableName() As String Implements IMTASLTOP.TableName
         Get

@@ -274,7 +274,7 @@ Public Class MTASOBD : Implements IMTASOBD
         Clone = cloned
     End Function
     Public Function CRC() As Integer Implements IMTASOBD.CRC
-        CRC = Record.GetPosition()
+        CRC = Record.GetOrderDetailRecordSize()
     End Function
     Public ReadOnly Property TableName() As String Implements IMTASOBD.TableName
         Get

@@ -106,7 +106,7 @@ Public Class MTWFLOW : Implements ICashFlowTable
         Clone = cloned
     End Function
     Public Function CRC() As Integer Implements ICashFlowTable.CRC
-        CRC = Record.GetPosition()
+        CRC = Record.GetFlowRecordSize()
     End Function
     Public ReadOnly Property TableName() As String Implements ICashFlowTable.TableName
         Get
