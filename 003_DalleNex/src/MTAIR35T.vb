@@ -87,7 +87,7 @@ Public Class MTAIR35T : Implements IMTAIR35T
         ReIndex = DataFile.ReIndex()
     End Function
     Public Function Open(ByVal DataPath As String, Optional ByVal FileName As String = "", Optional ByVal OpenMode As DalleNex.btrOpen = DalleNex.btrOpen.Normal, Optional ByVal TrxID As DalleNex.TransactionIds = DalleNex.TransactionIds.eTrxNone) As Boolean Implements IMTAIR35T.Open
-        DataFile.OpenWithTransaction(DataPath, FileName, OpenMode, TrxID)
+        Open = DataFile.OpenWithTransaction(DataPath, FileName, OpenMode, TrxID)
     End Function
     Public Function Close() As Boolean Implements IMTAIR35T.Close
         Close = DataFile.Close

@@ -111,7 +111,7 @@ Public Class CurrencyInfoTable : Implements ICurrencyInfoTable
         ReIndex = DataFile.ReIndex()
     End Function
     Public Function Open(ByVal DataPath As String, Optional ByVal FileName As String = "", Optional ByVal OpenMode As DalleNex.btrOpen = btrOpen.Normal, Optional ByVal TrxID As DalleNex.TransactionIds = TransactionIds.eTrxNone) As Boolean Implements ICurrencyInfoTable.Open
-        DataFile.OpenWithTrxId(DataPath, FileName, OpenMode, TrxID)
+        Open = DataFile.OpenWithTrxId(DataPath, FileName, OpenMode, TrxID)
     End Function
     Public Function Close() As Boolean Implements ICurrencyInfoTable.Close
         Close = DataFile.Close

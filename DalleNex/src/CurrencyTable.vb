@@ -183,7 +183,7 @@ Public Class CurrencyTable : Implements ICurrencyTable
         ReIndex = DataFile.ReIndex()
     End Function
     Public Function Open(ByVal DataPath As String, Optional ByVal FileName As String = "", Optional ByVal OpenMode As DalleNex.btrOpen = btrOpen.Normal, Optional ByVal TrxID As DalleNex.TransactionIds = TransactionIds.eTrxNone) As Boolean Implements ICurrencyTable.Open
-        DataFile.OpenWithTrxId(DataPath, FileName, OpenMode, TrxID)
+        Open = DataFile.OpenWithTrxId(DataPath, FileName, OpenMode, TrxID)
     End Function
     Public Function Close() As Boolean Implements ICurrencyTable.Close
         Close = DataFile.Close

@@ -151,7 +151,7 @@ Public Class CurrencyTransactionTable : Implements ICurrencyTransactionTable
         ReIndex = DataFile.ReIndex()
     End Function
     Public Function Open(ByVal DataPath As String, Optional ByVal FileName As String = "", Optional ByVal OpenMode As DalleNex.btrOpen = btrOpen.Normal, Optional ByVal TrxID As DalleNex.TransactionIds = TransactionIds.eTrxNone) As Boolean Implements ICurrencyTransactionTable.Open
-        DataFile.OpenWithTransaction(DataPath, FileName, OpenMode, TrxID)
+        Open = DataFile.OpenWithTransaction(DataPath, FileName, OpenMode, TrxID)
     End Function
     Public Function Close() As Boolean Implements ICurrencyTransactionTable.Close
         Close = DataFile.Close

@@ -159,7 +159,7 @@ Public Class MILANIX541 : Implements ISalesOrderLineTable
         ReIndex = DataFile.ReIndex()
     End Function
     Public Function Open(ByVal DataPath As String, Optional ByVal FileName As String = "", Optional ByVal OpenMode As btrOpen = btrOpen.Normal, Optional ByVal TrxID As TransactionIds = TransactionIds.eTrxNone) As Boolean Implements ISalesOrderLineTable.Open
-        DataFile.OpenTable(DataPath, FileName, OpenMode, TrxID)
+        Open = DataFile.OpenTable(DataPath, FileName, OpenMode, TrxID)
     End Function
     Public Function Close() As Boolean Implements ISalesOrderLineTable.Close
         Close = DataFile.Close

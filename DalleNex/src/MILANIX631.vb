@@ -63,7 +63,7 @@ Public Class MILANIX631 : Implements ISalespersonOrderTable
         ReIndex = DataFile.ReIndex()
     End Function
     Public Function Open(ByVal DataPath As String, Optional ByVal FileName As String = "", Optional ByVal OpenMode As btrOpen = btrOpen.Normal, Optional ByVal TrxID As TransactionIds = TransactionIds.eTrxNone) As Boolean Implements ISalespersonOrderTable.Open
-        DataFile.OpenWithTrx(DataPath, FileName, OpenMode, TrxID)
+        Open = DataFile.OpenWithTrx(DataPath, FileName, OpenMode, TrxID)
     End Function
     Public Function Close() As Boolean Implements ISalespersonOrderTable.Close
         Close = DataFile.Close

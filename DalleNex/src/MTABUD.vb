@@ -86,7 +86,7 @@ Public Class MTABUD : Implements IMTABUD
         ReIndex = DataFile.ReIndex()
     End Function
     Public Function Open(ByVal DataPath As String, Optional ByVal FileName As String = "", Optional ByVal OpenMode As btrOpen = btrOpen.Normal, Optional ByVal TrxID As eTrxIDs = eTrxIDs.eTrxNone) As Boolean Implements IMTABUD.Open
-        DataFile.OpenInTransaction(DataPath, FileName, OpenMode, TrxID)
+        Open = DataFile.OpenInTransaction(DataPath, FileName, OpenMode, TrxID)
     End Function
     Public Function Close() As Boolean Implements IMTABUD.Close
         Close = DataFile.Close

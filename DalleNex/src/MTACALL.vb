@@ -126,7 +126,7 @@ Public Class MTACALL : Implements IMTACALL
         ReIndex = DataFile.ReIndex()
     End Function
     Public Function Open(ByVal DataPath As String, Optional ByVal FileName As String = "", Optional ByVal OpenMode As btrOpen = btrOpen.Normal, Optional ByVal TrxID As eTrxIDs = eTrxIDs.eTrxNone) As Boolean Implements IMTACALL.Open
-        DataFile.OpenCallInTransaction(DataPath, FileName, OpenMode, TrxID)
+        Open = DataFile.OpenCallInTransaction(DataPath, FileName, OpenMode, TrxID)
     End Function
     Public Function Close() As Boolean Implements IMTACALL.Close
         Close = DataFile.Close

@@ -103,7 +103,7 @@ Public Class MTACCAT : Implements IMTACCAT
         ReIndex = DataFile.ReIndex()
     End Function
     Public Function Open(ByVal DataPath As String, Optional ByVal FileName As String = "", Optional ByVal OpenMode As btrOpen = btrOpen.Normal, Optional ByVal TrxID As TransactionIds = TransactionIds.eTrxNone) As Boolean Implements IMTACCAT.Open
-        DataFile.OpenWithTransaction(DataPath, FileName, OpenMode, TrxID)
+        Open = DataFile.OpenWithTransaction(DataPath, FileName, OpenMode, TrxID)
     End Function
     Public Function Close() As Boolean Implements IMTACCAT.Close
         Close = DataFile.Close

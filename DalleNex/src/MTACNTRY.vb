@@ -103,7 +103,7 @@ Public Class MTACNTRY : Implements IMTACNTRY
         ReIndex = DataFile.ReIndex()
     End Function
     Public Function Open(DataPath As String, Optional FileName As String = "", Optional OpenMode As DalleNex.btrOpen = DalleNex.btrOpen.Normal, Optional TrxID As DalleNex.TransactionIds = DalleNex.TransactionIds.eTrxNone) As Boolean Implements IMTACNTRY.Open
-        DataFile.OpenWithTransaction(DataPath, FileName, OpenMode, TrxID)
+        Open = DataFile.OpenWithTransaction(DataPath, FileName, OpenMode, TrxID)
     End Function
     Public Function Close() As Boolean Implements IMTACNTRY.Close
         Close = DataFile.Close

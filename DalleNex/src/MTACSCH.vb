@@ -86,7 +86,7 @@ Public Class MTACSCH : Implements IMTACSCH
         ReIndex = DataFile.ReIndex()
     End Function
     Public Function Open(DataPath As String, Optional FileName As String = "", Optional OpenMode As DalleNex.btrOpen = DalleNex.btrOpen.Normal, Optional TrxID As DalleNex.TransactionIds = DalleNex.TransactionIds.eTrxNone) As Boolean Implements IMTACSCH.Open
-        DataFile.OpenTransactional(DataPath, FileName, OpenMode, TrxID)
+        Open = DataFile.OpenTransactional(DataPath, FileName, OpenMode, TrxID)
     End Function
     Public Function Close() As Boolean Implements IMTACSCH.Close
         Close = DataFile.Close

@@ -167,7 +167,7 @@ Public Class MTADEL : Implements IMTADEL
         ReIndex = DataFile.ReIndex()
     End Function
     Public Function Open(DataPath As String, Optional FileName As String = "", Optional OpenMode As DalleNex.btrOpen = DalleNex.btrOpen.Normal, Optional TrxID As DalleNex.TransactionIds = DalleNex.TransactionIds.eTrxNone) As Boolean Implements IMTADEL.Open
-        DataFile.OpenTable(DataPath, FileName, OpenMode, TrxID)
+        Open = DataFile.OpenTable(DataPath, FileName, OpenMode, TrxID)
     End Function
     Public Function Close() As Boolean Implements IMTADEL.Close
         Close = DataFile.Close

@@ -146,7 +146,7 @@ Public Class MTAFADEF
         Return m_DE.ReIndex()
     End Function
     Public Function Open(ByVal DataPath As String, Optional ByVal FileName As String = "", Optional ByVal OpenMode As btrOpen = btrOpen.Normal, Optional ByVal TrxID As TransactionIds = TransactionIds.eTrxNone) As Boolean Implements IMTAFADEF.Open
-        m_DE.Open(DataPath, FileName, OpenMode, TrxID)
+        Open = m_DE.Open(DataPath, FileName, OpenMode, TrxID)
     End Function
     Public Function Close() As Boolean Implements IMTAFADEF.Close
         Return m_DE.Close()

@@ -492,7 +492,7 @@ Public Class MTAFADSP
     ''' By default this uses normal open mode and no transaction id.
     ''' </summary>
     Public Function Open(ByVal DataPath As String, Optional ByVal FileName As String = "", Optional ByVal OpenMode As btrOpen = btrOpen.Normal, Optional ByVal TrxID As TransactionIds = TransactionIds.eTrxNone) As Boolean Implements IMTAFADSP.Open
-        m_DE.Open(DataPath, FileName, OpenMode, TrxID)
+        Open = m_DE.Open(DataPath, FileName, OpenMode, TrxID)
     End Function
     Public Function Close() As Boolean Implements IMTAFADSP.Close
         Return m_DE.Close()

@@ -199,7 +199,7 @@ Public Class MTAPCAT : Implements IMTAPCAT
         ReIndex = DataFile.ReIndex()
     End Function
     Public Function Open(DataPath As String, Optional FileName As String = "", Optional OpenMode As btrOpen = btrOpen.Normal, Optional TrxID As TransactionIds = TransactionIds.eTrxNone) As Boolean Implements IMTAPCAT.Open
-        DataFile.OpenTransactional(DataPath, FileName, OpenMode, TrxID)
+        Open = DataFile.OpenTransactional(DataPath, FileName, OpenMode, TrxID)
     End Function
     Public Function Close() As Boolean Implements IMTAPCAT.Close
         Close = DataFile.Close

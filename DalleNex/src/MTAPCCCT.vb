@@ -63,7 +63,7 @@ Public Class MTAPCCCT : Implements IMTAPCCCT
         ReIndex = DataFile.ReIndex()
     End Function
     Public Function Open(DataPath As String, Optional FileName As String = "", Optional OpenMode As btrOpen = btrOpen.Normal, Optional TrxID As TransactionIds = TransactionIds.eTrxNone) As Boolean Implements IMTAPCCCT.Open
-        DataFile.OpenTransactional(DataPath, FileName, OpenMode, TrxID)
+        Open = DataFile.OpenTransactional(DataPath, FileName, OpenMode, TrxID)
     End Function
     Public Function Close() As Boolean Implements IMTAPCCCT.Close
         Close = DataFile.Close
