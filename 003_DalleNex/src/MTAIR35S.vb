@@ -103,6 +103,7 @@ Public Class MTAIR35S : Implements IMTAIR35S
     End Function
     Public Function Open(ByVal DataPath As String, Optional ByVal FileName As String = "", Optional ByVal OpenMode As DalleNex.btrOpen = DalleNex.btrOpen.Normal, Optional ByVal TrxID As DalleNex.TransactionIds = DalleNex.TransactionIds.eTrxNone) As Boolean Implements IMTAIR35S.Open
         Open = DataFile.OpenTransaction(DataPath, FileName, OpenMode, TrxID)
+        Record = DataFile.GetRecord
     End Function
     Public Function Close() As Boolean Implements IMTAIR35S.Close
         Close = DataFile.Close

@@ -88,6 +88,7 @@ Public Class MTAIR35T : Implements IMTAIR35T
     End Function
     Public Function Open(ByVal DataPath As String, Optional ByVal FileName As String = "", Optional ByVal OpenMode As DalleNex.btrOpen = DalleNex.btrOpen.Normal, Optional ByVal TrxID As DalleNex.TransactionIds = DalleNex.TransactionIds.eTrxNone) As Boolean Implements IMTAIR35T.Open
         Open = DataFile.OpenWithTransaction(DataPath, FileName, OpenMode, TrxID)
+        Record = DataFile.GetRecord
     End Function
     Public Function Close() As Boolean Implements IMTAIR35T.Close
         Close = DataFile.Close

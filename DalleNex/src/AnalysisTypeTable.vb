@@ -56,6 +56,7 @@ Public Class AnalysisTypeTable : Implements IAnalysisType
     End Function
     Public Function Open(ByVal DataPath As String, Optional ByVal FileName As String = "", Optional ByVal OpenMode As btrOpen = btrOpen.Normal, Optional ByVal TrxID As TransactionIds = TransactionIds.eTrxNone) As Boolean Implements IAnalysisType.Open
         Open = DataFile.OpenWithTransaction(DataPath, FileName, OpenMode, TrxID)
+        Record = DataFile.GetRecord
     End Function
     Public Function Close() As Boolean Implements IAnalysisType.Close
         Close = DataFile.Close

@@ -112,6 +112,7 @@ Public Class CurrencyAuditTable : Implements IMTAFCAUD
     End Function
     Public Function Open(ByVal DataPath As String, Optional ByVal FileName As String = "", Optional ByVal OpenMode As DalleNex.btrOpen = btrOpen.Normal, Optional ByVal TrxID As DalleNex.TransactionIds = TransactionIds.eTrxNone) As Boolean Implements IMTAFCAUD.Open
         Open = DataFile.OpenWithTrxId(DataPath, FileName, OpenMode, TrxID)
+        Record = DataFile.GetAuditRecord
     End Function
     Public Function Close() As Boolean Implements IMTAFCAUD.Close
         Close = DataFile.Close

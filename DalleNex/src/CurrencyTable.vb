@@ -184,6 +184,7 @@ Public Class CurrencyTable : Implements ICurrencyTable
     End Function
     Public Function Open(ByVal DataPath As String, Optional ByVal FileName As String = "", Optional ByVal OpenMode As DalleNex.btrOpen = btrOpen.Normal, Optional ByVal TrxID As DalleNex.TransactionIds = TransactionIds.eTrxNone) As Boolean Implements ICurrencyTable.Open
         Open = DataFile.OpenWithTrxId(DataPath, FileName, OpenMode, TrxID)
+        Record = DataFile.GetCurrencyRecord
     End Function
     Public Function Close() As Boolean Implements ICurrencyTable.Close
         Close = DataFile.Close

@@ -152,6 +152,7 @@ Public Class CurrencyTransactionTable : Implements ICurrencyTransactionTable
     End Function
     Public Function Open(ByVal DataPath As String, Optional ByVal FileName As String = "", Optional ByVal OpenMode As DalleNex.btrOpen = btrOpen.Normal, Optional ByVal TrxID As DalleNex.TransactionIds = TransactionIds.eTrxNone) As Boolean Implements ICurrencyTransactionTable.Open
         Open = DataFile.OpenWithTransaction(DataPath, FileName, OpenMode, TrxID)
+        Record = DataFile.GetRecord
     End Function
     Public Function Close() As Boolean Implements ICurrencyTransactionTable.Close
         Close = DataFile.Close

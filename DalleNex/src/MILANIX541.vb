@@ -160,6 +160,7 @@ Public Class MILANIX541 : Implements ISalesOrderLineTable
     End Function
     Public Function Open(ByVal DataPath As String, Optional ByVal FileName As String = "", Optional ByVal OpenMode As btrOpen = btrOpen.Normal, Optional ByVal TrxID As TransactionIds = TransactionIds.eTrxNone) As Boolean Implements ISalesOrderLineTable.Open
         Open = DataFile.OpenTable(DataPath, FileName, OpenMode, TrxID)
+        Record = DataFile.CurrentRecord
     End Function
     Public Function Close() As Boolean Implements ISalesOrderLineTable.Close
         Close = DataFile.Close

@@ -64,6 +64,7 @@ Public Class MILANIX631 : Implements ISalespersonOrderTable
     End Function
     Public Function Open(ByVal DataPath As String, Optional ByVal FileName As String = "", Optional ByVal OpenMode As btrOpen = btrOpen.Normal, Optional ByVal TrxID As TransactionIds = TransactionIds.eTrxNone) As Boolean Implements ISalespersonOrderTable.Open
         Open = DataFile.OpenWithTrx(DataPath, FileName, OpenMode, TrxID)
+        Record = DataFile.GetRecord
     End Function
     Public Function Close() As Boolean Implements ISalespersonOrderTable.Close
         Close = DataFile.Close

@@ -87,6 +87,7 @@ Public Class MTABUD : Implements IMTABUD
     End Function
     Public Function Open(ByVal DataPath As String, Optional ByVal FileName As String = "", Optional ByVal OpenMode As btrOpen = btrOpen.Normal, Optional ByVal TrxID As eTrxIDs = eTrxIDs.eTrxNone) As Boolean Implements IMTABUD.Open
         Open = DataFile.OpenInTransaction(DataPath, FileName, OpenMode, TrxID)
+        Record = DataFile.CurrentRecord
     End Function
     Public Function Close() As Boolean Implements IMTABUD.Close
         Close = DataFile.Close

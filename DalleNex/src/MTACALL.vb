@@ -127,6 +127,7 @@ Public Class MTACALL : Implements IMTACALL
     End Function
     Public Function Open(ByVal DataPath As String, Optional ByVal FileName As String = "", Optional ByVal OpenMode As btrOpen = btrOpen.Normal, Optional ByVal TrxID As eTrxIDs = eTrxIDs.eTrxNone) As Boolean Implements IMTACALL.Open
         Open = DataFile.OpenCallInTransaction(DataPath, FileName, OpenMode, TrxID)
+        Record = DataFile.CurrentCallRecord
     End Function
     Public Function Close() As Boolean Implements IMTACALL.Close
         Close = DataFile.Close

@@ -104,6 +104,7 @@ Public Class MTACCAT : Implements IMTACCAT
     End Function
     Public Function Open(ByVal DataPath As String, Optional ByVal FileName As String = "", Optional ByVal OpenMode As btrOpen = btrOpen.Normal, Optional ByVal TrxID As TransactionIds = TransactionIds.eTrxNone) As Boolean Implements IMTACCAT.Open
         Open = DataFile.OpenWithTransaction(DataPath, FileName, OpenMode, TrxID)
+        Record = DataFile.GetCatRecord
     End Function
     Public Function Close() As Boolean Implements IMTACCAT.Close
         Close = DataFile.Close

@@ -256,6 +256,7 @@ Public Class MTACISTX : Implements IMTACISTX
     End Function
     Public Function Open(DataPath As String, Optional FileName As String = "", Optional OpenMode As DalleNex.btrOpen = DalleNex.btrOpen.Normal, Optional TrxID As DalleNex.TransactionIds = DalleNex.TransactionIds.eTrxNone) As Boolean Implements IMTACISTX.Open
         Open = DataFile.OpenWithTransaction(DataPath, FileName, OpenMode, TrxID)
+        Record = DataFile.CurrentRecord
     End Function
     Public Function Close() As Boolean Implements IMTACISTX.Close
         Close = DataFile.Close

@@ -104,6 +104,7 @@ Public Class MTACNTRY : Implements IMTACNTRY
     End Function
     Public Function Open(DataPath As String, Optional FileName As String = "", Optional OpenMode As DalleNex.btrOpen = DalleNex.btrOpen.Normal, Optional TrxID As DalleNex.TransactionIds = DalleNex.TransactionIds.eTrxNone) As Boolean Implements IMTACNTRY.Open
         Open = DataFile.OpenWithTransaction(DataPath, FileName, OpenMode, TrxID)
+        Record = DataFile.CurrentRecord
     End Function
     Public Function Close() As Boolean Implements IMTACNTRY.Close
         Close = DataFile.Close

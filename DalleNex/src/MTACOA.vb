@@ -168,6 +168,7 @@ Public Class MTACOA : Implements IMTACOA
     End Function
     Public Function Open(DataPath As String, Optional FileName As String = "", Optional OpenMode As DalleNex.btrOpen = DalleNex.btrOpen.Normal, Optional TrxID As DalleNex.TransactionIds = DalleNex.TransactionIds.eTrxNone) As Boolean Implements IMTACOA.Open
         Open = DataFile.OpenWithTransaction(DataPath, FileName, OpenMode, TrxID)
+        Record = DataFile.CurrentRecord
     End Function
     Public Function Close() As Boolean Implements IMTACOA.Close
         Close = DataFile.Close

@@ -87,6 +87,7 @@ Public Class MTACSCH : Implements IMTACSCH
     End Function
     Public Function Open(DataPath As String, Optional FileName As String = "", Optional OpenMode As DalleNex.btrOpen = DalleNex.btrOpen.Normal, Optional TrxID As DalleNex.TransactionIds = DalleNex.TransactionIds.eTrxNone) As Boolean Implements IMTACSCH.Open
         Open = DataFile.OpenTransactional(DataPath, FileName, OpenMode, TrxID)
+        Record = DataFile.CurrentRecord
     End Function
     Public Function Close() As Boolean Implements IMTACSCH.Close
         Close = DataFile.Close

@@ -72,6 +72,7 @@ Public Class MTACSNOT : Implements IMTACSNOT
     End Function
     Public Function Open(DataPath As String, Optional FileName As String = "", Optional OpenMode As DalleNex.btrOpen = DalleNex.btrOpen.Normal, Optional TrxID As DalleNex.TransactionIds = DalleNex.TransactionIds.eTrxNone) As Boolean Implements IMTACSNOT.Open
         Open = DataFile.OpenForTransaction(DataPath, FileName, OpenMode, TrxID)
+        Record = DataFile.CurrentRecord
     End Function
     Public Function Close() As Boolean Implements IMTACSNOT.Close
         Close = DataFile.Close

@@ -147,6 +147,7 @@ Public Class MTAFADEF
     End Function
     Public Function Open(ByVal DataPath As String, Optional ByVal FileName As String = "", Optional ByVal OpenMode As btrOpen = btrOpen.Normal, Optional ByVal TrxID As TransactionIds = TransactionIds.eTrxNone) As Boolean Implements IMTAFADEF.Open
         Open = m_DE.Open(DataPath, FileName, OpenMode, TrxID)
+        DepreciationRecord = m_DE.GetRecord()
     End Function
     Public Function Close() As Boolean Implements IMTAFADEF.Close
         Return m_DE.Close()

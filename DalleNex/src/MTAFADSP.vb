@@ -493,6 +493,7 @@ Public Class MTAFADSP
     ''' </summary>
     Public Function Open(ByVal DataPath As String, Optional ByVal FileName As String = "", Optional ByVal OpenMode As btrOpen = btrOpen.Normal, Optional ByVal TrxID As TransactionIds = TransactionIds.eTrxNone) As Boolean Implements IMTAFADSP.Open
         Open = m_DE.Open(DataPath, FileName, OpenMode, TrxID)
+        AssetRecord = m_DE.GetRecord()
     End Function
     Public Function Close() As Boolean Implements IMTAFADSP.Close
         Return m_DE.Close()

@@ -200,6 +200,7 @@ Public Class MTAPCAT : Implements IMTAPCAT
     End Function
     Public Function Open(DataPath As String, Optional FileName As String = "", Optional OpenMode As btrOpen = btrOpen.Normal, Optional TrxID As TransactionIds = TransactionIds.eTrxNone) As Boolean Implements IMTAPCAT.Open
         Open = DataFile.OpenTransactional(DataPath, FileName, OpenMode, TrxID)
+        Record = DataFile.CurrentRecord
     End Function
     Public Function Close() As Boolean Implements IMTAPCAT.Close
         Close = DataFile.Close

@@ -64,6 +64,7 @@ Public Class MTAPCCCT : Implements IMTAPCCCT
     End Function
     Public Function Open(DataPath As String, Optional FileName As String = "", Optional OpenMode As btrOpen = btrOpen.Normal, Optional TrxID As TransactionIds = TransactionIds.eTrxNone) As Boolean Implements IMTAPCCCT.Open
         Open = DataFile.OpenTransactional(DataPath, FileName, OpenMode, TrxID)
+        Record = DataFile.CurrentRecord
     End Function
     Public Function Close() As Boolean Implements IMTAPCCCT.Close
         Close = DataFile.Close
