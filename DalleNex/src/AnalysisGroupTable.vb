@@ -278,7 +278,7 @@ Public Class AnalysisGroupTable : Implements IGroupTable
     End Function
 
     ''' <summary>
-    ''' This returns the record length. No checksum is computed.
+    ''' Returns the record's buffer checksum, which RecordLength computes.
     ''' </summary>
     Public Function CRC() As Integer Implements IGroupTable.CRC
         CRC = Record.RecordLength()

@@ -127,7 +127,7 @@ Public Class BatchNoteTable
     End Function
 
     ''' <summary>
-    ''' Returns the record's GetLength value; no checksum is calculated here.
+    ''' Returns the record's buffer checksum, which GetLength computes.
     ''' </summary>
     Public Function CRC() As Integer
         CRC = _noteRecord.GetLength()

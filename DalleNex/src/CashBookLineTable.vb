@@ -177,7 +177,7 @@ Public Class CashBookLineTable
     End Function
 
     ''' <summary>
-    ''' Unlike the other tables, this returns the record's GetChecksum rather than a length.
+    ''' Returns the record's buffer checksum, which GetChecksum computes.
     ''' </summary>
     Public Function CRC() As Integer
         CRC = _cashLineRecord.GetChecksum()

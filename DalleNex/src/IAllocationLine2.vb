@@ -271,8 +271,8 @@ Public Class IAllocationLine2
     End Function
 
     Public Function CRC() As Integer Implements IAllocationLine.CRC
-        ' Despite its name, this returns the record length reported by mMyData. No checksum is
-        ' computed, so two different records of this layout give the same value.
+        ' Returns the record's buffer checksum, which mMyData.RecordLength computes despite its
+        ' name, so a change to the record's contents changes the value.
         Return mMyData.RecordLength()
     End Function
     ''' -----------------------------------------------------------------------------

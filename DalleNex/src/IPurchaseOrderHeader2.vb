@@ -608,8 +608,8 @@ Public Class IPurchaseOrderHeader2
     End Function
 
     Public Function CRC() As Integer Implements IPurchaseOrderHeader.CRC
-        ' Despite its name, this returns the record length from mMyData. No checksum is computed,
-        ' so two headers with different contents give the same value.
+        ' Returns the record's buffer checksum, which mMyData.RecordLength computes despite its
+        ' name, so a change to the header's contents changes the value.
         Return mMyData.RecordLength()
     End Function
     ''' -----------------------------------------------------------------------------

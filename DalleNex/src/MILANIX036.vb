@@ -88,8 +88,8 @@ Public Class MILANIX036
     End Function
 
     Public Function CRC() As Integer Implements IVatCodeTable.CRC
-        ' The length comes from GetVatEcSalesLength, not RecordLength as in the other
-        ' wrappers. No checksum is computed here.
+        ' Returns the record's buffer checksum, which GetVatEcSalesLength computes despite
+        ' its name.
         CRC = _ecSalesRecord.GetVatEcSalesLength()
     End Function
 

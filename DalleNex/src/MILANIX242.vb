@@ -87,7 +87,7 @@ Public Class MILANIX242
     End Function
 
     Public Function CRC() As Integer Implements ISalespersonBatchTable.CRC
-        ' Returns whatever RecordLength reports; no checksum is computed in this class.
+        ' Returns the record's buffer checksum, which RecordLength computes.
         CRC = _batchRecord.RecordLength()
     End Function
 

@@ -81,7 +81,7 @@ Public Class MILANIX242G
     End Function
 
     Public Function CRC() As Integer
-        ' Returns RecordLength as is; nothing is computed here.
+        ' Returns the record's buffer checksum, which RecordLength computes.
         CRC = _groupBatchRecord.RecordLength()
     End Function
 

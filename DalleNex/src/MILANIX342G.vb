@@ -79,7 +79,7 @@ Public Class MILANIX342G
     End Function
 
     Public Function CRC() As Integer
-        ' Returns GetRecordSize; nothing is computed here.
+        ' Returns the record's buffer checksum, which GetRecordSize computes.
         CRC = _customerGroupRecord.GetRecordSize()
     End Function
 

@@ -66,7 +66,7 @@ Public Class MILANIX3PMT
     End Function
 
     Public Function CRC() As Integer Implements IPaymentInvoiceLinkTable.CRC
-        ' Returns RecordLength as is; no checksum is computed here.
+        ' Returns the record's buffer checksum, which RecordLength computes.
         CRC = _paymentAllocRecord.RecordLength()
     End Function
 

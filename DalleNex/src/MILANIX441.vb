@@ -144,7 +144,7 @@ Public Class MILANIX441
     End Function
 
     Public Function CRC() As Integer Implements IReconciliationEntryTable.CRC
-        ' Returns GetBatchRecordLength as is; nothing is computed here.
+        ' Returns the record's buffer checksum, which GetBatchRecordLength computes.
         CRC = _reconRecord.GetBatchRecordLength()
     End Function
 

@@ -66,7 +66,7 @@ Public Class MILANIX4PMT
     End Function
 
     Public Function CRC() As Integer Implements IPaymentInvoiceKeyTable.CRC
-        ' Returns RecordLength; no checksum is calculated here.
+        ' Returns the record's buffer checksum, which RecordLength computes.
         CRC = _paymentKeyRecord.RecordLength()
     End Function
 

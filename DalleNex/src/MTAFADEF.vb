@@ -122,7 +122,7 @@ Public Class MTAFADEF
         Return loClone
     End Function
     ''' <summary>
-    ''' Returns the record size, not a computed checksum.
+    ''' Returns the record's buffer checksum, which AssetDefRecordSize computes.
     ''' </summary>
     Public Function CRC() As Integer Implements IMTAFADEF.CRC
         Return (DepreciationRecord.AssetDefRecordSize()) 

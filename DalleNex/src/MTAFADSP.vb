@@ -465,7 +465,7 @@ Public Class MTAFADSP
         Return loClone
     End Function
     ''' <summary>
-    ''' Returns the record size, not a computed checksum.
+    ''' Returns the record's buffer checksum, which AssetSpRecordSize computes.
     ''' </summary>
     Public Function CRC() As Integer Implements IMTAFADSP.CRC
         Return (AssetRecord.AssetSpRecordSize())

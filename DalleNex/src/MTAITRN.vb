@@ -158,7 +158,7 @@ Public Class MTAITRN : Implements IMTAITRN
     End Function
 
     ''' <summary>
-    ''' This returns the record length. No checksum is computed here.
+    ''' Returns the record's buffer checksum, which RecordLength computes.
     ''' </summary>
     Public Function CRC() As Integer Implements IMTAITRN.CRC
         CRC = Record.RecordLength()

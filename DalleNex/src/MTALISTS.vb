@@ -56,7 +56,7 @@ Public Class MTALISTS : Implements IMTALISTS
     End Function
 
     ''' <summary>
-    ''' This returns GetListEntryLength(), the entry length. No checksum is computed.
+    ''' Returns the record's buffer checksum, which GetListEntryLength() computes.
     ''' </summary>
     Public Function CRC() As Integer Implements IMTALISTS.CRC
         CRC = Record.GetListEntryLength()

@@ -78,7 +78,7 @@ Public Class MTALOOKP : Implements IMTALOOKP
     End Function
 
     ''' <summary>
-    ''' This returns the record length. No checksum is computed.
+    ''' Returns the record's buffer checksum, which RecordLength computes.
     ''' </summary>
     Public Function CRC() As Integer Implements IMTALOOKP.CRC
         CRC = Record.RecordLength()

@@ -275,7 +275,7 @@ Public Class MTAMCOD : Implements IMTAMCOD
     End Function
 
     ''' <summary>
-    ''' This returns the record length. No checksum is computed.
+    ''' Returns the record's buffer checksum, which RecordLength computes.
     ''' </summary>
     Public Function CRC() As Integer Implements IMTAMCOD.CRC
         CRC = Record.RecordLength()

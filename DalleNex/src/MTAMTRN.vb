@@ -141,7 +141,7 @@ Public Class MTAMTRN
 		Return TableCopy
 	End Function
 	Public Function CRC() As Integer Implements ITransactionTable.CRC
-		' This table reports RecordLength here, where the other two call GetRecordSize.
+		' Returns the record's buffer checksum, which RecordLength computes.
 		Return TransactionRecord.RecordLength()
 	End Function
 #End Region

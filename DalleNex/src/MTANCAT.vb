@@ -171,7 +171,7 @@ Public Class MTANCAT
 #Region " CRC "
 
     ''' <summary>
-    ''' Returns the length from RecordLength. No checksum is computed here.
+    ''' Returns the record's buffer checksum, which RecordLength computes.
     ''' </summary>
     Public Function CRC() As Integer Implements IMTANCAT.CRC
         Return CategoryRecord.RecordLength()

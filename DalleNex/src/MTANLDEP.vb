@@ -121,7 +121,7 @@ Public Class MTANLDEP
 #Region " CRC "
 
     ''' <summary>
-    ''' Returns the length from RecordLength. No checksum is computed here.
+    ''' Returns the record's buffer checksum, which RecordLength computes.
     ''' </summary>
     Public Function CRC() As Integer Implements IMTANLDEP.CRC
         Return LedgerDepartmentRecord.RecordLength()

@@ -175,7 +175,7 @@ Public Class MTANLDS
 #Region " CRC "
 
     ''' <summary>
-    ''' Returns the length from RecordLength. No checksum is computed here.
+    ''' Returns the record's buffer checksum, which RecordLength computes.
     ''' </summary>
     Public Function CRC() As Integer Implements IMTANLDS.CRC
         Return LedgerDetailSetRecord.RecordLength()

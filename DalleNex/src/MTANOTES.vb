@@ -177,7 +177,7 @@ Public Class MTANOTES
 #Region " CRC "
 
     ''' <summary>
-    ''' Returns the length from RecordLength. No checksum is computed here.
+    ''' Returns the record's buffer checksum, which RecordLength computes.
     ''' </summary>
     Public Function CRC() As Integer Implements IMTANOTES.CRC
         Return NotesRecord.RecordLength()

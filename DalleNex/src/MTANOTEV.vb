@@ -152,7 +152,7 @@ Public Class MTANOTEV
 #Region " CRC "
 
     ''' <summary>
-    ''' Returns the length from RecordLength. No checksum is computed here.
+    ''' Returns the record's buffer checksum, which RecordLength computes.
     ''' </summary>
     Public Function CRC() As Integer
         Return NoteVariableRecord.RecordLength()

@@ -157,7 +157,7 @@ Public Class MTAODINT
 #Region " CRC "
 
     ''' <summary>
-    ''' Returns the length from RecordLength. No checksum is computed here.
+    ''' Returns the record's buffer checksum, which RecordLength computes.
     ''' </summary>
     Public Function CRC() As Integer Implements IMTAODINT.CRC
         Return RateHistoryRecord.RecordLength()

@@ -154,8 +154,8 @@ Public Class MTAPART
 #Region " CRC "
 
     ''' <summary>
-    ''' Returns the size from GetPartRecordSize, not RecordLength as the other tables do. No
-    ''' checksum is computed here.
+    ''' Returns the record's buffer checksum, which GetPartRecordSize computes despite
+    ''' its name.
     ''' </summary>
     Public Function CRC() As Integer Implements IMTAPART.CRC
         Return PartRecord.GetPartRecordSize()

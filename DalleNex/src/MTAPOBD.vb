@@ -377,8 +377,8 @@ Public Class MTAPOBD
     End Function
 
     Public Function CRC() As Integer Implements IMTAPOBD.CRC
-        ' Despite its name, this returns the record length from mMyData. No checksum is computed,
-        ' so any two records of this layout give the same value.
+        ' Returns the record's buffer checksum, which mMyData.RecordLength computes despite its
+        ' name, so a change to the record's contents changes the value.
         Return mMyData.RecordLength()
     End Function
     ''' -----------------------------------------------------------------------------

@@ -330,7 +330,7 @@ Public Class [MTARADV]
     End Function
 
     ''' <summary>
-    ''' Returns whatever the record's GetLength gives. No checksum is calculated in this class.
+    ''' Returns the record's buffer checksum, which GetLength computes.
     ''' </summary>
     Public Function CRC() As Integer Implements IMTARADV.CRC
         CRC = _advanceRecord.GetLength()

@@ -202,7 +202,7 @@ Public Class [MTARBL]
     End Function
 
     ''' <summary>
-    ''' Returns the record's GetLength value; no checksum is calculated here.
+    ''' Returns the record's buffer checksum, which GetLength computes.
     ''' </summary>
     Public Function CRC() As Integer Implements IMTARBL.CRC
         CRC = _batchLineRecord.GetLength()

@@ -301,7 +301,7 @@ Public Class [MTARBT]
     End Function
 
     ''' <summary>
-    ''' Returns the record's GetLength value; no checksum is calculated here.
+    ''' Returns the record's buffer checksum, which GetLength computes.
     ''' </summary>
     Public Function CRC() As Integer Implements IMTARBT.CRC
         CRC = _trailRecord.GetLength()

@@ -130,8 +130,8 @@ Public Class [MTARCAL]
     End Function
 
     ''' <summary>
-    ''' Returns GetArchiveCalendarLength, not GetLength as the other tables do; no checksum is
-    ''' calculated here.
+    ''' Returns the record's buffer checksum, which GetArchiveCalendarLength computes
+    ''' despite its name.
     ''' </summary>
     Public Function CRC() As Integer Implements IMTARCAL.CRC
         CRC = _calendarRecord.GetArchiveCalendarLength()

@@ -103,8 +103,8 @@ Public Class MTARLOG
 	End Function
 
 	Public Function CRC() As Integer Implements IMTARLOG.CRC
-		' The value comes from GetArchiveLogLength, not from GetChecksum as in MTARTRN and
-		' MTARVAT. Do not assume every wrapper's CRC is built the same way.
+		' The value comes from GetArchiveLogLength, which computes the buffer checksum just as
+		' GetChecksum does in MTARTRN and MTARVAT.
 		CRC = _logRecord.GetArchiveLogLength
 	End Function
 

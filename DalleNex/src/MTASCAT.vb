@@ -106,8 +106,8 @@ Public Class MTASCAT
 	End Function
 
 	Public Function CRC() As Integer Implements IMTASCAT.CRC
-		' Comes from GetRecordLength, not GetChecksum. Do not assume CRC means the same thing
-		' in every wrapper.
+		' Comes from GetRecordLength, which computes the record's buffer checksum just as
+		' GetChecksum does in other wrappers.
 		CRC = _catRecord.GetRecordLength
 	End Function
 

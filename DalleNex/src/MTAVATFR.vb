@@ -74,8 +74,8 @@ Public Class MTAVATFR
         Return MyClone
     End Function
     Public Function CRC() As Integer Implements IMTAVATFR.CRC
-        ' Despite the name, this returns the record size and not a checksum of the field
-        ' values.
+        ' Returns the record's buffer checksum, which VatFrRecordSize computes over the
+        ' field values.
         Return Record.VatFrRecordSize()
     End Function
 

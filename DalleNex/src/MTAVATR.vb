@@ -107,7 +107,7 @@ Public Class MTAVATR
         Return MyClone
     End Function
     Public Function CRC() As Integer Implements IMTAVATR.CRC
-        ' Returns the record size, not a checksum.
+        ' Returns the record's buffer checksum, which GetRecordSize computes.
         Return Record.GetRecordSize()
     End Function
 

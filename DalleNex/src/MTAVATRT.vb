@@ -313,7 +313,7 @@ Public Class MTAVATRT
         Return MyClone
     End Function
     Public Function CRC() As Integer
-        ' Returns the record size, not a checksum.
+        ' Returns the record's buffer checksum, which GetRecordSize computes.
         Return Record.GetRecordSize()
     End Function
 

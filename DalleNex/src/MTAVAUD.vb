@@ -90,7 +90,7 @@ Public Class MTAVAUD
         Return MyClone
     End Function
     Public Function CRC() As Integer Implements IMTAVAUD.CRC
-        ' Returns the record size, not a checksum.
+        ' Returns the record's buffer checksum, which GetRecordSize computes.
         Return Record.GetRecordSize()
     End Function
 

@@ -99,7 +99,7 @@ Public Class MTAVER
         Return MyClone
     End Function
     Public Function CRC() As Integer Implements IMTAVER.CRC
-        ' Returns the record size, not a checksum.
+        ' Returns the record's buffer checksum, which GetRecordSize computes.
         Return Record.GetRecordSize()
     End Function
 

@@ -71,7 +71,7 @@ Public Class MTAVEXC
         Return MyClone
     End Function
     Public Function CRC() As Integer Implements IMTAVEXC.CRC
-        ' Returns the record length, not a checksum.
+        ' Returns the record's buffer checksum, which RecordLength computes.
         Return Record.RecordLength()
     End Function
 

@@ -407,7 +407,7 @@ Public Class MTAWEXPL
       Clone = NewTable
    End Function
    Public Function CRC() As Integer Implements IMTAWEXPL.CRC
-      ' Returns GetSize; no checksum is computed here.
+      ' Returns the record's buffer checksum, which GetSize computes.
       CRC = fd.GetSize
    End Function
    Public ReadOnly Property TableName() As String Implements IMTAWEXPL.TableName

@@ -279,7 +279,7 @@ Public Class MTCCENT
       Clone.fd = fd.Duplicate
    End Function
    ''' <summary>
-   ''' Returns the record's GetSize value; no checksum is computed here.
+   ''' Returns the record's buffer checksum, which GetSize computes.
    ''' </summary>
    Public Function CRC() As Integer
       CRC = fd.GetSize

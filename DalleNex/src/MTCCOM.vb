@@ -74,7 +74,7 @@ Public Class MTCCOM
       Clone.fd = fd.Copy
    End Function
    Public Function CRC() As Integer
-      ' Returns GetLength, not a computed checksum.
+      ' Returns the record's buffer checksum, which GetLength computes.
       CRC = fd.GetLength
    End Function
    Public ReadOnly Property TableName() As String

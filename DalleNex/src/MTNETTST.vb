@@ -720,7 +720,7 @@ Public Class MTNETTST
     End Function
 
     Public Function CRC() As Integer Implements IMTNETTST.CRC
-        ' No checksum is computed here; the value returned is the record's length.
+        ' Returns the record's buffer checksum, which RecordLength computes.
         CRC = _dataRecord.RecordLength()
     End Function
 

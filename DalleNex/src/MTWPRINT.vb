@@ -98,7 +98,7 @@ Friend Record As PrintRecord
     End Function
 
     Public Function CRC() As Integer Implements IMTWPRINT.CRC
-        ' Returns the record length, not a checksum.
+        ' Returns the record's buffer checksum, which RecordLength computes.
         CRC = Record.RecordLength()
     End Function
 

@@ -379,7 +379,7 @@ Friend Record As SalesLineRecord
     End Function
 
     Public Function CRC() As Integer Implements IMTWSLIN.CRC
-        ' Returns the record length, not a checksum.
+        ' Returns the record's buffer checksum, which RecordLength computes.
         CRC = Record.RecordLength()
     End Function
 

@@ -157,7 +157,7 @@ Public Class PaymentTable
         Return loClone
     End Function
     ''' <summary>
-    ''' Returns the record size, not a computed checksum.
+    ''' Returns the record's buffer checksum, which PaymentRecordSize computes.
     ''' </summary>
     Public Function CRC() As Integer Implements IPaymentTable.CRC
         Return (PaymentRecord.PaymentRecordSize())

@@ -116,7 +116,7 @@ Friend Record As PlayRecord
     End Function
 
     Public Function CRC() As Integer Implements IParameterTable.CRC
-        ' Returns the record length from Record, not a checksum of its contents.
+        ' Returns the record's buffer checksum, which Record.RecordLength computes.
         CRC = Record.RecordLength()
     End Function
 

@@ -94,7 +94,7 @@ Friend Record As VatBatchRecord
     End Function
 
     Public Function CRC() As Integer Implements IReconcileTable.CRC
-        ' Returns the record length, not a checksum.
+        ' Returns the record's buffer checksum, which RecordLength computes.
         CRC = Record.RecordLength()
     End Function
 

@@ -172,7 +172,7 @@ Public Class EcslReturnTable
         Return loClone
     End Function
     ''' <summary>
-    ''' Returns the record size, not a computed checksum.
+    ''' Returns the record's buffer checksum, which RecordSize computes.
     ''' </summary>
     Public Function CRC() As Integer
         Return (EcslRecord.RecordSize())

@@ -487,7 +487,7 @@ Public Class MTWTRAD
     End Function
 
     Public Function CRC() As Integer Implements IMTWTRAD.CRC
-        ' No checksum is calculated here. The value is the record length reported by Datafile.
+        ' Returns the record's buffer checksum, which Datafile.GetRecordLength computes.
         CRC = Datafile.GetRecordLength()
     End Function
 

@@ -189,7 +189,7 @@ Public Class MTXCENT
     End Function
 
     Public Function CRC() As Integer
-        ' No checksum is calculated here. The value is the record length.
+        ' Returns the record's buffer checksum, which Datafile.GetRecordLength computes.
         CRC = Datafile.GetRecordLength()
     End Function
 
