@@ -109,7 +109,7 @@ Friend NotInheritable Class CatalogTable
     ''' <param name="fileName">The name of the file (without extension i.e. no '.db' etc.).</param>
     ''' <param name="openMode">The file open-type to use on open.</param>
     ''' <param name="transactionId">The 'reset' id to use, which will (in most cases) override the [openMode].</param>
-    ''' <returns>Always False.</returns>
+    ''' <returns>True when the file opened.</returns>
     ''' <remarks>This call 'replaces' whatever the current value for '.path' is with the paths
     ''' specified.</remarks>
     Friend Overloads Function OpenWithTransaction(ByVal path As String, ByVal fileName As String, ByVal openMode As DalleNex.btrOpen, ByVal transactionId As DalleNex.TransactionIds) As Boolean
@@ -128,13 +128,10 @@ Friend NotInheritable Class CatalogTable
         InitializeRecords(path, openMode)
 
         'SEND THE RESET.
-        OpenWithModeAndTransaction(openMode, transactionId)
+        OpenWithTransaction = OpenWithModeAndTransaction(openMode, transactionId)
 
         'NOW, RESET THE CATEGORY KEY.
         WriteCatKey()
-
-        ' Returns False whatever the open did.
-        Return False
     End Function
 
     '**********************************************************************************

@@ -48,9 +48,7 @@ Friend NotInheritable Class AtradTable
 
         Call CreateFile(ResourceStrings.Lookup(1287124861))
 
-        CompactInto(Me, New AtradTable(GetFolderPath(), ResourceStrings.Lookup(1287124861), _openMode), ResourceStrings.Lookup(1287124861))
-
-        Return (False)
+        Return CompactInto(Me, New AtradTable(GetFolderPath(), ResourceStrings.Lookup(1287124861), _openMode), ResourceStrings.Lookup(1287124861))
     End Function
     Private Sub InitBtrieveATRADCursor(ByVal newFileName As String, ByVal newOpenMode As DalleNex.btrOpen)
         _keyPrefix = ResourceStrings.Lookup(1287124811)
@@ -230,9 +228,7 @@ Friend NotInheritable Class TransactionTable2
 
         Call CreateFile(ResourceStrings.Lookup(1287124795))
 
-        CompactInto(Me, New TransactionTable2(GetFolderPath(), ResourceStrings.Lookup(1287124795), _openMode), ResourceStrings.Lookup(1287124795))
-
-        Return (False)
+        Return CompactInto(Me, New TransactionTable2(GetFolderPath(), ResourceStrings.Lookup(1287124795), _openMode), ResourceStrings.Lookup(1287124795))
     End Function
     Private Sub InitBtrieveATRNCursor(ByVal newFileName As String, ByVal newOpenMode As DalleNex.btrOpen)
         _keyPrefix = ResourceStrings.Lookup(1287124744)
@@ -443,9 +439,7 @@ Friend NotInheritable Class FontTable
 
         Call CreateFile(ResourceStrings.Lookup(1287123143))
 
-        CompactInto(Me, New FontTable(GetFolderPath(), ResourceStrings.Lookup(1287123143), _openMode), ResourceStrings.Lookup(1287123143))
-
-        Return (False)
+        Return CompactInto(Me, New FontTable(GetFolderPath(), ResourceStrings.Lookup(1287123143), _openMode), ResourceStrings.Lookup(1287123143))
     End Function
     Private Sub InitBtrieveAUFONTCursor(ByVal newFileName As String, ByVal newOpenMode As DalleNex.btrOpen)
         _keyPrefix = ResourceStrings.Lookup(1287123154)
@@ -557,9 +551,7 @@ Friend NotInheritable Class DeliveryTable
 
         Call CreateFile(ResourceStrings.Lookup(1287121187))
 
-        CompactInto(Me, New DeliveryTable(GetFolderPath(), ResourceStrings.Lookup(1287121187), _openMode), ResourceStrings.Lookup(1287121187))
-
-        Return (False)
+        Return CompactInto(Me, New DeliveryTable(GetFolderPath(), ResourceStrings.Lookup(1287121187), _openMode), ResourceStrings.Lookup(1287121187))
     End Function
     Private Sub InitBtrieveDELCursor(ByVal newFileName As String, ByVal newOpenMode As DalleNex.btrOpen)
         _keyPrefix = ResourceStrings.Lookup(1287121200)
