@@ -127,7 +127,8 @@ Public Class MTAPCRES : Implements IMTAPCRES
         ReIndex = DataFile.ReIndex()
     End Function
     Public Function Open(DataPath As String, Optional FileName As String = "", Optional OpenMode As btrOpen = btrOpen.Normal, Optional TrxID As TransactionIds = TransactionIds.eTrxNone) As Boolean Implements IMTAPCRES.Open
-        DataFile.OpenForTransaction(DataPath, FileName, OpenMode, TrxID)
+        Open = DataFile.OpenForTransaction(DataPath, FileName, OpenMode, TrxID)
+        Record = DataFile.CurrentRecord
     End Function
     Public Function Close() As Boolean Implements IMTAPCRES.Close
         Close = DataFile.Close

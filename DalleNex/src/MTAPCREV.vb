@@ -71,7 +71,8 @@ Public Class MTAPCREV : Implements IMTAPCREV
         ReIndex = DataFile.ReIndex()
     End Function
     Public Function Open(DataPath As String, Optional FileName As String = "", Optional OpenMode As btrOpen = btrOpen.Normal, Optional TrxID As TransactionIds = TransactionIds.eTrxNone) As Boolean Implements IMTAPCREV.Open
-        DataFile.OpenFile(DataPath, FileName, OpenMode, TrxID)
+        Open = DataFile.OpenFile(DataPath, FileName, OpenMode, TrxID)
+        Record = DataFile.GetRecord
     End Function
     Public Function Close() As Boolean Implements IMTAPCREV.Close
         Close = DataFile.Close

@@ -63,7 +63,8 @@ Public Class MTAPCRST : Implements IMTAPCRST
         ReIndex = DataFile.ReIndex()
     End Function
     Public Function Open(DataPath As String, Optional FileName As String = "", Optional OpenMode As btrOpen = btrOpen.Normal, Optional TrxID As TransactionIds = TransactionIds.eTrxNone) As Boolean Implements IMTAPCRST.Open
-        DataFile.OpenFile(DataPath, FileName, OpenMode, TrxID)
+        Open = DataFile.OpenFile(DataPath, FileName, OpenMode, TrxID)
+        Record = DataFile.GetRecord
     End Function
     Public Function Close() As Boolean Implements IMTAPCRST.Close
         Close = DataFile.Close

@@ -95,7 +95,8 @@ Public Class MTAPRF : Implements IMTAPRF
         ReIndex = DataFile.ReIndex()
     End Function
     Public Function Open(DataPath As String, Optional ByVal FileName As String = "", Optional ByVal OpenMode As btrOpen = btrOpen.Normal, Optional ByVal TrxID As TransactionIds = TransactionIds.eTrxNone) As Boolean Implements IMTAPRF.Open
-        DataFile.OpenWithTrxId(DataPath, FileName, OpenMode, TrxID)
+        Open = DataFile.OpenWithTrxId(DataPath, FileName, OpenMode, TrxID)
+        Record = DataFile.GetPermissionRecord
     End Function
     Public Function Close() As Boolean Implements IMTAPRF.Close
         Close = DataFile.Close

@@ -647,7 +647,8 @@ Public Class MTASOHD : Implements IMTASOHD
         ReIndex = DataFile.ReIndex()
     End Function
     Public Function Open(ByVal DataPath As String, Optional ByVal FileName As String = "", Optional ByVal OpenMode As btrOpen = btrOpen.Normal, Optional ByVal TrxID As TransactionIds = TransactionIds.eTrxNone) As Boolean Implements IMTASOHD.Open
-        DataFile.OpenForTransaction(DataPath, FileName, OpenMode, TrxID)
+        Open = DataFile.OpenForTransaction(DataPath, FileName, OpenMode, TrxID)
+        Record = DataFile.CurrentRecord
     End Function
     Public Function Close() As Boolean Implements IMTASOHD.Close
         Close = DataFile.Close

@@ -95,7 +95,8 @@ Public Class MTASPTOP : Implements IMTASPTOP
         ReIndex = DataFile.ReIndex()
     End Function
     Public Function Open(ByVal DataPath As String, Optional ByVal FileName As String = "", Optional ByVal OpenMode As btrOpen = btrOpen.Normal, Optional ByVal TrxID As TransactionIds = TransactionIds.eTrxNone) As Boolean Implements IMTASPTOP.Open
-        DataFile.OpenForTransaction(DataPath, FileName, OpenMode, TrxID)
+        Open = DataFile.OpenForTransaction(DataPath, FileName, OpenMode, TrxID)
+        Record = DataFile.CurrentRecord
     End Function
     Public Function Close() As Boolean Implements IMTASPTOP.Close
         Close = DataFile.Close

@@ -71,7 +71,8 @@ Public Class MTWCLR : Implements IClearedBatchTable
         ReIndex = DataFile.ReIndex()
     End Function
     Public Function Open(ByVal DataPath As String, Optional ByVal FileName As String = "", Optional ByVal OpenMode As btrOpen = btrOpen.Normal, Optional ByVal TrxID As TransactionIds = TransactionIds.eTrxNone) As Boolean Implements IClearedBatchTable.Open
-        DataFile.OpenWithTransaction(DataPath, FileName, OpenMode, TrxID)
+        Open = DataFile.OpenWithTransaction(DataPath, FileName, OpenMode, TrxID)
+        Record = DataFile.GetBatchRecord
     End Function
     Public Function Close() As Boolean Implements IClearedBatchTable.Close
         Close = DataFile.Close

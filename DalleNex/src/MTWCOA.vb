@@ -87,7 +87,8 @@ Public Class MTWCOA : Implements IChartOfAccountsTable
         ReIndex = DataFile.ReIndex()
     End Function
     Public Function Open(ByVal DataPath As String, Optional ByVal FileName As String = "", Optional ByVal OpenMode As btrOpen = btrOpen.Normal, Optional ByVal TrxID As TransactionIds = TransactionIds.eTrxNone) As Boolean Implements IChartOfAccountsTable.Open
-        DataFile.OpenWithTransaction(DataPath, FileName, OpenMode, TrxID)
+        Open = DataFile.OpenWithTransaction(DataPath, FileName, OpenMode, TrxID)
+        Record = DataFile.GetChartOfAccountsRecord
     End Function
     Public Function Close() As Boolean Implements IChartOfAccountsTable.Close
         Close = DataFile.Close

@@ -121,8 +121,8 @@ Friend Record As VatBatchRecord
     End Function
 
     Public Overloads Function Open(ByVal DataPath As String, Optional ByVal FileName As String = "", Optional ByVal OpenMode As btrOpen = btrOpen.Normal, Optional ByVal TrxID As TransactionIds = TransactionIds.eTrxNone) As Boolean Implements IReconcileTable.Open
-        mClass.OpenForTransaction(DataPath, FileName, OpenMode, TrxID)
-        Return  Nothing
+        Open = mClass.OpenForTransaction(DataPath, FileName, OpenMode, TrxID)
+        Record = mClass.CurrentRecord()
 
     End Function
 

@@ -196,7 +196,8 @@ Public Class EcslReturnTable
         Return m_DE.ReIndex()
     End Function
     Public Function Open(ByVal DataPath As String, Optional ByVal FileName As String = "", Optional ByVal OpenMode As btrOpen = btrOpen.Normal, Optional ByVal TrxID As TransactionIds = TransactionIds.eTrxNone) As Boolean
-        m_DE.OpenTable(DataPath, FileName, OpenMode, TrxID)
+        Open = m_DE.OpenTable(DataPath, FileName, OpenMode, TrxID)
+        EcslRecord = m_DE.GetRecord()
     End Function
     Public Function Close() As Boolean
         Return m_DE.Close()

@@ -516,7 +516,8 @@ Public Class MTWTRAD
     Public Function Open(ByVal DataPath As String, Optional ByVal FileName As String = "", Optional ByVal OpenMode As btrOpen = btrOpen.Normal, Optional ByVal TrxID As eTrxIDs = eTrxIDs.eTrxNone) As Boolean Implements IMTWTRAD.Open
         ' Forwards the path, optional file name, open mode and transaction id unchanged to the
         ' table.
-        mData.OpenFile(DataPath, FileName, OpenMode, TrxID)
+        Open = mData.OpenFile(DataPath, FileName, OpenMode, TrxID)
+        Datafile = mData.GetRecord()
     End Function
 
     Public Function Close() As Boolean Implements IMTWTRAD.Close

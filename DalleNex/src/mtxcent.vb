@@ -216,7 +216,8 @@ Public Class MTXCENT
     End Function
 
     Public Function Open(ByVal DataPath As String, Optional ByVal FileName As String = "", Optional ByVal OpenMode As btrOpen = btrOpen.Normal, Optional ByVal TrxID As eTrxIDs = eTrxIDs.eTrxNone) As Boolean
-        mData.OpenFile(DataPath, FileName, OpenMode, TrxID)
+        Open = mData.OpenFile(DataPath, FileName, OpenMode, TrxID)
+        Datafile = mData.GetRecord()
     End Function
 
     Public Function Close() As Boolean
