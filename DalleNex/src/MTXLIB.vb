@@ -746,7 +746,7 @@ Friend NotInheritable Class Air35Table
             _fileName = ResourceStrings.Lookup(1287120454)
         End If
         Initialise(datapath, prmMode)
-        OpenWithModeAndTransaction(prmMode, trxId)
+        OpenTransaction = OpenWithModeAndTransaction(prmMode, trxId)
         LoadTaxYear()
     End Function
 
@@ -862,7 +862,7 @@ Friend NotInheritable Class W2PaymentTable
             _fileName = ResourceStrings.Lookup(1287114632)
         End If
         Initialise(datapath, prmMode)
-        OpenWithModeAndTransaction(prmMode, trxId)
+        OpenTransaction = OpenWithModeAndTransaction(prmMode, trxId)
         LoadPayBatch()
     End Function
 
@@ -983,7 +983,7 @@ Friend NotInheritable Class ControlTable
             _fileName = ResourceStrings.Lookup(1287114108)
         End If
         Initialise(datapath, prmMode)
-        OpenWithModeAndTransaction(prmMode, trxId)
+        OpenTransaction = OpenWithModeAndTransaction(prmMode, trxId)
         LoadEntry()
     End Function
 
@@ -1120,7 +1120,7 @@ Friend NotInheritable Class MrpOrderTable
             _fileName = ResourceStrings.Lookup(1287118956)
         End If
         Initialise(datapath, prmMode)
-        OpenWithModeAndTransaction(prmMode, trxId)
+        OpenTransaction = OpenWithModeAndTransaction(prmMode, trxId)
         LoadStatusOrder()
     End Function
 

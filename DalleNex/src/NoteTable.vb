@@ -71,7 +71,7 @@ Friend NotInheritable Class NoteTable
             _fileName = ResourceStrings.Lookup(1287119490)
         End If
         Initialise(DataPath, Mode)
-        OpenWithModeAndTransaction(Mode, TransactionId)
+        OpenWithTransaction = OpenWithModeAndTransaction(Mode, TransactionId)
         WriteCurrentNoteIdKey()
     End Function
     Public Sub WriteNoteIdKey(ByVal lNoteID As Integer)

@@ -88,7 +88,7 @@ Friend NotInheritable Class PartTable
             _fileName = ResourceStrings.Lookup(1287119837)
         End If
         Initialise(BtrvFilename, OpenMode)
-        Me.OpenWithModeAndTransaction(OpenMode, trxID)
+        OpenTransactional = Me.OpenWithModeAndTransaction(OpenMode, trxID)
         Me.WriteCurrentCode()
     End Function
 

@@ -86,7 +86,7 @@ Friend NotInheritable Class PaymentTransactionFile
         ' InitializeTable replaces pRec with a fresh record, so any record bound earlier through
         ' BindRecord is dropped here.
         InitializeTable(sFolder, nMode)
-        OpenWithModeAndTransaction(nMode, nTrxID)
+        OpenTransaction = OpenWithModeAndTransaction(nMode, nTrxID)
         SetCurrentKey()
     End Function
 

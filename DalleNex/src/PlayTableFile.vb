@@ -86,7 +86,7 @@ Friend NotInheritable Class PlayTableFile
             _fileName = ResourceStrings.Lookup(1287113377)
         End If
         Initialise(BtrvFilename, OpenMode)
-        Me.OpenWithModeAndTransaction(OpenMode, trxID)
+        OpenTransactional = Me.OpenWithModeAndTransaction(OpenMode, trxID)
         Me.WriteCurrentInstanceAndItem()
     End Function
 

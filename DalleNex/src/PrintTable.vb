@@ -87,7 +87,7 @@ Friend NotInheritable Class PrintTable
             _fileName = ResourceStrings.Lookup(1287113321)
         End If
         Initialise(BtrvFilename, OpenMode)
-        Me.OpenWithModeAndTransaction(OpenMode, thistrx)
+        OpenTransactional = Me.OpenWithModeAndTransaction(OpenMode, thistrx)
         Me.WriteCurrentInstancePageItem()
     End Function
 

@@ -90,7 +90,7 @@ Friend NotInheritable Class ProductTable
         ' Initialize replaces _record, so any record given to SetRecord before this call is
         ' dropped.
         Initialize(folder, mode)
-        OpenWithModeAndTransaction(mode, transactionId)
+        OpenWithTransaction = OpenWithModeAndTransaction(mode, transactionId)
         WriteCategoryFromRecord()
     End Function
 

@@ -510,7 +510,7 @@ Friend NotInheritable Class ProjectTable
         End If
         ' Initialize replaces _record, which drops any record set earlier with SetRecord.
         Initialize(folder, mode)
-        OpenWithModeAndTransaction(mode, transactionId)
+        OpenWithTransaction = OpenWithModeAndTransaction(mode, transactionId)
         WriteUniqueIdFromRecord()
     End Function
 

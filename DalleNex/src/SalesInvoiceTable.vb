@@ -113,7 +113,7 @@ Friend NotInheritable Class SalesInvoiceTable
         End If
 
         Call initFile(sFilename, OpenMode)
-        Call OpenWithModeAndTransaction(OpenMode, TrxID)
+        OpenForTransaction = OpenWithModeAndTransaction(OpenMode, TrxID)
         Call WriteCurrentPmsOrderInvoice()
 
     End Function

@@ -89,7 +89,7 @@ Friend NotInheritable Class SchemeTable
             _fileName = ResourceStrings.Lookup(1287120961)
         End If
         Initialise(BtrvFilename, OpenMode)
-        Me.OpenWithModeAndTransaction(OpenMode, trxID)
+        OpenTransactional = Me.OpenWithModeAndTransaction(OpenMode, trxID)
         Me.WriteCurrentSchemeId()
     End Function
 

@@ -177,7 +177,7 @@ Friend NotInheritable Class PltopTable
             _fileName = ResourceStrings.Lookup(1287126758)
         End If
         Open(psPath, piOpenMode)
-        OpenWithModeAndTransaction(piOpenMode, piTrxID)
+        OpenWithTransaction = OpenWithModeAndTransaction(piOpenMode, piTrxID)
         WritePlCodeFromRecord()
     End Function
 
@@ -329,7 +329,7 @@ Friend NotInheritable Class Upf1Table
             _fileName = ResourceStrings.Lookup(1287123004)
         End If
         Open(psPath, piOpenMode)
-        OpenWithModeAndTransaction(piOpenMode, piTrxID)
+        OpenWithTransaction = OpenWithModeAndTransaction(piOpenMode, piTrxID)
         WriteUserNameFromRecord()
     End Function
 
@@ -480,7 +480,7 @@ Friend NotInheritable Class V201Table
             _fileName = ResourceStrings.Lookup(1287123448)
         End If
         Open(psPath, piOpenMode)
-        OpenWithModeAndTransaction(piOpenMode, piTrxID)
+        OpenWithTransaction = OpenWithModeAndTransaction(piOpenMode, piTrxID)
         WriteTypeFromRecord()
     End Function
 
@@ -586,7 +586,7 @@ Friend NotInheritable Class VatTable3
             _fileName = ResourceStrings.Lookup(1287123335)
         End If
         Open(psPath, piOpenMode)
-        OpenWithModeAndTransaction(piOpenMode, piTrxID)
+        OpenWithTransaction = OpenWithModeAndTransaction(piOpenMode, piTrxID)
         WriteLBatchFromRecord()
     End Function
 

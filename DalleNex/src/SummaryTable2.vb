@@ -80,7 +80,7 @@ Friend NotInheritable Class SummaryTable2
         ' Init replaces the record, so a record set through SetRecord before this call is
         ' discarded.
         Call Init(strFile, intOpenMode)
-        Call OpenWithModeAndTransaction(intOpenMode, TrxID)
+        OpenTransaction = OpenWithModeAndTransaction(intOpenMode, TrxID)
         Call Me.SaveKey()
     End Function
 

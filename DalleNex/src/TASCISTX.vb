@@ -105,7 +105,7 @@ Friend NotInheritable Class CISTransactionFile : Inherits TableBase
             _fileName = ResourceStrings.Lookup(1287122750)
         End If
         Init(sPath, eOpenMode)
-        OpenWithModeAndTransaction(eOpenMode, eTrxID)
+        OpenWithTransaction = OpenWithModeAndTransaction(eOpenMode, eTrxID)
         WritePaymentBatchFromRecord()
     End Function
 

@@ -203,7 +203,7 @@ Friend NotInheritable Class CountryFile
             _fileName = ResourceStrings.Lookup(1287121094)
         End If
         Init(sPath, eOpenMode)
-        OpenWithModeAndTransaction(eOpenMode, eTrxID)
+        OpenWithTransaction = OpenWithModeAndTransaction(eOpenMode, eTrxID)
         WriteCountryCodeFromRecord()
     End Function
 

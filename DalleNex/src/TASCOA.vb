@@ -288,7 +288,7 @@ Friend NotInheritable Class ChartOfAccountsFile
             _fileName = ResourceStrings.Lookup(1287121024)
         End If
         Init(sPath, eOpenMode)
-        OpenWithModeAndTransaction(eOpenMode, eTrxID)
+        OpenWithTransaction = OpenWithModeAndTransaction(eOpenMode, eTrxID)
         WriteCategoryAccountDeptFromRecord()
     End Function
 

@@ -391,7 +391,7 @@ Friend NotInheritable Class ControlTable2
         If Not mPxPath.EndsWith(ResourceStrings.Lookup(1287122108)) Then mPxPath = mPxPath & ResourceStrings.Lookup(1287122108)
         If pOwner.Length > 0 Then _fileName = pOwner Else _fileName = ResourceStrings.Lookup(1287113964)
         _prOpen(mPxPath, mBtrOpen)
-        OpenWithModeAndTransaction(mBtrOpen, TrxID)
+        OpenWithTransaction = OpenWithModeAndTransaction(mBtrOpen, TrxID)
         SetFirstIdKeyFromRecord()
     End Function
 

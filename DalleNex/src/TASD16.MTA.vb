@@ -223,7 +223,7 @@ Friend NotInheritable Class PeriodBudgetTable
         _prOpen(mPxPath, mBtrOpen)
         ' Opens with the transaction instead of OpenTable. The key is still set only after
         ' opening, as in the constructors.
-        OpenWithModeAndTransaction(mBtrOpen, TrxID)
+        OpenWithTransaction = OpenWithModeAndTransaction(mBtrOpen, TrxID)
         SetPeriodKeyFromRecord()
     End Function
 #Region "Key - PSK0"
@@ -484,7 +484,7 @@ Friend NotInheritable Class ProductYtdTable
         If Not mPxPath.EndsWith(ResourceStrings.Lookup(1287122108)) Then mPxPath = mPxPath & ResourceStrings.Lookup(1287122108)
         If pOwner.Length > 0 Then _fileName = pOwner Else _fileName = ResourceStrings.Lookup(1287125122)
         _prOpen(mPxPath, mBtrOpen)
-        OpenWithModeAndTransaction(mBtrOpen, TrxID)
+        OpenWithTransaction = OpenWithModeAndTransaction(mBtrOpen, TrxID)
         SetProductKeyFromRecord()
     End Function
 
@@ -808,7 +808,7 @@ Friend NotInheritable Class TransactionTable4
         If Not mPxPath.EndsWith(ResourceStrings.Lookup(1287122108)) Then mPxPath = mPxPath & ResourceStrings.Lookup(1287122108)
         If pOwner.Length > 0 Then _fileName = pOwner Else _fileName = ResourceStrings.Lookup(1287125069)
         _prOpen(mPxPath, mBtrOpen)
-        OpenWithModeAndTransaction(mBtrOpen, TrxID)
+        OpenWithTransaction = OpenWithModeAndTransaction(mBtrOpen, TrxID)
         SetUniqueIdKeyFromRecord()
     End Function
 
@@ -1287,7 +1287,7 @@ Friend NotInheritable Class LookupTable2
         If Not mPxPath.EndsWith(ResourceStrings.Lookup(1287122108)) Then mPxPath = mPxPath & ResourceStrings.Lookup(1287122108)
         If pOwner.Length > 0 Then _fileName = pOwner Else _fileName = ResourceStrings.Lookup(1287123759)
         _prOpen(mPxPath, mBtrOpen)
-        OpenWithModeAndTransaction(mBtrOpen, TrxID)
+        OpenWithTransaction = OpenWithModeAndTransaction(mBtrOpen, TrxID)
         SetIdKeyFromRecord()
     End Function
 #End Region

@@ -111,7 +111,7 @@ Friend NotInheritable Class SalesOrderDetailFile
             _fileName = ResourceStrings.Lookup(1287124689)
         End If
         Init(sPath, eOpenMode)
-        OpenWithModeAndTransaction(eOpenMode, eTrxID)
+        OpenWithTransaction = OpenWithModeAndTransaction(eOpenMode, eTrxID)
         WriteOrderLineKeyFromRecord()
     End Function
 

@@ -163,7 +163,7 @@ Friend NotInheritable Class VatFlatRateTable
             _fileName = ResourceStrings.Lookup(1287123269)
         End If
         InitTable(fileName, openMode)
-        OpenWithModeAndTransaction(openMode, trxId)
+        Open = OpenWithModeAndTransaction(openMode, trxId)
         WriteRecordFromDate()
     End Function
     ''' <summary>

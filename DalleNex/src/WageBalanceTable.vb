@@ -67,7 +67,7 @@ Friend NotInheritable Class WageBalanceTable
             _fileName = ResourceStrings.Lookup(1287113176)
         End If
         Initialise(DataPath, Mode)
-        OpenWithModeAndTransaction(Mode, TransactionId)
+        OpenWithTransaction = OpenWithModeAndTransaction(Mode, TransactionId)
         WriteCurrentBatchKey()
     End Function
     Public Sub WriteBatchKey(ByVal lBatch As Integer)

@@ -100,7 +100,7 @@ Friend NotInheritable Class WexplTable
 
     ' InitRecord replaces _row, dropping any row set through SetRow.
     InitRecord(sData, eMode)
-    OpenWithModeAndTransaction(eMode, eTrxID)
+    OpenWithTransaction = OpenWithModeAndTransaction(eMode, eTrxID)
     RefreshKey()
   End Function
 

@@ -88,7 +88,7 @@ Friend NotInheritable Class WorkflowTable
             _fileName = ResourceStrings.Lookup(1287113444)
         End If
         Initialise(BtrvFilename, OpenMode)
-        Me.OpenWithModeAndTransaction(OpenMode, thisTrx)
+        OpenTransactional = Me.OpenWithModeAndTransaction(OpenMode, thisTrx)
         Me.WriteCurrentAcctDeptDate()
     End Function
 

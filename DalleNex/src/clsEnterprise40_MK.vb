@@ -101,7 +101,7 @@ Friend NotInheritable Class ForeignCurrencyAuditTable
         ' this call is no longer the one the table reads into, and the key is refreshed from the
         ' new record after the open.
         Me.Create(folderPath, openMode)
-        OpenWithModeAndTransaction(openMode, transactionId)
+        OpenWithTrxId = OpenWithModeAndTransaction(openMode, transactionId)
         RefreshAuditKey()
     End Function
 #End Region
@@ -500,7 +500,7 @@ Friend NotInheritable Class UserFormPermissionTable
             _fileName = ResourceStrings.Lookup(1287127016)
         End If
         Me.Create(folderPath, openMode)
-        OpenWithModeAndTransaction(openMode, transactionId)
+        OpenWithTrxId = OpenWithModeAndTransaction(openMode, transactionId)
         RefreshKey()
     End Function
 #End Region

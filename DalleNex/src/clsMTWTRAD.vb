@@ -770,7 +770,7 @@ Friend NotInheritable Class WtrTradeTable
 
         ' This opens with the given mode and transaction source, where the constructors call
         ' OpenTable.
-        OpenWithModeAndTransaction(vfiOpenMode, viTransSource)
+        OpenFile = OpenWithModeAndTransaction(vfiOpenMode, viTransSource)
 
         ' The key is filled from the newly created record, so it reflects that record's initial
         ' contents.
@@ -956,7 +956,7 @@ Friend NotInheritable Class AccountPeriodTable2
 
         InitialiseObject(vstrIniFolder, vfiOpenMode)
 
-        OpenWithModeAndTransaction(vfiOpenMode, viTransSource)
+        OpenFile = OpenWithModeAndTransaction(vfiOpenMode, viTransSource)
 
         WriteUniqueIdFromRecord()
 
@@ -1099,7 +1099,7 @@ Friend NotInheritable Class AccountStructureTable
 
         InitialiseObject(vstrIniFolder, vfiOpenMode)
 
-        OpenWithModeAndTransaction(vfiOpenMode, viTransSource)
+        OpenFile = OpenWithModeAndTransaction(vfiOpenMode, viTransSource)
 
         WriteUniqueIdFromRecord()
 
@@ -1228,7 +1228,7 @@ Friend NotInheritable Class NarrativeTable
 
         InitialiseObject(vstrIniFolder, vfiOpenMode)
 
-        OpenWithModeAndTransaction(vfiOpenMode, viTransSource)
+        OpenFile = OpenWithModeAndTransaction(vfiOpenMode, viTransSource)
 
         WriteDescriptionFromRecord()
 

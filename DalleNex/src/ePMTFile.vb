@@ -248,7 +248,7 @@ Friend NotInheritable Class PaymentTable2
             _fileName = ResourceStrings.Lookup(1287121441)
         End If
         InitTable(fileName, openMode)
-        OpenWithModeAndTransaction(openMode, trxId)
+        Open = OpenWithModeAndTransaction(openMode, trxId)
         WriteRecordBatch()
     End Function
     ''' <summary>

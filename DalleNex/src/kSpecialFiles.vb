@@ -105,7 +105,7 @@ Friend NotInheritable Class PurchaseOrderDetailTable
         ' Initialise creates a new record, so any record passed earlier to SetCurrentRecord is
         ' dropped here.
         Me.Initialise(afilename, aMode)
-        Me.OpenWithModeAndTransaction(aMode, aClientID)
+        OpenWithTransaction = Me.OpenWithModeAndTransaction(aMode, aClientID)
         Me.WriteCurrentKey()
     End Function
 #End Region
@@ -271,7 +271,7 @@ Friend NotInheritable Class PurchaseOrderHeaderTable
             Me._fileName = ResourceStrings.Lookup(1287126573)
         End If
         Me.Initialise(afilename, aMode)
-        Me.OpenWithModeAndTransaction(aMode, aClientID)
+        OpenWithTransaction = Me.OpenWithModeAndTransaction(aMode, aClientID)
         Me.WriteCurrentCode()
     End Function
 #End Region
@@ -711,7 +711,7 @@ Friend NotInheritable Class VatRateTable
         End If
 
         Me.Initialise(afilename, aMode)
-        Me.OpenWithModeAndTransaction(aMode, aClientID)
+        OpenWithTransaction = Me.OpenWithModeAndTransaction(aMode, aClientID)
         Me.WriteCurrentNumber()
     End Function
 #End Region
@@ -1156,7 +1156,7 @@ Friend NotInheritable Class ControlSettingsTable
             Me._fileName = ResourceStrings.Lookup(1287123657)
         End If
         Me.Initialise(afilename, aMode)
-        Me.OpenWithModeAndTransaction(aMode, aClientID)
+        OpenWithTransaction = Me.OpenWithModeAndTransaction(aMode, aClientID)
         Me.WriteCurrentId()
     End Function
 #End Region
@@ -1326,7 +1326,7 @@ Friend NotInheritable Class AuditTrailTable
         End If
 
         Me.Initialise(afilename, aMode)
-        Me.OpenWithModeAndTransaction(aMode, aClientID)
+        OpenWithTransaction = Me.OpenWithModeAndTransaction(aMode, aClientID)
         Me.WriteCurrentId()
     End Function
 #End Region
@@ -1592,7 +1592,7 @@ Friend NotInheritable Class FixedAssetTable
             Me._fileName = ResourceStrings.Lookup(1287121789)
         End If
         Me.Initialise(afilename, aMode)
-        Me.OpenWithModeAndTransaction(aMode, aClientID)
+        OpenWithTransaction = Me.OpenWithModeAndTransaction(aMode, aClientID)
         Me.WriteCurrentUniqueId()
     End Function
 #End Region

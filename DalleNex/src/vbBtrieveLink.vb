@@ -453,7 +453,7 @@ Friend NotInheritable Class BudgetTable
             _fileName = "TABUD"
         End If
         MyInit(DatabaseName, AccessMode)
-        Me.OpenWithModeAndTransaction(AccessMode, TransactionID)
+        OpenInTransaction = Me.OpenWithModeAndTransaction(AccessMode, TransactionID)
         ' Positions key 0 from the freshly created record, not from any record held before the
         ' call.
         Me.GetByCurrentCode()
@@ -637,7 +637,7 @@ Friend NotInheritable Class CallTable
             _fileName = ResourceStrings.Lookup(1287122341)
         End If
         MyInit(DatabaseName, AccessMode)
-        Me.OpenWithModeAndTransaction(AccessMode, TransactionID)
+        OpenCallInTransaction = Me.OpenWithModeAndTransaction(AccessMode, TransactionID)
         ' Positions key 0 from the fresh record created by MyInit.
         Me.GetByCurrentCallId()
     End Function
