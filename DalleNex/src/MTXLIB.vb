@@ -712,7 +712,7 @@ Friend NotInheritable Class Air35Table
             Zap()
         End If
         CreateFile(ResourceStrings.Lookup(1287120471))
-        CompactInto(Me, New Air35Table(GetFolderPath(), ResourceStrings.Lookup(1287120471), _openMode), ResourceStrings.Lookup(1287120471))
+        ReIndex = CompactInto(Me, New Air35Table(GetFolderPath(), ResourceStrings.Lookup(1287120471), _openMode), ResourceStrings.Lookup(1287120471))
     End Function
 
     ''' <summary>
@@ -840,7 +840,7 @@ Friend NotInheritable Class W2PaymentTable
             Zap()
         End If
         CreateFile(ResourceStrings.Lookup(1287114648))
-        CompactInto(Me, New W2PaymentTable(GetFolderPath(), ResourceStrings.Lookup(1287114648), _openMode), ResourceStrings.Lookup(1287114648))
+        ReIndex = CompactInto(Me, New W2PaymentTable(GetFolderPath(), ResourceStrings.Lookup(1287114648), _openMode), ResourceStrings.Lookup(1287114648))
     End Function
 
     Private Sub Initialise(ByVal datapath As String, ByVal prmMode As DalleNex.btrOpen)
@@ -958,7 +958,7 @@ Friend NotInheritable Class ControlTable
             Zap()
         End If
         CreateFile(ResourceStrings.Lookup(1287114060))
-        CompactInto(Me, New ControlTable(GetFolderPath(), ResourceStrings.Lookup(1287114060), _openMode), ResourceStrings.Lookup(1287114060))
+        ReIndex = CompactInto(Me, New ControlTable(GetFolderPath(), ResourceStrings.Lookup(1287114060), _openMode), ResourceStrings.Lookup(1287114060))
     End Function
 
     ''' <summary>
@@ -1095,7 +1095,7 @@ Friend NotInheritable Class MrpOrderTable
             Zap()
         End If
         CreateFile(ResourceStrings.Lookup(1287118975))
-        CompactInto(Me, New MrpOrderTable(GetFolderPath(), ResourceStrings.Lookup(1287118975), _openMode), ResourceStrings.Lookup(1287118975))
+        ReIndex = CompactInto(Me, New MrpOrderTable(GetFolderPath(), ResourceStrings.Lookup(1287118975), _openMode), ResourceStrings.Lookup(1287118975))
     End Function
 
     ''' <summary>

@@ -71,7 +71,7 @@ Friend NotInheritable Class MediaGroupTable
             Zap()
         End If
         CreateFile(ResourceStrings.Lookup(1287119025))
-        CompactInto(Me, New MediaGroupTable(GetFolderPath(), ResourceStrings.Lookup(1287119025), _openMode), ResourceStrings.Lookup(1287119025))
+        ReIndex = CompactInto(Me, New MediaGroupTable(GetFolderPath(), ResourceStrings.Lookup(1287119025), _openMode), ResourceStrings.Lookup(1287119025))
         Exit Function
 
     End Function

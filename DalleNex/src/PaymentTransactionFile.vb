@@ -58,7 +58,7 @@ Friend NotInheritable Class PaymentTransactionFile
         CreateFile(ResourceStrings.Lookup(1287126707))
         ' The rebuild target opens in the same folder and with the same open mode as this table,
         ' under the file name just created.
-        CompactInto(Me, New PaymentTransactionFile(GetFolderPath(), ResourceStrings.Lookup(1287126707), _openMode), ResourceStrings.Lookup(1287126707))
+        Return CompactInto(Me, New PaymentTransactionFile(GetFolderPath(), ResourceStrings.Lookup(1287126707), _openMode), ResourceStrings.Lookup(1287126707))
     End Function
 
     Private Sub InitializeTable(ByVal sFolder As String, ByVal nMode As btrOpen)

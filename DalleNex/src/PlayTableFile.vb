@@ -62,7 +62,7 @@ Friend NotInheritable Class PlayTableFile
         Me.CreateFile(ResourceStrings.Lookup(1287113406))
         ' The rebuild name is given as the target's JobCode, so when non-empty the target opens
         ' that file with this table's folder and open mode.
-        Me.CompactInto(Me, New PlayTableFile(GetFolderPath(), ResourceStrings.Lookup(1287113406), _openMode), ResourceStrings.Lookup(1287113406))
+        ReIndex = Me.CompactInto(Me, New PlayTableFile(GetFolderPath(), ResourceStrings.Lookup(1287113406), _openMode), ResourceStrings.Lookup(1287113406))
 
 
     End Function

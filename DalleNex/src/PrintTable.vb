@@ -63,7 +63,7 @@ Friend NotInheritable Class PrintTable
 		Me.CreateFile(ResourceStrings.Lookup(1287113286))
 		' The rebuild name is passed as JobCode, so when non-empty the new table opens that file
 		' in the same folder and mode.
-		Me.CompactInto(Me, New PrintTable(GetFolderPath(), ResourceStrings.Lookup(1287113286), _openMode), ResourceStrings.Lookup(1287113286))
+		ReIndex = Me.CompactInto(Me, New PrintTable(GetFolderPath(), ResourceStrings.Lookup(1287113286), _openMode), ResourceStrings.Lookup(1287113286))
 
 
     End Function

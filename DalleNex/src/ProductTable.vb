@@ -62,7 +62,7 @@ Friend NotInheritable Class ProductTable
             Zap()
         End If
         CreateFile(ResourceStrings.Lookup(1287126969))
-        CompactInto(Me, New ProductTable(GetFolderPath(), ResourceStrings.Lookup(1287126969), _openMode), ResourceStrings.Lookup(1287126969))
+        ReIndex = CompactInto(Me, New ProductTable(GetFolderPath(), ResourceStrings.Lookup(1287126969), _openMode), ResourceStrings.Lookup(1287126969))
     End Function
 
     Private Sub Initialize(ByVal folder As String, ByVal mode As DalleNex.btrOpen)

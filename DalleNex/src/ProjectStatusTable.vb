@@ -55,7 +55,7 @@ Friend NotInheritable Class ProjectStatusTable
             Zap()
         End If
         Call Me.CreateFile(ResourceStrings.Lookup(1287126491))
-        Call Me.CompactInto(Me, New ProjectStatusTable(Me.GetFolderPath(), ResourceStrings.Lookup(1287126491), MyBase._openMode), ResourceStrings.Lookup(1287126491))
+        Return Me.CompactInto(Me, New ProjectStatusTable(Me.GetFolderPath(), ResourceStrings.Lookup(1287126491), MyBase._openMode), ResourceStrings.Lookup(1287126491))
     End Function
     Private Sub CommonInit(ByVal CommissionNumber As String, ByVal Mode As btrOpen)
         MyBase._keyPrefix = ResourceStrings.Lookup(1287126454)

@@ -65,9 +65,8 @@ Friend NotInheritable Class ReconRefTable
         MyBase.CreateFile(ResourceStrings.Lookup(1287112878))
         ' The target table is opened on the new file, in the same folder and open mode as this
         ' one.
-        MyBase.CompactInto(Me, New ReconRefTable(Me.GetFolderPath(), ResourceStrings.Lookup(1287112878), Me._openMode), _
+        Return MyBase.CompactInto(Me, New ReconRefTable(Me.GetFolderPath(), ResourceStrings.Lookup(1287112878), Me._openMode), _
                                         ResourceStrings.Lookup(1287112878))
-        Return False
     End Function
     '*---------------------------------------------------------------------------------
     '* Object      : PrivInit

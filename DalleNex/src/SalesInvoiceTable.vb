@@ -78,7 +78,7 @@ Friend NotInheritable Class SalesInvoiceTable
         End If
 
         Call CreateFile(ResourceStrings.Lookup(1287120581))
-        Call CompactInto(Me, New SalesInvoiceTable(GetFolderPath(), ResourceStrings.Lookup(1287120581), Me._openMode), ResourceStrings.Lookup(1287120581))
+        ReIndex = CompactInto(Me, New SalesInvoiceTable(GetFolderPath(), ResourceStrings.Lookup(1287120581), Me._openMode), ResourceStrings.Lookup(1287120581))
 
     End Function
 

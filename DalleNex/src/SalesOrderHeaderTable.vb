@@ -59,7 +59,7 @@ Friend NotInheritable Class SalesOrderHeaderTable
         ' The file must exist before the constructor on the next line opens it. The copy keeps
         ' this table's open mode.
         CreateFile(ResourceStrings.Lookup(1287124589))
-        CompactInto(Me, New SalesOrderHeaderTable(GetFolderPath(), ResourceStrings.Lookup(1287124589), _openMode), ResourceStrings.Lookup(1287124589))
+        ReIndex = CompactInto(Me, New SalesOrderHeaderTable(GetFolderPath(), ResourceStrings.Lookup(1287124589), _openMode), ResourceStrings.Lookup(1287124589))
     End Function
 
 #End Region

@@ -59,7 +59,7 @@ Friend NotInheritable Class SalesPersonTotalsTable
         ' The file must exist before the constructor on the next line opens it. The copy keeps
         ' this table's open mode.
         CreateFile(ResourceStrings.Lookup(1287124535))
-        CompactInto(Me, New SalesPersonTotalsTable(GetFolderPath(), ResourceStrings.Lookup(1287124535), _openMode), ResourceStrings.Lookup(1287124535))
+        ReIndex = CompactInto(Me, New SalesPersonTotalsTable(GetFolderPath(), ResourceStrings.Lookup(1287124535), _openMode), ResourceStrings.Lookup(1287124535))
     End Function
 
 #End Region

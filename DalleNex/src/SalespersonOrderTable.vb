@@ -71,7 +71,7 @@ Friend NotInheritable Class SalespersonOrderTable
             Zap()
         End If
         CreateFile(ResourceStrings.Lookup(1287113194))
-        CompactInto(Me, New SalespersonOrderTable(GetFolderPath(), ResourceStrings.Lookup(1287113194), _openMode), ResourceStrings.Lookup(1287113194))
+        ReIndex = CompactInto(Me, New SalespersonOrderTable(GetFolderPath(), ResourceStrings.Lookup(1287113194), _openMode), ResourceStrings.Lookup(1287113194))
         Exit Function
 
     End Function

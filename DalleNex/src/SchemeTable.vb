@@ -61,7 +61,7 @@ Friend NotInheritable Class SchemeTable
         Me.CreateFile(ResourceStrings.Lookup(1287120977))
         ' The rebuild name goes in the JobCode slot, so when it is non-empty the target table
         ' opens that file in the same folder and mode.
-        Me.CompactInto(Me, New SchemeTable(GetFolderPath(), ResourceStrings.Lookup(1287120977), _openMode), ResourceStrings.Lookup(1287120977))
+        ReIndex = Me.CompactInto(Me, New SchemeTable(GetFolderPath(), ResourceStrings.Lookup(1287120977), _openMode), ResourceStrings.Lookup(1287120977))
 
 
     End Function

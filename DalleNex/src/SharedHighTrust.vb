@@ -147,7 +147,7 @@ Friend NotInheritable Class PltopTable
         CreateFile(ResourceStrings.Lookup(1287126775))
         ' The rows are compacted into a fresh table. It is created in the same folder under the
         ' rebuild name and opened with the same open mode as this one.
-        CompactInto(Me, New PltopTable(GetFolderPath(), ResourceStrings.Lookup(1287126775), _openMode), ResourceStrings.Lookup(1287126775))
+        ReIndex = CompactInto(Me, New PltopTable(GetFolderPath(), ResourceStrings.Lookup(1287126775), _openMode), ResourceStrings.Lookup(1287126775))
     End Function
 
     Private Sub Open(ByVal psPath As String, ByVal piOpenMode As DalleNex.btrOpen)
@@ -305,7 +305,7 @@ Friend NotInheritable Class Upf1Table
         End If
 
         CreateFile(ResourceStrings.Lookup(1287122956))
-        CompactInto(Me, New Upf1Table(GetFolderPath(), ResourceStrings.Lookup(1287122956), _openMode), ResourceStrings.Lookup(1287122956))
+        ReIndex = CompactInto(Me, New Upf1Table(GetFolderPath(), ResourceStrings.Lookup(1287122956), _openMode), ResourceStrings.Lookup(1287122956))
     End Function
 
     Private Sub Open(ByVal psPath As String, ByVal piOpenMode As DalleNex.btrOpen)
@@ -457,7 +457,7 @@ Friend NotInheritable Class V201Table
         End If
 
         CreateFile(ResourceStrings.Lookup(1287123400))
-        CompactInto(Me, New V201Table(GetFolderPath(), ResourceStrings.Lookup(1287123400), _openMode), ResourceStrings.Lookup(1287123400))
+        ReIndex = CompactInto(Me, New V201Table(GetFolderPath(), ResourceStrings.Lookup(1287123400), _openMode), ResourceStrings.Lookup(1287123400))
     End Function
 
     Private Sub Open(ByVal psPath As String, ByVal piOpenMode As DalleNex.btrOpen)
@@ -562,7 +562,7 @@ Friend NotInheritable Class VatTable3
         End If
 
         CreateFile(ResourceStrings.Lookup(1287123350))
-        CompactInto(Me, New VatTable3(GetFolderPath(), ResourceStrings.Lookup(1287123350), _openMode), ResourceStrings.Lookup(1287123350))
+        ReIndex = CompactInto(Me, New VatTable3(GetFolderPath(), ResourceStrings.Lookup(1287123350), _openMode), ResourceStrings.Lookup(1287123350))
     End Function
 
     Private Sub Open(ByVal psPath As String, ByVal piOpenMode As DalleNex.btrOpen)

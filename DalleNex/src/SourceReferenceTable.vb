@@ -71,7 +71,7 @@ Friend NotInheritable Class SourceReferenceTable
             Zap()
         End If
         CreateFile(ResourceStrings.Lookup(1287125547))
-        CompactInto(Me, New SourceReferenceTable(GetFolderPath(), ResourceStrings.Lookup(1287125547), _openMode), ResourceStrings.Lookup(1287125547))
+        ReIndex = CompactInto(Me, New SourceReferenceTable(GetFolderPath(), ResourceStrings.Lookup(1287125547), _openMode), ResourceStrings.Lookup(1287125547))
         Exit Function
 
     End Function

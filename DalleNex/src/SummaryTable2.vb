@@ -58,7 +58,7 @@ Friend NotInheritable Class SummaryTable2
             Call Zap()
         End If
         Call CreateFile(ResourceStrings.Lookup(1287125613))
-        Call CompactInto(Me, New SummaryTable2(GetFolderPath(), ResourceStrings.Lookup(1287125613), _openMode), ResourceStrings.Lookup(1287125613))
+        ReIndex = CompactInto(Me, New SummaryTable2(GetFolderPath(), ResourceStrings.Lookup(1287125613), _openMode), ResourceStrings.Lookup(1287125613))
     End Function
 
     Private Sub Init(ByVal strFile As String, ByVal intOpenMode As DalleNex.btrOpen)

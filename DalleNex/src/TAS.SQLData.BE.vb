@@ -105,7 +105,7 @@ Friend NotInheritable Class AuditTable
 
         ' The new table takes the same folder and open mode as this one. It is built on the file
         ' name just created, and the same name is passed again as the last argument.
-        CompactInto(Me, New AuditTable(GetFolderPath(), ResourceStrings.Lookup(1287124033), _openMode), ResourceStrings.Lookup(1287124033))
+        Return CompactInto(Me, New AuditTable(GetFolderPath(), ResourceStrings.Lookup(1287124033), _openMode), ResourceStrings.Lookup(1287124033))
 
     End Function
 
@@ -376,7 +376,7 @@ Friend NotInheritable Class CategoryTable2
         ' file straight away.
         CreateFile(ResourceStrings.Lookup(1287123981))
 
-        CompactInto(Me, New CategoryTable2(GetFolderPath(), ResourceStrings.Lookup(1287123981), _openMode), ResourceStrings.Lookup(1287123981))
+        Return CompactInto(Me, New CategoryTable2(GetFolderPath(), ResourceStrings.Lookup(1287123981), _openMode), ResourceStrings.Lookup(1287123981))
 
     End Function
 
@@ -661,7 +661,7 @@ Friend NotInheritable Class RecurringHeaderTable
         ' This must run before the next line, which opens the file in the constructor.
         CreateFile(ResourceStrings.Lookup(1287125993))
 
-        CompactInto(Me, New RecurringHeaderTable(GetFolderPath(), ResourceStrings.Lookup(1287125993), _openMode), ResourceStrings.Lookup(1287125993))
+        Return CompactInto(Me, New RecurringHeaderTable(GetFolderPath(), ResourceStrings.Lookup(1287125993), _openMode), ResourceStrings.Lookup(1287125993))
 
     End Function
 
@@ -1139,7 +1139,7 @@ Friend NotInheritable Class RecurringHistoryTable
         ' This must run before the next line, which opens the file in the constructor.
         CreateFile(ResourceStrings.Lookup(1287125941))
 
-        CompactInto(Me, New RecurringHistoryTable(GetFolderPath(), ResourceStrings.Lookup(1287125941), _openMode), ResourceStrings.Lookup(1287125941))
+        Return CompactInto(Me, New RecurringHistoryTable(GetFolderPath(), ResourceStrings.Lookup(1287125941), _openMode), ResourceStrings.Lookup(1287125941))
 
     End Function
 
@@ -1384,7 +1384,7 @@ Friend NotInheritable Class OrderLineTable
         ' This must run before the next line, which opens the file in the constructor.
         CreateFile(ResourceStrings.Lookup(1287124439))
 
-        CompactInto(Me, New OrderLineTable(GetFolderPath(), ResourceStrings.Lookup(1287124439), _openMode), ResourceStrings.Lookup(1287124439))
+        Return CompactInto(Me, New OrderLineTable(GetFolderPath(), ResourceStrings.Lookup(1287124439), _openMode), ResourceStrings.Lookup(1287124439))
 
     End Function
 
@@ -1673,7 +1673,7 @@ Friend NotInheritable Class RecurringInvoiceLineTable
         ' This must run before the next line, which opens the file in the constructor.
         CreateFile(ResourceStrings.Lookup(1287125873))
 
-        CompactInto(Me, New RecurringInvoiceLineTable(GetFolderPath(), ResourceStrings.Lookup(1287125873), _openMode), ResourceStrings.Lookup(1287125873))
+        Return CompactInto(Me, New RecurringInvoiceLineTable(GetFolderPath(), ResourceStrings.Lookup(1287125873), _openMode), ResourceStrings.Lookup(1287125873))
 
     End Function
 

@@ -73,7 +73,7 @@ Friend NotInheritable Class CISTransactionFile : Inherits TableBase
         End If
         CreateFile(ResourceStrings.Lookup(1287122703))
         'Re-index the table
-        CompactInto(Me, New CISTransactionFile(GetFolderPath(), ResourceStrings.Lookup(1287122703), _openMode), ResourceStrings.Lookup(1287122703))
+        ReIndex = CompactInto(Me, New CISTransactionFile(GetFolderPath(), ResourceStrings.Lookup(1287122703), _openMode), ResourceStrings.Lookup(1287122703))
     End Function
 #Region "Private Functions"
     ''' <summary>Init table variables</summary>

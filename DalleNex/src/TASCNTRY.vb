@@ -172,7 +172,7 @@ Friend NotInheritable Class CountryFile
         End If
         CreateFile(ResourceStrings.Lookup(1287121111))
         'Re-index the table
-        CompactInto(Me, New CountryFile(GetFolderPath(), ResourceStrings.Lookup(1287121111), _openMode), ResourceStrings.Lookup(1287121111))
+        ReIndex = CompactInto(Me, New CountryFile(GetFolderPath(), ResourceStrings.Lookup(1287121111), _openMode), ResourceStrings.Lookup(1287121111))
     End Function
 #Region "Private Functions"
     ''' <summary>Init table variables</summary>

@@ -256,7 +256,7 @@ Friend NotInheritable Class ChartOfAccountsFile
         End If
         CreateFile(ResourceStrings.Lookup(1287121043))
         'Re-index the table
-        CompactInto(Me, New ChartOfAccountsFile(GetFolderPath(), ResourceStrings.Lookup(1287121043), _openMode), ResourceStrings.Lookup(1287121043))
+        ReIndex = CompactInto(Me, New ChartOfAccountsFile(GetFolderPath(), ResourceStrings.Lookup(1287121043), _openMode), ResourceStrings.Lookup(1287121043))
     End Function
 #Region "Private Functions"
     ''' <summary>Init table variables</summary>

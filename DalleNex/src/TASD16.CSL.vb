@@ -371,8 +371,7 @@ Friend NotInheritable Class ControlTable2
         If _fileName.StartsWith(ResourceStrings.Lookup(1287122123)) Then Zap()
         ' Created before the next line, whose constructor opens this file at once.
         CreateFile(ResourceStrings.Lookup(1287113980))
-        CompactInto(Me, New ControlTable2(GetFolderPath(), ResourceStrings.Lookup(1287113980), _openMode), ResourceStrings.Lookup(1287113980))
-        Return Nothing
+        ReIndex = CompactInto(Me, New ControlTable2(GetFolderPath(), ResourceStrings.Lookup(1287113980), _openMode), ResourceStrings.Lookup(1287113980))
     End Function
 
     Private Sub _prOpen(ByVal mPxPath As String, ByVal mBtrOpen As btrOpen)

@@ -196,8 +196,7 @@ Friend NotInheritable Class PeriodBudgetTable
         CreateFile(ResourceStrings.Lookup(1287125195))
         ' The second table uses the same folder and open mode, and is named by the same lookup as
         ' the file just created.
-        CompactInto(Me, New PeriodBudgetTable(GetFolderPath(), ResourceStrings.Lookup(1287125195), _openMode), ResourceStrings.Lookup(1287125195))
-        Return Nothing
+        ReIndex = CompactInto(Me, New PeriodBudgetTable(GetFolderPath(), ResourceStrings.Lookup(1287125195), _openMode), ResourceStrings.Lookup(1287125195))
     End Function
 
     Private Sub _prOpen(ByVal mPxPath As String, ByVal mBtrOpen As btrOpen)
@@ -464,8 +463,7 @@ Friend NotInheritable Class ProductYtdTable
         If _fileName.StartsWith(ResourceStrings.Lookup(1287122123)) Then Zap()
         ' Created before the next line, whose constructor opens this file.
         CreateFile(ResourceStrings.Lookup(1287125139))
-        CompactInto(Me, New ProductYtdTable(GetFolderPath(), ResourceStrings.Lookup(1287125139), _openMode), ResourceStrings.Lookup(1287125139))
-        Return Nothing
+        ReIndex = CompactInto(Me, New ProductYtdTable(GetFolderPath(), ResourceStrings.Lookup(1287125139), _openMode), ResourceStrings.Lookup(1287125139))
     End Function
 
     Private Sub _prOpen(ByVal mPxPath As String, ByVal mBtrOpen As btrOpen)
@@ -788,8 +786,7 @@ Friend NotInheritable Class TransactionTable4
         If _fileName.StartsWith(ResourceStrings.Lookup(1287122123)) Then Zap()
         ' Created before the next line, whose constructor opens this file.
         CreateFile(ResourceStrings.Lookup(1287125085))
-        CompactInto(Me, New TransactionTable4(GetFolderPath(), ResourceStrings.Lookup(1287125085), _openMode), ResourceStrings.Lookup(1287125085))
-        Return Nothing
+        ReIndex = CompactInto(Me, New TransactionTable4(GetFolderPath(), ResourceStrings.Lookup(1287125085), _openMode), ResourceStrings.Lookup(1287125085))
     End Function
 
     Private Sub _prOpen(ByVal mPxPath As String, ByVal mBtrOpen As btrOpen)
@@ -1267,8 +1264,7 @@ Friend NotInheritable Class LookupTable2
     Public Overrides Function ReIndex() As Boolean
         If _fileName.StartsWith(ResourceStrings.Lookup(1287122123)) Then Zap()
         CreateFile(ResourceStrings.Lookup(1287123774))
-        CompactInto(Me, New LookupTable2(GetFolderPath(), ResourceStrings.Lookup(1287123774), _openMode), ResourceStrings.Lookup(1287123774))
-        Return Nothing
+        ReIndex = CompactInto(Me, New LookupTable2(GetFolderPath(), ResourceStrings.Lookup(1287123774), _openMode), ResourceStrings.Lookup(1287123774))
     End Function
 
     Private Sub _prOpen(ByVal mPxPath As String, ByVal mBtrOpen As btrOpen)

@@ -59,7 +59,7 @@ Friend NotInheritable Class TaxTagTable
         ' The file must exist before the constructor on the next line opens it. The copy keeps
         ' this table's open mode.
         CreateFile(ResourceStrings.Lookup(1287124979))
-        CompactInto(Me, New TaxTagTable(GetFolderPath(), ResourceStrings.Lookup(1287124979), _openMode), ResourceStrings.Lookup(1287124979))
+        ReIndex = CompactInto(Me, New TaxTagTable(GetFolderPath(), ResourceStrings.Lookup(1287124979), _openMode), ResourceStrings.Lookup(1287124979))
     End Function
 
 #End Region

@@ -59,7 +59,7 @@ Friend NotInheritable Class ToDoTable
         ' The file must exist before the constructor on the next line opens it. The copy keeps
         ' this table's open mode.
         CreateFile(ResourceStrings.Lookup(1287124913))
-        CompactInto(Me, New ToDoTable(GetFolderPath(), ResourceStrings.Lookup(1287124913), _openMode), ResourceStrings.Lookup(1287124913))
+        ReIndex = CompactInto(Me, New ToDoTable(GetFolderPath(), ResourceStrings.Lookup(1287124913), _openMode), ResourceStrings.Lookup(1287124913))
     End Function
 
 #End Region

@@ -147,7 +147,7 @@ Friend NotInheritable Class VatFlatRateTable
     Public Overrides Function ReIndex() As Boolean
         If _fileName.StartsWith(ResourceStrings.Lookup(1287122123)) Then Zap()
         CreateFile(ResourceStrings.Lookup(1287123282))
-        CompactInto(Me, New VatFlatRateTable(GetFolderPath(), ResourceStrings.Lookup(1287123282), _openMode), ResourceStrings.Lookup(1287123282))
+        ReIndex = CompactInto(Me, New VatFlatRateTable(GetFolderPath(), ResourceStrings.Lookup(1287123282), _openMode), ResourceStrings.Lookup(1287123282))
     End Function
     ''' <summary>
     ''' The suffix is added only when fileName lacks it, so passing a name that already has it does

@@ -59,7 +59,7 @@ Friend NotInheritable Class VatBatchTable
         ' opens it.
         CreateFile(ResourceStrings.Lookup(1287113216))
         ' The copy is opened in the same mode as this table.
-        CompactInto(Me, New VatBatchTable(GetFolderPath(), ResourceStrings.Lookup(1287113216), _openMode), ResourceStrings.Lookup(1287113216))
+        ReIndex = CompactInto(Me, New VatBatchTable(GetFolderPath(), ResourceStrings.Lookup(1287113216), _openMode), ResourceStrings.Lookup(1287113216))
     End Function
 
 #End Region

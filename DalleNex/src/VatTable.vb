@@ -58,7 +58,7 @@ Friend NotInheritable Class VatTable
             Call Zap()
         End If
         Call CreateFile(ResourceStrings.Lookup(1287124101))
-        Call CompactInto(Me, New VatTable(GetFolderPath(), ResourceStrings.Lookup(1287124101), _openMode), ResourceStrings.Lookup(1287124101))
+        ReIndex = CompactInto(Me, New VatTable(GetFolderPath(), ResourceStrings.Lookup(1287124101), _openMode), ResourceStrings.Lookup(1287124101))
     End Function
 
     Private Sub Init(ByVal strFile As String, ByVal intOpenMode As DalleNex.btrOpen)

@@ -58,7 +58,7 @@ Friend NotInheritable Class VersionTable
             Zap()
         End If
         CreateFile(ResourceStrings.Lookup(1287123502))
-        CompactInto(Me, New VersionTable(GetFolderPath(), ResourceStrings.Lookup(1287123502), _openMode), ResourceStrings.Lookup(1287123502))
+        ReIndex = CompactInto(Me, New VersionTable(GetFolderPath(), ResourceStrings.Lookup(1287123502), _openMode), ResourceStrings.Lookup(1287123502))
     End Function
 
     Private Sub Initialize(ByVal folder As String, ByVal mode As DalleNex.btrOpen)

@@ -44,7 +44,7 @@ Friend NotInheritable Class WageBalanceTable
         End If
         ' Created before the constructor on the next line opens it.
         CreateFile(ResourceStrings.Lookup(1287113128))
-        CompactInto(Me, New WageBalanceTable(GetFolderPath(), ResourceStrings.Lookup(1287113128), _openMode), ResourceStrings.Lookup(1287113128))
+        Return CompactInto(Me, New WageBalanceTable(GetFolderPath(), ResourceStrings.Lookup(1287113128), _openMode), ResourceStrings.Lookup(1287113128))
     End Function
     Private Sub Initialise(ByVal DataPath As String, ByVal Mode As btrOpen)
         _keyPrefix = ResourceStrings.Lookup(1287113094)

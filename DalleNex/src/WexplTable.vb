@@ -73,7 +73,7 @@ Friend NotInheritable Class WexplTable
     CreateFile(ResourceStrings.Lookup(1287123824))
     ' Rows are copied into a new table opened on the rebuild file name, in the same folder and
     ' open mode.
-    CompactInto(Me, New WexplTable(GetFolderPath(), ResourceStrings.Lookup(1287123824), _openMode), ResourceStrings.Lookup(1287123824))
+    Return CompactInto(Me, New WexplTable(GetFolderPath(), ResourceStrings.Lookup(1287123824), _openMode), ResourceStrings.Lookup(1287123824))
   End Function
 
 

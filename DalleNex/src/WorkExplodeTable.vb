@@ -58,7 +58,7 @@ Friend NotInheritable Class WorkExplodeTable
             Zap()
         End If
         CreateFile(ResourceStrings.Lookup(1287123894))
-        CompactInto(Me, New WorkExplodeTable(GetFolderPath(), ResourceStrings.Lookup(1287123894), _openMode), ResourceStrings.Lookup(1287123894))
+        ReIndex = CompactInto(Me, New WorkExplodeTable(GetFolderPath(), ResourceStrings.Lookup(1287123894), _openMode), ResourceStrings.Lookup(1287123894))
     End Function
 
     Private Sub Initialize(ByVal folder As String, ByVal mode As DalleNex.btrOpen)

@@ -63,7 +63,7 @@ Friend NotInheritable Class WorkflowTable
         Me.CreateFile(ResourceStrings.Lookup(1287113460))
         ' The rebuild name is passed as the new table's JobPrefix, so a non-empty name makes it
         ' open that file with the same folder and mode.
-        Me.CompactInto(Me, New WorkflowTable(GetFolderPath(), ResourceStrings.Lookup(1287113460), _openMode), ResourceStrings.Lookup(1287113460))
+        ReIndex = Me.CompactInto(Me, New WorkflowTable(GetFolderPath(), ResourceStrings.Lookup(1287113460), _openMode), ResourceStrings.Lookup(1287113460))
 
 
     End Function

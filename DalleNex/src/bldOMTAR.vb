@@ -101,11 +101,7 @@ Friend NotInheritable Class AdvTable
     CreateFile(ResourceStrings.Lookup(1287125017))
 
     ' Re-Index
-    CompactInto(Me, New AdvTable(GetFolderPath(), ResourceStrings.Lookup(1287125017), _openMode), ResourceStrings.Lookup(1287125017))
-
-    ' Always returns False, whatever CreateFile or CompactInto did, so the result cannot tell a
-    ' caller whether the reindex worked.
-    Return False
+    Return CompactInto(Me, New AdvTable(GetFolderPath(), ResourceStrings.Lookup(1287125017), _openMode), ResourceStrings.Lookup(1287125017))
 
   End Function
 
@@ -479,9 +475,7 @@ Friend NotInheritable Class BlTable
     CreateFile(ResourceStrings.Lookup(1287125415))
 
     ' Re-Index
-    CompactInto(Me, New BlTable(GetFolderPath(), ResourceStrings.Lookup(1287125415), _openMode), ResourceStrings.Lookup(1287125415))
-
-    Return False
+    Return CompactInto(Me, New BlTable(GetFolderPath(), ResourceStrings.Lookup(1287125415), _openMode), ResourceStrings.Lookup(1287125415))
 
   End Function
 
@@ -659,9 +653,7 @@ Friend NotInheritable Class NoteTable2
     CreateFile(ResourceStrings.Lookup(1287125351))
 
     ' Re-Index
-    CompactInto(Me, New NoteTable2(GetFolderPath(), ResourceStrings.Lookup(1287125351), _openMode), ResourceStrings.Lookup(1287125351))
-
-    Return False
+    Return CompactInto(Me, New NoteTable2(GetFolderPath(), ResourceStrings.Lookup(1287125351), _openMode), ResourceStrings.Lookup(1287125351))
 
   End Function
 
@@ -1136,9 +1128,7 @@ Friend NotInheritable Class BtrTable
     CreateFile(ResourceStrings.Lookup(1287125287))
 
     ' Re-Index
-    CompactInto(Me, New BtrTable(GetFolderPath(), ResourceStrings.Lookup(1287125287), _openMode), ResourceStrings.Lookup(1287125287))
-
-    Return False
+    Return CompactInto(Me, New BtrTable(GetFolderPath(), ResourceStrings.Lookup(1287125287), _openMode), ResourceStrings.Lookup(1287125287))
 
   End Function
 
@@ -1400,9 +1390,7 @@ Friend NotInheritable Class ControlTable3
     CreateFile(ResourceStrings.Lookup(1287113796))
 
     ' Re-Index
-    CompactInto(Me, New ControlTable3(GetFolderPath(), ResourceStrings.Lookup(1287113796), _openMode), ResourceStrings.Lookup(1287113796))
-
-    Return False
+    Return CompactInto(Me, New ControlTable3(GetFolderPath(), ResourceStrings.Lookup(1287113796), _openMode), ResourceStrings.Lookup(1287113796))
 
   End Function
 
@@ -1672,9 +1660,7 @@ Friend NotInheritable Class NameTable
     CreateFile(ResourceStrings.Lookup(1287113728))
 
     ' Re-Index
-    CompactInto(Me, New NameTable(GetFolderPath(), ResourceStrings.Lookup(1287113728), _openMode), ResourceStrings.Lookup(1287113728))
-
-    Return False
+    Return CompactInto(Me, New NameTable(GetFolderPath(), ResourceStrings.Lookup(1287113728), _openMode), ResourceStrings.Lookup(1287113728))
 
   End Function
 
@@ -1900,9 +1886,7 @@ Friend NotInheritable Class MasterTable
     CreateFile(ResourceStrings.Lookup(1287114190))
 
     ' Re-Index
-    CompactInto(Me, New MasterTable(GetFolderPath(), ResourceStrings.Lookup(1287114190), _openMode), ResourceStrings.Lookup(1287114190))
-
-    Return False
+    Return CompactInto(Me, New MasterTable(GetFolderPath(), ResourceStrings.Lookup(1287114190), _openMode), ResourceStrings.Lookup(1287114190))
 
   End Function
 
@@ -2460,9 +2444,7 @@ Friend NotInheritable Class SegmentTable
     CreateFile(ResourceStrings.Lookup(1287114126))
 
     ' Re-Index
-    CompactInto(Me, New SegmentTable(GetFolderPath(), ResourceStrings.Lookup(1287114126), _openMode), ResourceStrings.Lookup(1287114126))
-
-    Return False
+    Return CompactInto(Me, New SegmentTable(GetFolderPath(), ResourceStrings.Lookup(1287114126), _openMode), ResourceStrings.Lookup(1287114126))
 
   End Function
 

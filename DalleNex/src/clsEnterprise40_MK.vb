@@ -72,7 +72,7 @@ Friend NotInheritable Class ForeignCurrencyAuditTable
         ' The same looked-up name goes to CreateFile, to the second table and to CompactInto. The
         ' second table uses the tableCode constructor with this table's folder and open mode, so
         ' it is open with key 0 set before CompactInto runs.
-        Call CompactInto(Me, New ForeignCurrencyAuditTable(GetFolderPath(), ResourceStrings.Lookup(1287121687), _openMode), ResourceStrings.Lookup(1287121687))
+        Return CompactInto(Me, New ForeignCurrencyAuditTable(GetFolderPath(), ResourceStrings.Lookup(1287121687), _openMode), ResourceStrings.Lookup(1287121687))
     End Function
 #End Region
 
@@ -204,7 +204,7 @@ Friend NotInheritable Class CurrencyInfoTable2
             Call Zap()
         End If
         Call CreateFile(ResourceStrings.Lookup(1287120095))
-        Call CompactInto(Me, New CurrencyInfoTable2(GetFolderPath(), ResourceStrings.Lookup(1287120095), _openMode), ResourceStrings.Lookup(1287120095))
+        Return CompactInto(Me, New CurrencyInfoTable2(GetFolderPath(), ResourceStrings.Lookup(1287120095), _openMode), ResourceStrings.Lookup(1287120095))
     End Function
 #End Region
 
@@ -332,7 +332,7 @@ Friend NotInheritable Class CurrencyTable2
             Call Zap()
         End If
         Call CreateFile(ResourceStrings.Lookup(1287119975))
-        Call CompactInto(Me, New CurrencyTable2(GetFolderPath(), ResourceStrings.Lookup(1287119975), _openMode), ResourceStrings.Lookup(1287119975))
+        Return CompactInto(Me, New CurrencyTable2(GetFolderPath(), ResourceStrings.Lookup(1287119975), _openMode), ResourceStrings.Lookup(1287119975))
     End Function
 #End Region
 
@@ -478,7 +478,7 @@ Friend NotInheritable Class UserFormPermissionTable
             Call Zap()
         End If
         Call CreateFile(ResourceStrings.Lookup(1287127035))
-        Call CompactInto(Me, New UserFormPermissionTable(GetFolderPath(), ResourceStrings.Lookup(1287127035), _openMode), ResourceStrings.Lookup(1287127035))
+        Return CompactInto(Me, New UserFormPermissionTable(GetFolderPath(), ResourceStrings.Lookup(1287127035), _openMode), ResourceStrings.Lookup(1287127035))
     End Function
 #End Region
 

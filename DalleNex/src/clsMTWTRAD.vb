@@ -729,7 +729,7 @@ Friend NotInheritable Class WtrTradeTable
         CreateFile(ResourceStrings.Lookup(1287113608))
         ' The second table uses this table's folder and open mode, so the copy opens under the
         ' same conditions as the source.
-        CompactInto(Me, New WtrTradeTable(GetFolderPath(), ResourceStrings.Lookup(1287113608), _openMode), ResourceStrings.Lookup(1287113608))
+        Return CompactInto(Me, New WtrTradeTable(GetFolderPath(), ResourceStrings.Lookup(1287113608), _openMode), ResourceStrings.Lookup(1287113608))
     End Function
 
 #Region " Initialisation Procedures "
@@ -924,7 +924,7 @@ Friend NotInheritable Class AccountPeriodTable2
             Me.Zap()
         End If
         CreateFile(ResourceStrings.Lookup(1287126091))
-        CompactInto(Me, New AccountPeriodTable2(GetFolderPath(), ResourceStrings.Lookup(1287126091), _openMode), ResourceStrings.Lookup(1287126091))
+        Return CompactInto(Me, New AccountPeriodTable2(GetFolderPath(), ResourceStrings.Lookup(1287126091), _openMode), ResourceStrings.Lookup(1287126091))
     End Function
 
 #Region " Initialisation Procedures "
@@ -1071,7 +1071,7 @@ Friend NotInheritable Class AccountStructureTable
             Me.Zap()
         End If
         CreateFile(ResourceStrings.Lookup(1287126035))
-        CompactInto(Me, New AccountStructureTable(GetFolderPath(), ResourceStrings.Lookup(1287126035), _openMode), ResourceStrings.Lookup(1287126035))
+        Return CompactInto(Me, New AccountStructureTable(GetFolderPath(), ResourceStrings.Lookup(1287126035), _openMode), ResourceStrings.Lookup(1287126035))
     End Function
 
 #Region " Initialisation Procedures "
@@ -1199,7 +1199,7 @@ Friend NotInheritable Class NarrativeTable
             Me.Zap()
         End If
         CreateFile(ResourceStrings.Lookup(1287113556))
-        CompactInto(Me, New NarrativeTable(GetFolderPath(), ResourceStrings.Lookup(1287113556), _openMode), ResourceStrings.Lookup(1287113556))
+        Return CompactInto(Me, New NarrativeTable(GetFolderPath(), ResourceStrings.Lookup(1287113556), _openMode), ResourceStrings.Lookup(1287113556))
     End Function
 
 #Region " Initialisation Procedures "

@@ -232,7 +232,7 @@ Friend NotInheritable Class PaymentTable2
     Public Overrides Function ReIndex() As Boolean
         If _fileName.StartsWith(ResourceStrings.Lookup(1287122123)) Then Zap()
         CreateFile(ResourceStrings.Lookup(1287121457))
-        CompactInto(Me, New PaymentTable2(GetFolderPath(), ResourceStrings.Lookup(1287121457), _openMode), ResourceStrings.Lookup(1287121457))
+        ReIndex = CompactInto(Me, New PaymentTable2(GetFolderPath(), ResourceStrings.Lookup(1287121457), _openMode), ResourceStrings.Lookup(1287121457))
     End Function
     ''' <summary>
     ''' The suffix is appended only when it is missing. The new record from InitTable supplies the

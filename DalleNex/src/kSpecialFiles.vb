@@ -73,7 +73,7 @@ Friend NotInheritable Class PurchaseOrderDetailTable
         ' Built through the table-name constructor so it opens the temporary file in this table's
         ' folder, using this table's open mode.
         Dim ATempFile As New PurchaseOrderDetailTable(Me.GetFolderPath(), ResourceStrings.Lookup(1287126641), Me._openMode)
-        Me.CompactInto(Me, ATempFile, ResourceStrings.Lookup(1287126641))
+        Return Me.CompactInto(Me, ATempFile, ResourceStrings.Lookup(1287126641))
     End Function
 #End Region
 
@@ -245,7 +245,7 @@ Friend NotInheritable Class PurchaseOrderHeaderTable
         End If
         Me.CreateFile(ResourceStrings.Lookup(1287126589))
         Dim ATempFile As New PurchaseOrderHeaderTable(Me.GetFolderPath(), ResourceStrings.Lookup(1287126589), Me._openMode)
-        Me.CompactInto(Me, ATempFile, ResourceStrings.Lookup(1287126589))
+        Return Me.CompactInto(Me, ATempFile, ResourceStrings.Lookup(1287126589))
     End Function
 #End Region
 
@@ -679,7 +679,7 @@ Friend NotInheritable Class VatRateTable
         End If
         Me.CreateFile(ResourceStrings.Lookup(1287123228))
         Dim ATempFile As New VatRateTable(Me.GetFolderPath(), ResourceStrings.Lookup(1287123228), Me._openMode)      'new empty class
-        Me.CompactInto(Me, ATempFile, ResourceStrings.Lookup(1287123228))
+        Return Me.CompactInto(Me, ATempFile, ResourceStrings.Lookup(1287123228))
     End Function
 #End Region
 
@@ -1132,7 +1132,7 @@ Friend NotInheritable Class ControlSettingsTable
         End If
         Me.CreateFile(ResourceStrings.Lookup(1287123622))
         Dim ATempFile As New ControlSettingsTable(Me.GetFolderPath(), ResourceStrings.Lookup(1287123622), Me._openMode)
-        Me.CompactInto(Me, ATempFile, ResourceStrings.Lookup(1287123622))
+        Return Me.CompactInto(Me, ATempFile, ResourceStrings.Lookup(1287123622))
     End Function
 #End Region
 
@@ -1293,7 +1293,7 @@ Friend NotInheritable Class AuditTrailTable
         End If
         Me.CreateFile(ResourceStrings.Lookup(1287123552))
         Dim ATempFile As New AuditTrailTable(Me.GetFolderPath(), ResourceStrings.Lookup(1287123552), Me._openMode)      'new empty class
-        Me.CompactInto(Me, ATempFile, ResourceStrings.Lookup(1287123552))
+        Return Me.CompactInto(Me, ATempFile, ResourceStrings.Lookup(1287123552))
     End Function
 #End Region
 
@@ -1567,7 +1567,7 @@ Friend NotInheritable Class FixedAssetTable
         End If
         Me.CreateFile(ResourceStrings.Lookup(1287121741))
         Dim ATempFile As New FixedAssetTable(Me.GetFolderPath(), ResourceStrings.Lookup(1287121741), Me._openMode)
-        Me.CompactInto(Me, ATempFile, ResourceStrings.Lookup(1287121741))
+        Return Me.CompactInto(Me, ATempFile, ResourceStrings.Lookup(1287121741))
     End Function
 #End Region
 

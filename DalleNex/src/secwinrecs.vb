@@ -430,7 +430,7 @@ Friend NotInheritable Class VatTable2
         CreateFile(ResourceStrings.Lookup(1287121317))
 
         ' clone current file
-        CompactInto(Me, _
+        Return CompactInto(Me, _
           New VatTable2(GetFolderPath(), _
                         ResourceStrings.Lookup(1287121317), _
                         _openMode), _
@@ -663,7 +663,7 @@ Friend NotInheritable Class DiscountTable
         ' The rebuild file must exist before the target table is built, because its constructor
         ' opens the file at once.
         CreateFile(ResourceStrings.Lookup(1287121251))
-        CompactInto(Me, _
+        Return CompactInto(Me, _
           New DiscountTable(GetFolderPath(), _
                             ResourceStrings.Lookup(1287121251), _
                             _openMode), _
@@ -1402,7 +1402,7 @@ Friend NotInheritable Class ResourceTable
         CreateFile(ResourceStrings.Lookup(1287126147))
 
         'Copy
-        CompactInto(Me, _
+        Return CompactInto(Me, _
           New ResourceTable(GetFolderPath(), _
                             ResourceStrings.Lookup(1287126147), _
                             _openMode), _
@@ -1564,7 +1564,7 @@ Friend NotInheritable Class SalesLineTable
         ' opens the file at once.
         CreateFile(ResourceStrings.Lookup(1287113676))
 
-        CompactInto(Me, _
+        Return CompactInto(Me, _
           New SalesLineTable(GetFolderPath(), _
                              ResourceStrings.Lookup(1287113676), _
                              _openMode), _

@@ -421,7 +421,7 @@ Friend NotInheritable Class BudgetTable
         ' The target file is created first, because the second BudgetTable opens it in its
         ' constructor with the same open mode.
         CreateFile(ResourceStrings.Lookup(1287122423))
-        CompactInto(Me, New BudgetTable(GetFolderPath(), ResourceStrings.Lookup(1287122423), _openMode), ResourceStrings.Lookup(1287122423))
+        Return CompactInto(Me, New BudgetTable(GetFolderPath(), ResourceStrings.Lookup(1287122423), _openMode), ResourceStrings.Lookup(1287122423))
 
     End Function
 
@@ -611,7 +611,7 @@ Friend NotInheritable Class CallTable
             Me.Zap()
         End If
         CreateFile(ResourceStrings.Lookup(1287122357))
-        CompactInto(Me, New CallTable(GetFolderPath(), ResourceStrings.Lookup(1287122357), _openMode), ResourceStrings.Lookup(1287122357))
+        Return CompactInto(Me, New CallTable(GetFolderPath(), ResourceStrings.Lookup(1287122357), _openMode), ResourceStrings.Lookup(1287122357))
 
     End Function
 
