@@ -96,9 +96,8 @@ Friend NotInheritable Class AccountingPeriodCostTable
         End If
 
         InitialiseBuffers(path, btrOpenMode)
-        OpenWithModeAndTransaction(btrOpenMode, eTrxIDs)
+        OpenForTransaction = OpenWithModeAndTransaction(btrOpenMode, eTrxIDs)
         FindCurrentUniqueId()
-        Return (False)
     End Function
 
 #End Region

@@ -97,11 +97,9 @@ Friend NotInheritable Class BankTransactionTable
         '
         Me.PrivInit(PervasivePath, Index)
         '
-        MyBase.OpenWithModeAndTransaction(Index, TrxID)
+        OpenWithTransaction = MyBase.OpenWithModeAndTransaction(Index, TrxID)
         '
         Me.SeekCurrentAccountDateSequence()
-        ' Always returns False, whatever the open did.
-        Return False
     End Function
     '*---------------------------------------------------------------------------------
     '* Name : FindByAccountDateSequence

@@ -107,11 +107,9 @@ Friend NotInheritable Class BatchAuditTable
         '
         Me.PrivInit(PervasivePath, Index)
         '
-        MyBase.OpenWithModeAndTransaction(Index, TrxID)
+        OpenWithTransaction = MyBase.OpenWithModeAndTransaction(Index, TrxID)
         '
         Me.SeekCurrentBatch()
-        ' Always returns False, whatever the open and seek did.
-        Return False
         '
     End Function
     '

@@ -102,11 +102,9 @@ Friend NotInheritable Class CisContractorTable
         ' Replaces any record set earlier through SetCurrentRecord.
         Me.PrivInit(PervasivePath, Index)
 
-        MyBase.OpenWithModeAndTransaction(Index, TrxID)
+        OpenWithTransaction = MyBase.OpenWithModeAndTransaction(Index, TrxID)
 
         Me.SeekCurrentNamId()
-        ' Always returns False, whatever the open did.
-        Return False
     End Function
 
 #End Region

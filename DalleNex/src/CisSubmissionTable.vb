@@ -98,11 +98,9 @@ Friend NotInheritable Class CisSubmissionTable
 
         Me.PrivInit(PervasivePath, Index)
 
-        MyBase.OpenWithModeAndTransaction(Index, TrxID)
+        OpenWithTransaction = MyBase.OpenWithModeAndTransaction(Index, TrxID)
 
         Me.SeekCurrentUniqueId()
-        ' Always returns False, whatever the open did.
-        Return False
     End Function
 
 #End Region

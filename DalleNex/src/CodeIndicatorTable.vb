@@ -103,11 +103,9 @@ Friend NotInheritable Class CodeIndicatorTable
 
         ' Replaces any record set earlier through SetCurrentRecord.
         Me.PrivInit(PervasivePath, Index)
-        MyBase.OpenWithModeAndTransaction(Index, TrxID)
+        OpenWithTransaction = MyBase.OpenWithModeAndTransaction(Index, TrxID)
         '
         Me.SeekCurrentCodeIndicator()
-        ' Always returns False, whatever the open did.
-        Return False
     End Function
     '
     '*---------------------------------------------------------------------------------

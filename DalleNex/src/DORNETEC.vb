@@ -131,7 +131,7 @@ Friend NotInheritable Class TrnTable
 		' SetObject replaces moTableDef, so any record passed to SetRecord earlier is dropped
 		' here.
 		Call SetObject(sDirectory, enOpenMode)
-		Call OpenWithModeAndTransaction(enOpenMode, lTRXID)
+		OpenForTransaction = OpenWithModeAndTransaction(enOpenMode, lTRXID)
 		Call WriteCurrentRecord()
 
 	End Function
@@ -353,7 +353,7 @@ Friend NotInheritable Class MtrnTable
 		End If
 
 		Call SetObject(sDirectory, enOpenMode)
-		Call OpenWithModeAndTransaction(enOpenMode, lTRXID)
+		OpenForTransaction = OpenWithModeAndTransaction(enOpenMode, lTRXID)
 		Call WriteCurrentRecord()
 
 	End Function
@@ -608,7 +608,7 @@ Friend NotInheritable Class PayMtrTable
 		Call SetObject(sDirectory, enOpenMode)
 		' The key is written only after the transactional open, from the fresh record SetObject
 		' created.
-		Call OpenWithModeAndTransaction(enOpenMode, lTRXID)
+		OpenForTransaction = OpenWithModeAndTransaction(enOpenMode, lTRXID)
 		Call WriteCurrentPayBatch()
 
 	End Function

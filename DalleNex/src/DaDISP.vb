@@ -176,7 +176,7 @@ Friend NotInheritable Class DispatchTable
         End If
 
         Me.CommonInit(CommissionNumber, Mode)
-        Me.OpenWithModeAndTransaction(Mode, eTrxId)
+        OpenTable = Me.OpenWithModeAndTransaction(Mode, eTrxId)
         Me.WriteBatchNumber()
     End Function
 

@@ -219,7 +219,7 @@ Friend NotInheritable Class LedgerTable2
         End If
 
         Me.CommonInit(CommissionNumber, Mode)
-        Me.OpenWithModeAndTransaction(Mode, eTrxId)
+        OpenTable = Me.OpenWithModeAndTransaction(Mode, eTrxId)
         Me.WriteId()
     End Function
 

@@ -278,7 +278,7 @@ Friend NotInheritable Class TransactionTable3
         End If
 
         Me.CommonInit(CommissionNumber, Mode)
-        Me.OpenWithModeAndTransaction(Mode, eTrxId)
+        OpenTable = Me.OpenWithModeAndTransaction(Mode, eTrxId)
         Me.WriteUniqueId()
     End Function
 

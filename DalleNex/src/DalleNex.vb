@@ -77,10 +77,9 @@ Friend NotInheritable Class AtradTable
 
         Call InitBtrieveATRADCursor(newFileName, newOpenMode)
 
-        OpenWithModeAndTransaction(newOpenMode, TrxID)
+        OpenTable = OpenWithModeAndTransaction(newOpenMode, TrxID)
 
         Call SeekByOrder()
-        Return (False)
     End Function
 
     Public Sub SetOrderKey(ByVal sAD As String, ByVal lOrdNum As Integer, ByVal iOrdLine As Short)
@@ -257,10 +256,9 @@ Friend NotInheritable Class TransactionTable2
 
         Call InitBtrieveATRNCursor(newFileName, newOpenMode)
 
-        OpenWithModeAndTransaction(newOpenMode, TrxID)
+        OpenTable = OpenWithModeAndTransaction(newOpenMode, TrxID)
 
         Call SeekByCode()
-        Return (False)
     End Function
 
     Public Sub SetCodeKey(ByVal sCode As String)
@@ -468,10 +466,9 @@ Friend NotInheritable Class FontTable
 
         Call InitBtrieveAUFONTCursor(newFileName, newOpenMode)
 
-        OpenWithModeAndTransaction(newOpenMode, TrxID)
+        OpenTable = OpenWithModeAndTransaction(newOpenMode, TrxID)
 
         Call SeekByUserReport()
-        Return (False)
     End Function
 
     Public Sub SetUserReportKey(ByVal sUser As String, ByVal sProg As String, ByVal iRepNo As Short, ByVal sType As String, ByVal iElement As Short)
@@ -580,10 +577,9 @@ Friend NotInheritable Class DeliveryTable
 
         Call InitBtrieveDELCursor(newFileName, newOpenMode)
 
-        OpenWithModeAndTransaction(newOpenMode, TrxID)
+        OpenTable = OpenWithModeAndTransaction(newOpenMode, TrxID)
 
         Call SeekByDelivery()
-        Return (False)
     End Function
 
     Public Sub SetDeliveryKey(ByVal sType As String, ByVal sSLCode As String, ByVal sDCode As String)

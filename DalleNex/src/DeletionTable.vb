@@ -103,7 +103,7 @@ Friend NotInheritable Class DeletionTable
         End If
 
         Me.CommonInit(CommissionNumber, Mode)
-        Me.OpenWithModeAndTransaction(Mode, eTrxId)
+        OpenTable = Me.OpenWithModeAndTransaction(Mode, eTrxId)
         Me.WriteTypeDCodeSuppCode()
     End Function
 

@@ -97,9 +97,8 @@ Friend NotInheritable Class LedgerNoteTable
         End If
 
         InitialiseBuffers(path, btrOpenMode)
-        OpenWithModeAndTransaction(btrOpenMode, eTrxIDs)
+        OpenForTransaction = OpenWithModeAndTransaction(btrOpenMode, eTrxIDs)
         FindCurrentLedgerCode()
-        Return (False)
     End Function
 
 #End Region

@@ -106,7 +106,7 @@ Friend NotInheritable Class MediaGroupTable
         End If
 
         InitializeTable(p_strDatabasePath, p_eTrxOpen)
-        OpenWithModeAndTransaction(p_eTrxOpen, p_eTrxID)
+        OpenWithTrx = OpenWithModeAndTransaction(p_eTrxOpen, p_eTrxID)
         UseRecordKey()
         Exit Function
 

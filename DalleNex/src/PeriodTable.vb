@@ -109,7 +109,7 @@ Friend NotInheritable Class PeriodTable
         End If
 
         InitializeTable(p_strDatabasePath, p_eTrxOpen)
-        OpenWithModeAndTransaction(p_eTrxOpen, p_eTrxID)
+        OpenWithTrx = OpenWithModeAndTransaction(p_eTrxOpen, p_eTrxID)
         UseRecordKey()
         Exit Function
 

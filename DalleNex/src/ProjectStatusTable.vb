@@ -88,7 +88,7 @@ Friend NotInheritable Class ProjectStatusTable
         End If
 
         Me.CommonInit(CommissionNumber, Mode)
-        Me.OpenWithModeAndTransaction(Mode, eTrxId)
+        OpenTable = Me.OpenWithModeAndTransaction(Mode, eTrxId)
         Me.WriteUniqueId()
     End Function
 

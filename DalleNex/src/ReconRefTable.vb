@@ -95,11 +95,9 @@ Friend NotInheritable Class ReconRefTable
         '
         Me.PrivInit(PervasivePath, Index)
         '
-        MyBase.OpenWithModeAndTransaction(Index, TrxID)
+        OpenWithTransaction = MyBase.OpenWithModeAndTransaction(Index, TrxID)
         '
         Me.SeekCurrentReconRef()
-        ' Always returns False, whatever the open did.
-        Return False
     End Function
     '*---------------------------------------------------------------------------------
     '* Name : FindByReconRef

@@ -97,9 +97,8 @@ Friend NotInheritable Class SalesOrderHeaderTable
         End If
 
         InitialiseBuffers(path, btrOpenMode)
-        OpenWithModeAndTransaction(btrOpenMode, eTrxIDs)
+        OpenForTransaction = OpenWithModeAndTransaction(btrOpenMode, eTrxIDs)
         FindCurrentCustomerCode()
-        Return (False)
     End Function
 
 #End Region

@@ -96,9 +96,8 @@ Friend NotInheritable Class SalesPersonTotalsTable
         End If
 
         InitialiseBuffers(path, btrOpenMode)
-        OpenWithModeAndTransaction(btrOpenMode, eTrxIDs)
+        OpenForTransaction = OpenWithModeAndTransaction(btrOpenMode, eTrxIDs)
         FindCurrentSlsPCode()
-        Return (False)
     End Function
 
 #End Region

@@ -107,7 +107,7 @@ Friend NotInheritable Class SalespersonOrderTable
         End If
 
         InitializeTable(p_strDatabasePath, p_eTrxOpen)
-        OpenWithModeAndTransaction(p_eTrxOpen, p_eTrxID)
+        OpenWithTrx = OpenWithModeAndTransaction(p_eTrxOpen, p_eTrxID)
         UseRecordKey()
         Exit Function
 

@@ -162,7 +162,7 @@ Friend NotInheritable Class AuditTable
         ' Init the class
         InitClass(path, openMode)
         ' Open it
-        OpenWithModeAndTransaction(openMode, trxID)
+        OpenForTransaction = OpenWithModeAndTransaction(openMode, trxID)
 
         ' This keys index 0 from the fresh record, as the opening constructors do.
         SeekCurrentRecord()
@@ -429,7 +429,7 @@ Friend NotInheritable Class CategoryTable2
         ' Init the class
         InitClass(path, openMode)
         ' Open it
-        OpenWithModeAndTransaction(openMode, trxID)
+        OpenForTransaction = OpenWithModeAndTransaction(openMode, trxID)
 
         SeekCurrentCat()
     End Function
@@ -714,7 +714,7 @@ Friend NotInheritable Class RecurringHeaderTable
         ' Init the class
         InitClass(path, openMode)
         ' Open it
-        OpenWithModeAndTransaction(openMode, trxID)
+        OpenForTransaction = OpenWithModeAndTransaction(openMode, trxID)
 
         SeekCurrentUniqueId()
     End Function
@@ -1191,7 +1191,7 @@ Friend NotInheritable Class RecurringHistoryTable
         ' Init the class
         InitClass(path, openMode)
         ' Open it
-        OpenWithModeAndTransaction(openMode, trxID)
+        OpenForTransaction = OpenWithModeAndTransaction(openMode, trxID)
 
         SeekCurrentUniqueIdPostDate()
     End Function
@@ -1440,7 +1440,7 @@ Friend NotInheritable Class OrderLineTable
         ' Init the class
         InitClass(path, openMode)
         ' Open it
-        OpenWithModeAndTransaction(openMode, trxID)
+        OpenForTransaction = OpenWithModeAndTransaction(openMode, trxID)
 
         SeekCurrentCodeLine()
     End Function
@@ -1730,7 +1730,7 @@ Friend NotInheritable Class RecurringInvoiceLineTable
         ' Init the class
         InitClass(path, openMode)
         ' Open it
-        OpenWithModeAndTransaction(openMode, trxID)
+        OpenForTransaction = OpenWithModeAndTransaction(openMode, trxID)
 
         SeekCurrentUniqueIdLine()
     End Function

@@ -97,9 +97,8 @@ Friend NotInheritable Class TaxTagTable
         End If
 
         InitialiseBuffers(path, btrOpenMode)
-        OpenWithModeAndTransaction(btrOpenMode, eTrxIDs)
+        OpenForTransaction = OpenWithModeAndTransaction(btrOpenMode, eTrxIDs)
         FindCurrentTagCode()
-        Return (False)
     End Function
 
 #End Region

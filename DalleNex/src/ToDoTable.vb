@@ -97,9 +97,8 @@ Friend NotInheritable Class ToDoTable
         End If
 
         InitialiseBuffers(path, btrOpenMode)
-        OpenWithModeAndTransaction(btrOpenMode, eTrxIDs)
+        OpenForTransaction = OpenWithModeAndTransaction(btrOpenMode, eTrxIDs)
         FindCurrentUniqueId()
-        Return (False)
     End Function
 
 #End Region

@@ -98,9 +98,8 @@ Friend NotInheritable Class VatBatchTable
         End If
 
         InitialiseBuffers(path, btrOpenMode)
-        OpenWithModeAndTransaction(btrOpenMode, eTrxIDs)
+        OpenForTransaction = OpenWithModeAndTransaction(btrOpenMode, eTrxIDs)
         FindCurrentBatch()
-        Return (False)
     End Function
 
 #End Region

@@ -129,7 +129,7 @@ Friend NotInheritable Class AdvTable
   ''' Opens under a transaction id instead of through OpenTable. A suffix is appended to fName when
   ''' it lacks one. ddfName replaces the default file name when it is non-empty and falls back to
   ''' the default when it is empty. Neither fName nor ddfName may be Nothing, since EndsWith and
-  ''' Length are called on them. Always returns False.
+  ''' Length are called on them. Returns the open's result.
   ''' </summary>
   Friend Overloads Function OpenWithTransaction( _
       ByVal fName As String, _
@@ -149,12 +149,11 @@ Friend NotInheritable Class AdvTable
     Me.Initialize(fName, aMode)
     ' Comes after Initialize so the folder path, open mode and fresh buffers are all in place when
     ' the file is opened.
-    OpenWithModeAndTransaction(aMode, trackingID)
+    OpenWithTransaction = OpenWithModeAndTransaction(aMode, trackingID)
     ' Leaves index 0 selected, with a key built from the blank record that Initialize just
     ' created.
     WriteCurrent()
 
-    Return False
 
   End Function
 
@@ -511,10 +510,9 @@ Friend NotInheritable Class BlTable
 
     ' File Opening Mode
     Me.Initialize(fName, aMode)
-    OpenWithModeAndTransaction(aMode, trackingID)
+    OpenWithTransaction = OpenWithModeAndTransaction(aMode, trackingID)
     WriteCurrent()
 
-    Return False
 
   End Function
 
@@ -688,10 +686,9 @@ Friend NotInheritable Class NoteTable2
 
     ' File Opening Mode
     Me.Initialize(fName, aMode)
-    OpenWithModeAndTransaction(aMode, trackingID)
+    OpenWithTransaction = OpenWithModeAndTransaction(aMode, trackingID)
     WriteCurrent()
 
-    Return False
 
   End Function
 
@@ -1163,10 +1160,9 @@ Friend NotInheritable Class BtrTable
 
     ' File Opening Mode
     Me.Initialize(fName, aMode)
-    OpenWithModeAndTransaction(aMode, trackingID)
+    OpenWithTransaction = OpenWithModeAndTransaction(aMode, trackingID)
     WriteCurrent()
 
-    Return False
 
   End Function
 
@@ -1422,10 +1418,9 @@ Friend NotInheritable Class ControlTable3
 
     ' File Opening Mode
     Me.Initialize(fName, aMode)
-    OpenWithModeAndTransaction(aMode, trackingID)
+    OpenWithTransaction = OpenWithModeAndTransaction(aMode, trackingID)
     WriteNumber()
 
-    Return False
 
   End Function
 
@@ -1697,10 +1692,9 @@ Friend NotInheritable Class NameTable
 
     ' File Opening Mode
     Me.Initialize(fName, aMode)
-    OpenWithModeAndTransaction(aMode, trackingID)
+    OpenWithTransaction = OpenWithModeAndTransaction(aMode, trackingID)
     WriteId()
 
-    Return False
 
   End Function
 
@@ -1919,10 +1913,9 @@ Friend NotInheritable Class MasterTable
 
     ' File Opening Mode
     Me.Initialize(fName, aMode)
-    OpenWithModeAndTransaction(aMode, trackingID)
+    OpenWithTransaction = OpenWithModeAndTransaction(aMode, trackingID)
     WriteKey()
 
-    Return False
 
   End Function
 
@@ -2480,10 +2473,9 @@ Friend NotInheritable Class SegmentTable
 
     ' File Opening Mode
     Me.Initialize(fName, aMode)
-    OpenWithModeAndTransaction(aMode, trackingID)
+    OpenWithTransaction = OpenWithModeAndTransaction(aMode, trackingID)
     WriteCodeA()
 
-    Return False
 
   End Function
 

@@ -477,7 +477,7 @@ Friend NotInheritable Class VatTable2
             _fileName = ResourceStrings.Lookup(1287121365)
         End If
         Initialise(sPath, iOpen)
-        OpenWithModeAndTransaction(iOpen, transactionId)
+        OpenForTransaction = OpenWithModeAndTransaction(iOpen, transactionId)
         ' As in the constructors, index 0 is selected from the current record after opening.
         SetBatchNumberKeyFromCurrent()
     End Function
@@ -703,7 +703,7 @@ Friend NotInheritable Class DiscountTable
             _fileName = ResourceStrings.Lookup(1287121296)
         End If
         Initialise(sPath, iOpen)
-        OpenWithModeAndTransaction(iOpen, transactionId)
+        OpenForTransaction = OpenWithModeAndTransaction(iOpen, transactionId)
         SetProductKeyFromCurrent()
     End Function
 
@@ -1441,7 +1441,7 @@ Friend NotInheritable Class ResourceTable
             _fileName = ResourceStrings.Lookup(1287126194)
         End If
         Initialise(sPath, iOpen)
-        OpenWithModeAndTransaction(iOpen, transactionId)
+        OpenForTransaction = OpenWithModeAndTransaction(iOpen, transactionId)
         SetUniqueIdKeyFromCurrent()
     End Function
 
@@ -1604,7 +1604,7 @@ Friend NotInheritable Class SalesLineTable
             _fileName = ResourceStrings.Lookup(1287113724)
         End If
         Initialise(sPath, iOpen)
-        OpenWithModeAndTransaction(iOpen, transactionId)
+        OpenForTransaction = OpenWithModeAndTransaction(iOpen, transactionId)
         SetPcatKeyFromCurrent()
     End Function
 
