@@ -536,7 +536,7 @@ Friend MustInherit Class TableBase
         nch = path.Length
 
         rc = BtrieveNative.BTRCALLID(btrOp.Create, PositionBlock, Record, nl, fileName, CByte(nch), 0, ParamBlock)
-        rc = BtrieveNative.BTRCALLID(btrOp.Open, PositionBlock, System.IntPtr.Zero, 0, fileName, CByte(nch), CShort(_openMode), ParamBlock)
+        rc = BtrieveNative.BTRCALLID(28, PositionBlock, System.IntPtr.Zero, 0, fileName, CByte(nch), CShort(_openMode), ParamBlock)
         ' Only the last call's code is returned.
         Return (rc = 0)
     End Function
