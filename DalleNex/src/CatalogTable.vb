@@ -91,7 +91,7 @@ Friend NotInheritable Class CatalogTable
         ' The table's record buffer is the record's own buffer, so a read fills _catRecord
         ' directly, with no copying step.
         RecordBuffer = _catRecord._recordBuffer2
-        KeyBuffer = New RecordBuffer(_keyPrefix & CStr(0), 20)
+        KeyBuffer = New RecordBuffer(_keyPrefix & CStr(0), 10)
 
         'SET THE PATH FROM THE ORIGINAL CALL.
         SetFolderPath(path)

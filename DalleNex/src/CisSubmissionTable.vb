@@ -80,8 +80,8 @@ Friend NotInheritable Class CisSubmissionTable
         Me._keyPrefix = ResourceStrings.Lookup(1287122490)
         m_IMTACISSSRecord = New CisSubmissionRecord
         Me.RecordBuffer = m_IMTACISSSRecord._recordBuffer2
-        ' Sized 32, which fits key 0 (lUniqueID), key 1 (two 2-byte values) and key 2 (sCorrelationID).
-        Me.KeyBuffer = New RecordBuffer(Me._keyPrefix & CStr(0), 32)
+        ' Sized 4, which fits both key 0 (lUniqueID) and key 1 (two 2-byte values).
+        Me.KeyBuffer = New RecordBuffer(Me._keyPrefix & CStr(0), 4)
         Me.SetFolderPath(PervasivePath)
         Me._openMode = Index
     End Sub

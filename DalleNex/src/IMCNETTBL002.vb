@@ -432,7 +432,7 @@ Friend NotInheritable Class SalesOrderTable
         _keyPrefix = ResourceStrings.Lookup(1287114469)
         _record = New SalesOrderRecord()
         RecordBuffer = _record._recordBuffer2
-        KeyBuffer = New RecordBuffer(_keyPrefix & CStr(0), 16)
+        KeyBuffer = New RecordBuffer(_keyPrefix & CStr(0), 10)
         SetFolderPath(folder)
         _openMode = mode
     End Sub

@@ -1099,13 +1099,13 @@ Friend NotInheritable Class MrpOrderTable
     End Function
 
     ''' <summary>
-    ''' The key buffer is created with 12 bytes, the length of the longest key, index 2.
+    ''' The key buffer is created with 5 bytes, the length of the index 0 key.
     ''' </summary>
     Private Sub Initialise(ByVal datapath As String, ByVal prmMode As DalleNex.btrOpen)
         _keyPrefix = ResourceStrings.Lookup(1287118924)
         mrec = New MrpOrderRecord
         RecordBuffer = mrec._recordBuffer2
-        KeyBuffer = New RecordBuffer(_keyPrefix & CStr(0), 12)
+        KeyBuffer = New RecordBuffer(_keyPrefix & CStr(0), 5)
         SetFolderPath(datapath)
         _openMode = prmMode
     End Sub
@@ -1125,8 +1125,8 @@ Friend NotInheritable Class MrpOrderTable
     End Function
 
     ''' <summary>
-    ''' The status byte comes first, then the order number at key byte 1: 1 + 4 = 5, the length
-    ''' passed to SetIndex.
+    ''' The status byte comes first, then the order number at key byte 1: 1 + 4 = 5, the key buffer
+    ''' length set in Initialise.
     ''' </summary>
     Public Sub SetStatusOrder(ByVal sStatus As String, ByVal lOrdNo As Integer)
         SetIndex(0, 5)

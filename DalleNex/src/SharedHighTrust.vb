@@ -569,8 +569,8 @@ Friend NotInheritable Class VatTable3
         _keyPrefix = ResourceStrings.Lookup(1287123303)
         m_MyRecord = New VatRecord3()
         RecordBuffer = m_MyRecord._recordBuffer2
-        ' The key buffer is created 24 bytes long, the size of the largest key (index 2).
-        KeyBuffer = New RecordBuffer(_keyPrefix & 0, 24)
+        ' The key buffer is created 4 bytes long, the size of the index 0 and 1 keys.
+        KeyBuffer = New RecordBuffer(_keyPrefix & 0, 4)
         SetFolderPath(psPath)
         _openMode = piOpenMode
     End Sub
