@@ -258,9 +258,8 @@ Friend NotInheritable Class DiscountTable2
         ' Runs after the file name is chosen and before the open, and resets the record and key
         ' buffers.
         Me.CommonInit(CommissionNumber, Mode)
-        Dim bOpened As Boolean = Me.OpenWithModeAndTransaction(Mode, eTrxId)
+        OpenTable = Me.OpenWithModeAndTransaction(Mode, eTrxId)
         Me.WriteBatchNumber()
-        Return bOpened
     End Function
 
     Public Sub PutBatchNumber(ByVal lBatch As Integer)
