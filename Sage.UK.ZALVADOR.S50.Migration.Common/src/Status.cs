@@ -733,7 +733,7 @@ namespace Sage.UK.ZALVADOR.S50.Migration.Common
             }
             // EventID is set per thread just before each call, so the event log entry gets the
             // right ID: 1 for info, 2 for warning, 3 for error, 9 for debug.
-            log4net.ThreadContext.Properties["EventID"] = 2;
+            log4net.ThreadContext.Properties["EventID"] = (int)eStatusEventID.Warn;
 
             if (ex == null)
             {
@@ -751,7 +751,7 @@ namespace Sage.UK.ZALVADOR.S50.Migration.Common
             {
                 return;
             }
-			log4net.ThreadContext.Properties["EventID"] = 3;
+			log4net.ThreadContext.Properties["EventID"] = (int)eStatusEventID.Error;
 
             if (ex == null)
             {
@@ -769,7 +769,7 @@ namespace Sage.UK.ZALVADOR.S50.Migration.Common
             {
                 return;
             }
-			log4net.ThreadContext.Properties["EventID"] = 9;
+			log4net.ThreadContext.Properties["EventID"] = (int)eStatusEventID.Debug;
             Log.Debug(msg);
         }
 
@@ -779,7 +779,7 @@ namespace Sage.UK.ZALVADOR.S50.Migration.Common
             {
                 return;
             }
-			log4net.ThreadContext.Properties["EventID"] = 1;
+			log4net.ThreadContext.Properties["EventID"] = (int)eStatusEventID.Info;
             Log.Info(msg);
         }
         #endregion
