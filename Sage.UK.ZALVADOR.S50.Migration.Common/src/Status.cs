@@ -507,12 +507,12 @@ namespace Sage.UK.ZALVADOR.S50.Migration.Common
                 sWarnNum += ex.Message;
             }
 
-            var area1 = area.GetName<StatusArea>();
-            if (area1 != null)
+            var areaName = area.GetName<StatusArea>();
+            if (areaName != null)
             {
                 sWarnNum = string.IsNullOrEmpty(code)
                     ? sWarnNum
-                    : string.Format(CultureInfo.InvariantCulture, ResourceUtil.GetString("ErrorReport_WarnOfError"), sWarnNum, area1.TrimEnd('s'), code);
+                    : string.Format(CultureInfo.InvariantCulture, ResourceUtil.GetString("ErrorReport_WarnOfError"), sWarnNum, areaName.TrimEnd('s'), code);
             }
 
             // This particular exception text is only logged and never shown to the user. The check
