@@ -123,7 +123,7 @@ namespace Sage.UK.ZALVADOR.S50.Migration.Common {
       // Each call restarts numbering at the creation start, so the same tax rate gets the same
       // code on every call while the mappings are unchanged.
       var taxCode = Sage50TaxRateCreationStart;
-      var mapper = (MapperType)(SageMigration.IsIrish == true ? MapperType.TaxRatesForIreland : MapperType.TaxRatesForUk);
+      var mapper = SageMigration.IsIrish == true ? MapperType.TaxRatesForIreland : MapperType.TaxRatesForUk;
 
       // auto map any non-mapped tax rates (ie. where code = CREATENEW)
       if (MappedItem(mapper, taxRate).Key == "CREATENEW") {

@@ -15,9 +15,7 @@ namespace Sage.UK.ZALVADOR.S50.Migration.Common
         {
             if (reader.NodeType != XmlNodeType.Element) return;
 
-            // The cast assumes the factory hands back an IImporter2 here; any other type throws
-            // InvalidCastException.
-            var importer = (IImporter2)ImporterFactory.GetImporter(ref reader);
+            var importer = ImporterFactory.GetImporter(ref reader);
             
             ISourceEntity annotatedEntity = ImporterFactory.GetEntity(ref reader);
 
