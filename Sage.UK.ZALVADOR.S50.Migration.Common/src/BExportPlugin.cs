@@ -229,11 +229,11 @@ namespace Sage.UK.ZALVADOR.S50.Migration.Common
             var created = false;
             // Below 111 MB the dialog offers only Retry or Cancel; Cancel falls through the switch
             // and returns false.
-            if (totalFreeDiskSpace < 111d)
+            if (totalFreeDiskSpace < SageMigration.EmptySage50Size)
             {
                 result = System.Windows.Forms.MessageBox.Show(
                     string.Format("The estimated disk space required for migration, {0}MB, is more than the total free disk space, {1}MB, available and less than the minimum required, {2}MB, to create an empty {3} company.",
-                                  estDiskSpaceRequired.ToString("N"), totalFreeDiskSpace.ToString("N"), 111.ToString("N"),
+                                  estDiskSpaceRequired.ToString("N"), totalFreeDiskSpace.ToString("N"), SageMigration.EmptySage50Size.ToString("N"),
                                   SageMigration.DestinationProductName), "Disk Space Error", System.Windows.Forms.MessageBoxButtons.RetryCancel, System.Windows.Forms.MessageBoxIcon.Warning);
             }
             else
