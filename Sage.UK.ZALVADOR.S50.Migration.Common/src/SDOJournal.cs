@@ -548,7 +548,7 @@ namespace Sage.UK.ZALVADOR.S50.Migration.Common
         {
             // Nominal lines always use tax code 9 with zero tax, so they always get a split in
             // Save.
-            base.Addline(nominalAcct, departmentref, lineDescription, amt, 9, 0m);
+            base.Addline(nominalAcct, departmentref, lineDescription, amt, Sage50TaxCodes.NonVatableTaxCode.ToShort(), 0m);
         }
     }
 
