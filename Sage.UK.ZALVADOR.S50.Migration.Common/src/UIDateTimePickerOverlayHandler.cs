@@ -105,13 +105,12 @@ namespace Sage.UK.ZALVADOR.S50.Migration.Common
             int arrowX = _picker.Width - 15;
             int arrowY = 1 + _picker.Height / 2;
 
-            Pen touchScreenGreen = new Pen(grayBorder, 2);
-            using (Pen blackPen = touchScreenGreen)
+            using (Pen arrowPen = new Pen(grayBorder, 2))
             {
-                blackPen.StartCap = System.Drawing.Drawing2D.LineCap.Round;
-                blackPen.EndCap = System.Drawing.Drawing2D.LineCap.Round;
-                e.Graphics.DrawLine(blackPen, arrowX + 9, arrowY - 3, arrowX + 3, arrowY + 3);
-                e.Graphics.DrawLine(blackPen, arrowX - 3, arrowY - 3, arrowX + 3, arrowY + 3);
+                arrowPen.StartCap = System.Drawing.Drawing2D.LineCap.Round;
+                arrowPen.EndCap = System.Drawing.Drawing2D.LineCap.Round;
+                e.Graphics.DrawLine(arrowPen, arrowX + 9, arrowY - 3, arrowX + 3, arrowY + 3);
+                e.Graphics.DrawLine(arrowPen, arrowX - 3, arrowY - 3, arrowX + 3, arrowY + 3);
             }
 
             // Get text to draw
