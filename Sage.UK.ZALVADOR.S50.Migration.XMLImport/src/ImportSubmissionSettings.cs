@@ -16,7 +16,7 @@ namespace Sage.UK.ZALVADOR.S50.Migration.XMLImport {
 		/// Writes the settings into fixed byte positions of ESUBMSSN.DTA. Each text field is given
 		/// a byte length, for example 24 for the user id at 0x01F0.
 		/// </summary>
-		private void PatchESubmissionSetingsFile2015(S50SubmissionSettings settings) {
+		private void PatchESubmissionSettingsFile2015(S50SubmissionSettings settings) {
 			SDO.BinaryPatchFile("ESUBMSSN.DTA", Offset("01F0"), settings.Userid, 24);
 			SDO.BinaryPatchFile("ESUBMSSN.DTA", Offset("0208"), settings.Taxofficenumber, 4);
 			SDO.BinaryPatchFile("ESUBMSSN.DTA", Offset("0221"), settings.Forenames, 31);
@@ -45,10 +45,10 @@ namespace Sage.UK.ZALVADOR.S50.Migration.XMLImport {
 			Prepare();
 
 			try {
-				using (var setttings = source as S50SubmissionSettings) {
+				using (var settings = source as S50SubmissionSettings) {
 					// A source that is not S50SubmissionSettings arrives here as null, and any
 					// exception from that is reported through LogError.
-					PatchESubmissionSetingsFile2015(setttings);
+					PatchESubmissionSettingsFile2015(settings);
 				}
 			} catch (Exception e) {
 				return LogError(this, "", e);
