@@ -137,7 +137,7 @@ namespace Sage.UK.ZALVADOR.S50.Migration.XMLImport {
 
 			var success = true;
 
-			var currentError = "";
+			var exportRef = "";
 
 			try {
 				using (var product = source as S50Product) {
@@ -147,7 +147,7 @@ namespace Sage.UK.ZALVADOR.S50.Migration.XMLImport {
 						return LogError("Deserialization");
 					}
 
-					currentError = product.ExpRef;
+					exportRef = product.ExpRef;
 
 					tradeQty = product.DiscALevel9Qty;
 					tradePrice = product.DiscALevel9Rate;
@@ -182,15 +182,15 @@ namespace Sage.UK.ZALVADOR.S50.Migration.XMLImport {
 						CreateStockAllocation(product);
 						CreatePriceListEntries(product);
 					} else {
-						Status.Warn(StatusArea.Products, String.Format(CultureInfo.InvariantCulture, Status.GetMessageString(ErrorCodes.PRO_ENTITY_IMPORT_S50_ENTITY_FAILED), product.StockCode), ErrorCodes.PRO_ENTITY_IMPORT_S50_ENTITY_FAILED, currentError);
+						Status.Warn(StatusArea.Products, String.Format(CultureInfo.InvariantCulture, Status.GetMessageString(ErrorCodes.PRO_ENTITY_IMPORT_S50_ENTITY_FAILED), product.StockCode), ErrorCodes.PRO_ENTITY_IMPORT_S50_ENTITY_FAILED, exportRef);
 						Status.Debug(this, String.Format(CultureInfo.InvariantCulture, Status.GetMessageString(ErrorCodes.PRO_ENTITY_IMPORT_S50_ENTITY_FAILED), product.StockCode));
 					}
 
 
 				}
 			} catch (Exception e) {
-				Status.Debug(this, String.Format(CultureInfo.InvariantCulture, Status.GetMessageString(ErrorCodes.PRO_ENTITY_IMPORT_S50_ENTITY_FAILED), currentError));
-				Status.WarnOfError(StatusArea.Products, String.Format(CultureInfo.InvariantCulture, Status.GetMessageString(ErrorCodes.PRO_ENTITY_IMPORT_S50_ENTITY_FAILED), this), e, ErrorCodes.PRO_ENTITY_IMPORT_S50_ENTITY_FAILED, currentError, true);
+				Status.Debug(this, String.Format(CultureInfo.InvariantCulture, Status.GetMessageString(ErrorCodes.PRO_ENTITY_IMPORT_S50_ENTITY_FAILED), exportRef));
+				Status.WarnOfError(StatusArea.Products, String.Format(CultureInfo.InvariantCulture, Status.GetMessageString(ErrorCodes.PRO_ENTITY_IMPORT_S50_ENTITY_FAILED), this), e, ErrorCodes.PRO_ENTITY_IMPORT_S50_ENTITY_FAILED, exportRef, true);
 				success = false;
 			} finally {
 				// WrapUp runs on every path, including the early return after a failed

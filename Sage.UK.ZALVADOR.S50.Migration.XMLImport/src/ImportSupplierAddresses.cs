@@ -36,11 +36,11 @@ namespace Sage.UK.ZALVADOR.S50.Migration.XMLImport {
 						return LogError("Deserialization");
 					}
 
-					string currentError = pdel.ExpRef + " " + pdel.Reference;
+					string currentRef = pdel.ExpRef + " " + pdel.Reference;
 
 					// The address is indexed only if the save succeeds.
 					if (!pdel.Update()) {
-						return LogError("Update", currentError);
+						return LogError("Update", currentRef);
 					}
 					Status.Update("Importing Supplier Addresses", pdel.Reference);
 					// Each address reference is indexed to the record number it was saved under.

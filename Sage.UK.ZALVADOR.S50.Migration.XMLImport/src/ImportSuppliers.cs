@@ -43,7 +43,7 @@ namespace Sage.UK.ZALVADOR.S50.Migration.XMLImport {
 
 			var success = true;
 
-			var currentError = "";
+			var exportRef = "";
 
 			try {
 				using (var supplier = source as S50Supplier) {
@@ -51,7 +51,7 @@ namespace Sage.UK.ZALVADOR.S50.Migration.XMLImport {
 						return LogError("Deserialization");
 					}
 
-					currentError = supplier.ExpRef;
+					exportRef = supplier.ExpRef;
 
 					// Unless this field is exactly "N", the balance is zeroed. Any value other
 					// than "N" counts as exported, including an empty one.
@@ -63,13 +63,13 @@ namespace Sage.UK.ZALVADOR.S50.Migration.XMLImport {
 						Status.Update("Importing Suppliers", supplier.AccountRef);
 						WriteMemo(supplier);
 					} else {
-						Status.Warn(StatusArea.Suppliers, String.Format(CultureInfo.InvariantCulture, Status.GetMessageString(ErrorCodes.SUP_ENTITY_IMPORT_S50_ENTITY_FAILED), supplier.Name), ErrorCodes.SUP_ENTITY_IMPORT_S50_ENTITY_FAILED, currentError);
+						Status.Warn(StatusArea.Suppliers, String.Format(CultureInfo.InvariantCulture, Status.GetMessageString(ErrorCodes.SUP_ENTITY_IMPORT_S50_ENTITY_FAILED), supplier.Name), ErrorCodes.SUP_ENTITY_IMPORT_S50_ENTITY_FAILED, exportRef);
 						Status.Debug(this, String.Format(CultureInfo.InvariantCulture, Status.GetMessageString(ErrorCodes.SUP_ENTITY_IMPORT_S50_ENTITY_FAILED), supplier.Name));
 					}
 				}
 			} catch (Exception e) {
-				Status.Debug(this, String.Format(CultureInfo.InvariantCulture, Status.GetMessageString(ErrorCodes.SUP_ENTITY_IMPORT_S50_ENTITY_FAILED), currentError));
-				Status.WarnOfError(StatusArea.Suppliers, String.Format(CultureInfo.InvariantCulture, Status.GetMessageString(ErrorCodes.SUP_ENTITY_IMPORT_S50_ENTITY_FAILED), this), e, ErrorCodes.SUP_ENTITY_IMPORT_S50_ENTITY_FAILED, currentError, true);
+				Status.Debug(this, String.Format(CultureInfo.InvariantCulture, Status.GetMessageString(ErrorCodes.SUP_ENTITY_IMPORT_S50_ENTITY_FAILED), exportRef));
+				Status.WarnOfError(StatusArea.Suppliers, String.Format(CultureInfo.InvariantCulture, Status.GetMessageString(ErrorCodes.SUP_ENTITY_IMPORT_S50_ENTITY_FAILED), this), e, ErrorCodes.SUP_ENTITY_IMPORT_S50_ENTITY_FAILED, exportRef, true);
 				success = false;
 			} finally {
 				base.WrapUp();
