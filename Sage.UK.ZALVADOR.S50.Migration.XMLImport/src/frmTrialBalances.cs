@@ -383,9 +383,9 @@ namespace Sage.UK.ZALVADOR.S50.Migration.XMLImport
             }
             else
             {
-                string targetId = IdFromRow(row);
-                var sourceIds = IdsMappedToSource(targetId);
-                HighlightRow(TrialBalanceTargetGrid, sourceIds);
+                string sourceId = IdFromRow(row);
+                var targetIds = IdsMappedToSource(sourceId);
+                HighlightRow(TrialBalanceTargetGrid, targetIds);
             }
         }
 
@@ -397,9 +397,9 @@ namespace Sage.UK.ZALVADOR.S50.Migration.XMLImport
             }
             else
             {
-                string sourceId = IdFromRow(row);
-                var targetIds = IdsMappedToTarget(sourceId);
-                HighlightRow(TrialBalanceSourceGrid, targetIds);
+                string targetId = IdFromRow(row);
+                var sourceIds = IdsMappedToTarget(targetId);
+                HighlightRow(TrialBalanceSourceGrid, sourceIds);
             }
         }
 
