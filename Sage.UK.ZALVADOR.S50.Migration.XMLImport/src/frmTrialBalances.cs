@@ -531,10 +531,10 @@ namespace Sage.UK.ZALVADOR.S50.Migration.XMLImport
             string targetIdToMatch = ExtractNominalAccountValue(targetId);
             var sourceIds = new List<string>();
 
-            foreach (var idePair in _mapping.Mappings)
+            foreach (var mapPair in _mapping.Mappings)
             {
-                var sourceMapNode = idePair.Key;
-                var targetMapNode = idePair.Value;
+                var sourceMapNode = mapPair.Key;
+                var targetMapNode = mapPair.Value;
 
                 if (targetMapNode.HasTag("AccountNumber"))
                 {
