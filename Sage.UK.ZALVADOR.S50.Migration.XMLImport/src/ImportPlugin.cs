@@ -53,7 +53,7 @@ namespace Sage.UK.ZALVADOR.S50.Migration.XMLImport
 
 		public IImportPlugin AsImportPlugin()
 		{
-			return this as IImportPlugin;
+			return this;
 		}
 
 		public IPluginProperties Properties => new PluginProperties(AssemblyBuildNumber, PluginIdentifier, PluginName, PluginShortName);

@@ -93,7 +93,7 @@ namespace Sage.UK.ZALVADOR.S50.Migration.XMLImport
                     // value in the reused buffer, which starts at zero.
                     for (var i = 0; i < codelength - 1; i++)
                     { 
-                        index[i] = i < kvp.Key.Length ? Convert.ToByte(codebytes[i]) : Convert.ToByte(32);
+                        index[i] = i < kvp.Key.Length ? codebytes[i] : Convert.ToByte(32);
                     }
                     // BitConverter uses machine byte order, which matches the little-endian read
                     // on Windows.

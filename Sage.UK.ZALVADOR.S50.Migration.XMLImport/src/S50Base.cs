@@ -176,7 +176,7 @@ namespace Sage.UK.ZALVADOR.S50.Migration.XMLImport
         /// </summary>
         protected void SetProperty(dynamic sdoobject, string sPropertyName, object value)
         {
-            sdoobject.GetType().InvokeMember(sPropertyName, System.Reflection.BindingFlags.SetProperty, null, sdoobject, (object[])(new object[] { value }));
+            sdoobject.GetType().InvokeMember(sPropertyName, System.Reflection.BindingFlags.SetProperty, null, sdoobject, new object[] { value });
         }
         /// <summary>
         /// Converts a null date to DateTime.MinValue (which is empty as far as SDO is concerned).

@@ -33,7 +33,7 @@ namespace Sage.UK.ZALVADOR.S50.Migration.XMLImport
 
                     // Boxed as object because Label.Load takes the key by ref. Label 6 is used as
                     // it stands.
-                    object key = (int)6;
+                    object key = 6;
 
                     if (label != null)
                     {

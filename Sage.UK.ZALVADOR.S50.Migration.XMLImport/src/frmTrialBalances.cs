@@ -472,7 +472,7 @@ namespace Sage.UK.ZALVADOR.S50.Migration.XMLImport
                 foreach (DataGridViewRow row in trialBalanceGrid.Rows)
                 {
                     string valueFromId = ExtractNominalAccountValue(id);
-                    string valueFromRow = ExtractNominalAccountValue(row.Cells[(int)(int) GridColumns.RefColumn].Value.ToString());
+                    string valueFromRow = ExtractNominalAccountValue(row.Cells[(int)GridColumns.RefColumn].Value.ToString());
 
                     if (valueFromId == valueFromRow && !valueFromId.IsBlank())
                     {
