@@ -214,9 +214,8 @@ namespace Sage.UK.ZALVADOR.S50.Migration.XMLImport
             // Progress runs 25, then layouts 33 to 66, reports 66 to 99, then 100.
             if (includeLayoutCopyStage)
             {
-                var action1 = new Action<double>(UpdateReportCopyProgress);
                 Sage50Companies.CopyLayouts(UpdateLayoutCopyProgress, SDO.TargetFolder);
-                Sage50Companies.CopyReports(action1, SDO.TargetFolder);
+                Sage50Companies.CopyReports(UpdateReportCopyProgress, SDO.TargetFolder);
             }
 
             Status.ProgressReporter.ReportProgress(100, string.Format("New {0} Company Created.", PluginShortName));

@@ -30,8 +30,7 @@ namespace Sage.UK.ZALVADOR.S50.Migration.XMLImport
 		}
 		public static S50Currency FromXml(ref XmlReader reader)
 		{
-			var v = new Sage.UK.ZALVADOR.S50.Migration.Common.XMLBase();
-			return v.FromXml<S50Currency>(ref reader);
+			return new Sage.UK.ZALVADOR.S50.Migration.Common.XMLBase().FromXml<S50Currency>(ref reader);
 
 		}
 		public S50Currency()

@@ -85,8 +85,7 @@ namespace Sage.UK.ZALVADOR.S50.Migration.XMLImport
         /// </summary>
         public static bool OpenResources()
         {
-            bool result = S50Base.OpenResources(out _rm, FileResources);
-            return result;
+            return S50Base.OpenResources(out _rm, FileResources);
         }
 
         /// <summary>
@@ -95,8 +94,7 @@ namespace Sage.UK.ZALVADOR.S50.Migration.XMLImport
         /// </summary>
         public static bool ReleaseResources()
         {
-            bool result = S50Base.ReleaseResources(_rm);
-            return result;
+            return S50Base.ReleaseResources(_rm);
         }
 
         /// <summary>
