@@ -28,11 +28,11 @@ namespace Sage.UK.ZALVADOR.S50.Migration.XMLImport.Helpers
             catch (LaunchDestinationExeException exception)
             {
                 // Code 9801 marks a launch-target failure, 9802 any other failure.
-                Status.Info(StatusArea.Project, exception.Message, 9801, "");
+                Status.Info(StatusArea.Project, exception.Message, (int)MessageType.exMigrationSage50NotInstalled, "");
             }
             catch (Exception exception)
             {
-                Status.Info(StatusArea.Project, exception.Message, 9802, "");
+                Status.Info(StatusArea.Project, exception.Message, (int)MessageType.exLaunchAccountsFailure, "");
             }
         }
     }
