@@ -198,7 +198,7 @@ Friend MustInherit Class TableBase
         keyLen = CByte(key.Length)
 
         Try
-            _lastError = BtrieveNative.BTRCALLID(26, PositionBlock, record, CUInt(RecordBuffer.GetLength()), keyBuf, keyLen, _activeIndex, ParamBlock)
+            _lastError = BtrieveNative.BTRCALLID(btrOp.BTRVersion, PositionBlock, record, CUInt(RecordBuffer.GetLength()), keyBuf, keyLen, _activeIndex, ParamBlock)
         Catch ex As Exception
             ShowMessage(ex.Message, ResourceStrings.Lookup(1287100997), MessageBoxIcon.Hand)
             Return False
@@ -536,7 +536,7 @@ Friend MustInherit Class TableBase
         nch = path.Length
 
         rc = BtrieveNative.BTRCALLID(btrOp.Create, PositionBlock, Record, nl, fileName, CByte(nch), 0, ParamBlock)
-        rc = BtrieveNative.BTRCALLID(28, PositionBlock, System.IntPtr.Zero, 0, fileName, CByte(nch), CShort(_openMode), ParamBlock)
+        rc = BtrieveNative.BTRCALLID(btrOp.Reset, PositionBlock, System.IntPtr.Zero, 0, fileName, CByte(nch), CShort(_openMode), ParamBlock)
         ' Only the last call's code is returned.
         Return (rc = 0)
     End Function
