@@ -290,9 +290,9 @@ Friend NotInheritable Class ProfileRecord
     ''' separate buffer objects.
     ''' </summary>
     Public Function Clone() As DalleNex.IMTAPROFRecord Implements DalleNex.IMTAPROFRecord.Clone
-        Dim lCloneCustomer As ProfileRecord = New ProfileRecord()
-        lCloneCustomer._recordBuffer2.CopyFrom(Me._recordBuffer2) ' Update the memory buffer
-        Clone = CType(lCloneCustomer, DalleNex.IMTAPROFRecord)
+        Dim lCloneProfile As ProfileRecord = New ProfileRecord()
+        lCloneProfile._recordBuffer2.CopyFrom(Me._recordBuffer2) ' Update the memory buffer
+        Clone = CType(lCloneProfile, DalleNex.IMTAPROFRecord)
     End Function
 
     Public Function RecordLength() As Integer

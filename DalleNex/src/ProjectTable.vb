@@ -410,9 +410,9 @@ Friend NotInheritable Class ProjectRecord
     ''' original hold separate buffer objects.
     ''' </summary>
     Public Function Clone() As DalleNex.IMTAPROJRecord Implements DalleNex.IMTAPROJRecord.Clone
-        Dim lCloneCustomer As ProjectRecord = New ProjectRecord()
-        lCloneCustomer._recordBuffer2.CopyFrom(Me._recordBuffer2) ' Update the memory buffer
-        Clone = CType(lCloneCustomer, DalleNex.IMTAPROJRecord)
+        Dim lCloneProject As ProjectRecord = New ProjectRecord()
+        lCloneProject._recordBuffer2.CopyFrom(Me._recordBuffer2) ' Update the memory buffer
+        Clone = CType(lCloneProject, DalleNex.IMTAPROJRecord)
     End Function
 
     Public Function RecordLength() As Integer
