@@ -422,7 +422,7 @@ Friend MustInherit Class TableBase
         Dim rc As Integer
 
         Dim IPath As String
-        Dim lenPath As Long
+        Dim layoutLength As Long
         Dim FilePath(255) As Byte
 
         Dim tRecord As PackedRecordBlock
@@ -444,11 +444,11 @@ Friend MustInherit Class TableBase
         ' it also resets _activeIndex to 0.
         Me.ReadRecord(tRecord, 0)
         ' The size of the layout block must fit in 16 bits.
-        lenPath = CUShort(Marshal.SizeOf(tRecord))
+        layoutLength = CUShort(Marshal.SizeOf(tRecord))
 
         rc = BtrieveNative.BTRCALLID(btrOp.Close, PositionBlock, System.IntPtr.Zero, 0, System.IntPtr.Zero, 0, 0, ParamBlock)
         nch = IPath.Length
-        rc = BtrieveNative.BTRCALLID(btrOp.Create, PositionBlock, tRecord, lenPath, FilePath, CByte(nch), 0, ParamBlock)
+        rc = BtrieveNative.BTRCALLID(btrOp.Create, PositionBlock, tRecord, layoutLength, FilePath, CByte(nch), 0, ParamBlock)
         rc = BtrieveNative.BTRCALLID(btrOp.Open, PositionBlock, System.IntPtr.Zero, 0, FilePath, CByte(nch), CShort(_openMode), ParamBlock)
 
         ' Earlier return codes are overwritten, so the result reflects only the reopen. _isOpen is
@@ -508,9 +508,9 @@ Friend MustInherit Class TableBase
     End Function
 
     ''' <summary>
-    ''' Creates the file named index in this table's folder, using this table's layout.
+    ''' Creates the file named newFileName in this table's folder, using this table's layout.
     ''' </summary>
-    Protected Function CreateFile(ByVal index As String) As Boolean
+    Protected Function CreateFile(ByVal newFileName As String) As Boolean
         Dim i, rc, nch As Integer
         Dim nl As Long
         Dim path As String
@@ -520,7 +520,7 @@ Friend MustInherit Class TableBase
         Record = Nothing
 
         ' Get the database full path
-        path = GetFolderPath() & index
+        path = GetFolderPath() & newFileName
 
         ' The layout is read while this table is still open; ReadRecord throws otherwise.
         Call Me.ReadRecord(Record, 0)
@@ -681,7 +681,7 @@ Friend MustInherit Class TableBase
     ''' Throws when the table is closed, even if the index is unchanged. This makes the opening
     ''' constructors throw after a failed open.
     ''' </summary>
-    Protected Sub SetIndex(ByVal index As Int16, ByVal key As Long)
+    Protected Sub SetIndex(ByVal index As Int16, ByVal keyLength As Long)
         If Not _isOpen Then
             Throw CreateError(_fileName, 3)
         End If
@@ -695,7 +695,7 @@ Friend MustInherit Class TableBase
             BtrieveNative.BTRCALLID(btrOp.GetDirect, PositionBlock, System.IntPtr.Zero, CUInt(RecordBuffer.GetLength()), KeyBuffer.GetBufferPointer(), CByte(KeyBuffer.GetLength()), _activeIndex, ParamBlock)
 
             ' update the current key path
-            KeyBuffer = New RecordBuffer(_keyPrefix & CStr(index), CInt(key))
+            KeyBuffer = New RecordBuffer(_keyPrefix & CStr(index), CInt(keyLength))
         End If
     End Sub
 
