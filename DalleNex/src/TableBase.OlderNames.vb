@@ -1,6 +1,6 @@
 ''' <summary>
-''' The older names of TableBase members, which the record sets of this part still use. Each
-''' one reads or calls the member that TableBase now has in its place.
+''' The older names of TableBase members, which the record sets from the older copy of this
+''' library still use. Each one reads or calls the member that TableBase now has in its place.
 ''' </summary>
 Partial Friend MustInherit Class TableBase
 
