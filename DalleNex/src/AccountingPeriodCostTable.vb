@@ -104,27 +104,27 @@ Friend NotInheritable Class AccountingPeriodCostTable
 
 #Region " Primary Key Collection Methods "
 
-    Public Sub SetUniqueIdKey(ByVal p1 As Int32)
+    Public Sub SetUniqueIdKey(ByVal uniqueId As Int32)
         SetIndex(0, 4)
-        KeyBuffer.WriteInt32(p1, 0)
+        KeyBuffer.WriteInt32(uniqueId, 0)
     End Sub
 
-    Public Sub FindByUniqueId(ByVal p1 As Int32)
-        SetUniqueIdKey(p1)
+    Public Sub FindByUniqueId(ByVal uniqueId As Int32)
+        SetUniqueIdKey(uniqueId)
     End Sub
 
     Public Sub FindCurrentUniqueId()
         SetUniqueIdKey(CurrentRecord.lUniqueID)
     End Sub
 
-    Public Sub SetCodeKey(ByVal p1 As String)
+    Public Sub SetCodeKey(ByVal code As String)
         ' Index 1 is the 12-character code written at 0, not at its record offset of 4.
         SetIndex(1, 12)
-        KeyBuffer.WriteStringRaw(p1, 0, 12)
+        KeyBuffer.WriteStringRaw(code, 0, 12)
     End Sub
 
-    Public Sub FindByCode(ByVal p1 As String)
-        SetCodeKey(p1)
+    Public Sub FindByCode(ByVal code As String)
+        SetCodeKey(code)
     End Sub
 
     Public Sub FindCurrentCode()
@@ -132,18 +132,18 @@ Friend NotInheritable Class AccountingPeriodCostTable
     End Sub
 
     Public Sub SetCostTypeCodeKey( _
-            ByVal p1 As Int32, ByVal p2 As String)
+            ByVal costTypeId As Int32, ByVal code As String)
         ' 16-byte key: the cost type at 0 and the code at 4. This matches their order in the
         ' record, where the code comes before the cost type.
         SetIndex(2, 16)
-        KeyBuffer.WriteInt32(p1, 0)
-        KeyBuffer.WriteStringRaw(p2, 4, 12)
+        KeyBuffer.WriteInt32(costTypeId, 0)
+        KeyBuffer.WriteStringRaw(code, 4, 12)
     End Sub
 
     Public Sub FindByCostTypeCode( _
-            ByVal p1 As Int32, _
-            ByVal p2 As String)
-        SetCostTypeCodeKey(p1, p2)
+            ByVal costTypeId As Int32, _
+            ByVal code As String)
+        SetCostTypeCodeKey(costTypeId, code)
     End Sub
 
     Public Sub FindCurrentCostTypeCode()

@@ -105,29 +105,29 @@ Friend NotInheritable Class LedgerNoteTable
 
 #Region " Primary Key Collection Methods "
 
-    Public Sub SetLedgerCodeKey(ByVal p1 As String, ByVal p2 As String)
+    Public Sub SetLedgerCodeKey(ByVal ledger As String, ByVal code As String)
         ' The key mirrors the record layout: ledger at 0 and code at 2, for 12 bytes in total.
         SetIndex(0, 12)
-        KeyBuffer.WriteStringRaw(p1, 0, 2)
-        KeyBuffer.WriteStringRaw(p2, 2, 10)
+        KeyBuffer.WriteStringRaw(ledger, 0, 2)
+        KeyBuffer.WriteStringRaw(code, 2, 10)
     End Sub
 
-    Public Sub FindByLedgerCode(ByVal p1 As String, ByVal p2 As String)
-        SetLedgerCodeKey(p1, p2)
+    Public Sub FindByLedgerCode(ByVal ledger As String, ByVal code As String)
+        SetLedgerCodeKey(ledger, code)
     End Sub
 
     Public Sub FindCurrentLedgerCode()
         SetLedgerCodeKey(CurrentRecord.sLedger, CurrentRecord.sCode)
     End Sub
 
-    Public Sub SetCodeKey(ByVal p1 As String)
+    Public Sub SetCodeKey(ByVal code As String)
         ' Index 1 holds only the 10-byte code, written at 0 and not at its record offset of 2.
         SetIndex(1, 10)
-        KeyBuffer.WriteStringRaw(p1, 0, 10)
+        KeyBuffer.WriteStringRaw(code, 0, 10)
     End Sub
 
-    Public Sub FindByCode(ByVal p1 As String)
-        SetCodeKey(p1)
+    Public Sub FindByCode(ByVal code As String)
+        SetCodeKey(code)
     End Sub
 
     Public Sub FindCurrentCode()
