@@ -24,14 +24,14 @@ Friend NotInheritable Class BankTransactionTable
         Me.SeekCurrentAccountDateSequence()
     End Sub
 
-    Public Sub New(ByVal PervasivePath As String, ByVal Index As btrOpen)
+    Public Sub New(ByVal PervasivePath As String, ByVal OpenMode As btrOpen)
         Me._fileName = ResourceStrings.Lookup(1287122001)
-        Me.PrivInit(PervasivePath, Index)
+        Me.PrivInit(PervasivePath, OpenMode)
         MyBase.OpenTable()
         Me.SeekCurrentAccountDateSequence()
     End Sub
 
-    Public Sub New(ByVal PervasivePath As String, ByVal PervasiveName As String, ByVal Index As btrOpen)
+    Public Sub New(ByVal PervasivePath As String, ByVal PervasiveName As String, ByVal OpenMode As btrOpen)
         ' PervasiveName must not be Nothing. Only an empty string falls back to the default file
         ' name.
         If PervasiveName.Length > 0 Then
@@ -39,7 +39,7 @@ Friend NotInheritable Class BankTransactionTable
         Else
             Me._fileName = ResourceStrings.Lookup(1287122001)
         End If
-        Me.PrivInit(PervasivePath, Index)
+        Me.PrivInit(PervasivePath, OpenMode)
         MyBase.OpenTable()
         Me.SeekCurrentAccountDateSequence()
     End Sub
@@ -72,19 +72,19 @@ Friend NotInheritable Class BankTransactionTable
     '* Object      : PrivInit
     '* Description : Sets up the record and key buffers, folder and open mode.
     '*---------------------------------------------------------------------------------
-    Private Sub PrivInit(ByVal PervasivePath As String, ByVal Index As btrOpen)
+    Private Sub PrivInit(ByVal PervasivePath As String, ByVal OpenMode As btrOpen)
         Me._keyPrefix = ResourceStrings.Lookup(1287121983)
         BankTransaction = New BankTransactionRecord
         Me.RecordBuffer = BankTransaction._recordBuffer2
         ' Sized 10, the length of key 0 and the longest key written here.
         Me.KeyBuffer = New RecordBuffer(Me._keyPrefix & CStr(0), 10)
         Me.SetFolderPath(PervasivePath)
-        Me._openMode = Index
+        Me._openMode = OpenMode
     End Sub
 
     Friend Overloads Function OpenWithTransaction(ByVal PervasivePath As String, _
                                                 ByVal PervasiveName As String, _
-                                                ByVal Index As btrOpen, _
+                                                ByVal OpenMode As btrOpen, _
                                                 ByVal TrxID As TransactionIds) As Boolean
         ' The suffix is added only when the path does not already end with it.
         If PervasivePath.EndsWith(ResourceStrings.Lookup(1287122108)) = False Then PervasivePath += ResourceStrings.Lookup(1287122108)
@@ -95,9 +95,9 @@ Friend NotInheritable Class BankTransactionTable
             Me._fileName = ResourceStrings.Lookup(1287122001)
         End If
         '
-        Me.PrivInit(PervasivePath, Index)
+        Me.PrivInit(PervasivePath, OpenMode)
         '
-        OpenWithTransaction = MyBase.OpenWithModeAndTransaction(Index, TrxID)
+        OpenWithTransaction = MyBase.OpenWithModeAndTransaction(OpenMode, TrxID)
         '
         Me.SeekCurrentAccountDateSequence()
     End Function

@@ -29,16 +29,16 @@ Friend NotInheritable Class BatchAuditTable
     '*---------------------------------------------------------------------------------
     '* Object     : New
     '*---------------------------------------------------------------------------------
-    Public Sub New(ByVal PervasivePath As String, ByVal Index As btrOpen)
+    Public Sub New(ByVal PervasivePath As String, ByVal OpenMode As btrOpen)
         Me._fileName = ResourceStrings.Lookup(1287122069)
-        Me.PrivInit(PervasivePath, Index)
+        Me.PrivInit(PervasivePath, OpenMode)
         MyBase.OpenTable()
         Me.SeekCurrentBatch()
     End Sub
     '*---------------------------------------------------------------------------------
     '* Object     : New
     '*---------------------------------------------------------------------------------
-    Public Sub New(ByVal PervasivePath As String, ByVal PervasiveName As String, ByVal Index As btrOpen)
+    Public Sub New(ByVal PervasivePath As String, ByVal PervasiveName As String, ByVal OpenMode As btrOpen)
         ' PervasiveName must not be Nothing. Only an empty string falls back to the default file
         ' name.
         If PervasiveName.Length > 0 Then
@@ -46,7 +46,7 @@ Friend NotInheritable Class BatchAuditTable
         Else
             Me._fileName = ResourceStrings.Lookup(1287122069)
         End If
-        Me.PrivInit(PervasivePath, Index)
+        Me.PrivInit(PervasivePath, OpenMode)
         MyBase.OpenTable()
         Me.SeekCurrentBatch()
     End Sub
@@ -79,20 +79,20 @@ Friend NotInheritable Class BatchAuditTable
     '* Object      : PrivInit
     '* Description : Sets up the record and key buffers, folder and open mode.
     '*---------------------------------------------------------------------------------
-    Private Sub PrivInit(ByVal PervasivePath As String, ByVal Index As btrOpen)
+    Private Sub PrivInit(ByVal PervasivePath As String, ByVal OpenMode As btrOpen)
         Me._keyPrefix = ResourceStrings.Lookup(1287122035)
         Audit = New BatchAuditRecord
         Me.RecordBuffer = Audit._recordBuffer2
         ' Sized for the 4-byte key 0. The name is the key prefix followed by "0".
         Me.KeyBuffer = New RecordBuffer(Me._keyPrefix & CStr(0), 4)
         Me.SetFolderPath(PervasivePath)
-        Me._openMode = Index
+        Me._openMode = OpenMode
         '
     End Sub
     '*=========================== Class Definitions ===================================
     Friend Overloads Function OpenWithTransaction(ByVal PervasivePath As String, _
                                                 ByVal PervasiveName As String, _
-                                                ByVal Index As btrOpen, _
+                                                ByVal OpenMode As btrOpen, _
                                                 ByVal TrxID As TransactionIds) As Boolean
         ' The suffix is added only when missing, so a path that already ends with it is left
         ' unchanged.
@@ -105,9 +105,9 @@ Friend NotInheritable Class BatchAuditTable
             Me._fileName = ResourceStrings.Lookup(1287122069)
         End If
         '
-        Me.PrivInit(PervasivePath, Index)
+        Me.PrivInit(PervasivePath, OpenMode)
         '
-        OpenWithTransaction = MyBase.OpenWithModeAndTransaction(Index, TrxID)
+        OpenWithTransaction = MyBase.OpenWithModeAndTransaction(OpenMode, TrxID)
         '
         Me.SeekCurrentBatch()
         '

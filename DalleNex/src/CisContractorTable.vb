@@ -28,15 +28,15 @@ Friend NotInheritable Class CisContractorTable
         Me.SeekCurrentNamId()
     End Sub
 
-    Public Sub New(ByVal PervasivePath As String, ByVal Index As btrOpen)
+    Public Sub New(ByVal PervasivePath As String, ByVal OpenMode As btrOpen)
         Me._fileName = ResourceStrings.Lookup(1287122582)
-        Me.PrivInit(PervasivePath, Index)
+        Me.PrivInit(PervasivePath, OpenMode)
 
         MyBase.OpenTable()
         Me.SeekCurrentNamId()
     End Sub
 
-    Public Sub New(ByVal PervasivePath As String, ByVal PervasiveName As String, ByVal Index As btrOpen)
+    Public Sub New(ByVal PervasivePath As String, ByVal PervasiveName As String, ByVal OpenMode As btrOpen)
         ' PervasiveName must not be Nothing. Only an empty string falls back to the default file
         ' name.
         If PervasiveName.Length > 0 Then
@@ -45,7 +45,7 @@ Friend NotInheritable Class CisContractorTable
             Me._fileName = ResourceStrings.Lookup(1287122582)
         End If
 
-        Me.PrivInit(PervasivePath, Index)
+        Me.PrivInit(PervasivePath, OpenMode)
 
         MyBase.OpenTable()
         Me.SeekCurrentNamId()
@@ -79,18 +79,18 @@ Friend NotInheritable Class CisContractorTable
     ' <summary>
     ' Sets up the record and key buffers, folder and open mode
     ' </summary>
-    Private Sub PrivInit(ByVal PervasivePath As String, ByVal Index As btrOpen)
+    Private Sub PrivInit(ByVal PervasivePath As String, ByVal OpenMode As btrOpen)
         Me._keyPrefix = ResourceStrings.Lookup(1287122546)
         m_IMTACISSCRecord = New CisContractorRecord
         Me.RecordBuffer = m_IMTACISSCRecord._recordBuffer2
         ' Sized for the 4-byte key 0, lNamID. The name is the key prefix followed by "0".
         Me.KeyBuffer = New RecordBuffer(Me._keyPrefix & CStr(0), 4)
         Me.SetFolderPath(PervasivePath)
-        Me._openMode = Index
+        Me._openMode = OpenMode
     End Sub
 
     Friend Overloads Function OpenWithTransaction(ByVal PervasivePath As String, ByVal PervasiveName As String, _
-     ByVal Index As btrOpen, ByVal TrxID As TransactionIds) As Boolean
+     ByVal OpenMode As btrOpen, ByVal TrxID As TransactionIds) As Boolean
         ' The suffix is added only when the path does not already end with it.
         If PervasivePath.EndsWith(ResourceStrings.Lookup(1287122108)) = False Then PervasivePath += ResourceStrings.Lookup(1287122108)
         If PervasiveName.Length > 0 Then
@@ -100,9 +100,9 @@ Friend NotInheritable Class CisContractorTable
         End If
 
         ' Replaces any record set earlier through SetCurrentRecord.
-        Me.PrivInit(PervasivePath, Index)
+        Me.PrivInit(PervasivePath, OpenMode)
 
-        OpenWithTransaction = MyBase.OpenWithModeAndTransaction(Index, TrxID)
+        OpenWithTransaction = MyBase.OpenWithModeAndTransaction(OpenMode, TrxID)
 
         Me.SeekCurrentNamId()
     End Function

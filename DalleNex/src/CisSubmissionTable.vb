@@ -25,15 +25,15 @@ Friend NotInheritable Class CisSubmissionTable
         Me.SeekCurrentUniqueId()
     End Sub
 
-    Public Sub New(ByVal PervasivePath As String, ByVal Index As btrOpen)
+    Public Sub New(ByVal PervasivePath As String, ByVal OpenMode As btrOpen)
         Me._fileName = ResourceStrings.Lookup(1287122526)
-        Me.PrivInit(PervasivePath, Index)
+        Me.PrivInit(PervasivePath, OpenMode)
 
         MyBase.OpenTable()
         Me.SeekCurrentUniqueId()
     End Sub
 
-    Public Sub New(ByVal PervasivePath As String, ByVal PervasiveName As String, ByVal Index As btrOpen)
+    Public Sub New(ByVal PervasivePath As String, ByVal PervasiveName As String, ByVal OpenMode As btrOpen)
         ' PervasiveName must not be Nothing. Only an empty string falls back to the default file
         ' name.
         If PervasiveName.Length > 0 Then
@@ -42,7 +42,7 @@ Friend NotInheritable Class CisSubmissionTable
             Me._fileName = ResourceStrings.Lookup(1287122526)
         End If
 
-        Me.PrivInit(PervasivePath, Index)
+        Me.PrivInit(PervasivePath, OpenMode)
 
         MyBase.OpenTable()
         Me.SeekCurrentUniqueId()
@@ -76,18 +76,18 @@ Friend NotInheritable Class CisSubmissionTable
     ' <summary>
     ' Sets up the record and key buffers, folder and open mode
     ' </summary>
-    Private Sub PrivInit(ByVal PervasivePath As String, ByVal Index As btrOpen)
+    Private Sub PrivInit(ByVal PervasivePath As String, ByVal OpenMode As btrOpen)
         Me._keyPrefix = ResourceStrings.Lookup(1287122490)
         m_IMTACISSSRecord = New CisSubmissionRecord
         Me.RecordBuffer = m_IMTACISSSRecord._recordBuffer2
         ' Sized 4, which fits both key 0 (lUniqueID) and key 1 (two 2-byte values).
         Me.KeyBuffer = New RecordBuffer(Me._keyPrefix & CStr(0), 4)
         Me.SetFolderPath(PervasivePath)
-        Me._openMode = Index
+        Me._openMode = OpenMode
     End Sub
 
     Friend Overloads Function OpenWithTransaction(ByVal PervasivePath As String, ByVal PervasiveName As String, _
-     ByVal Index As btrOpen, ByVal TrxID As TransactionIds) As Boolean
+     ByVal OpenMode As btrOpen, ByVal TrxID As TransactionIds) As Boolean
         ' The suffix is added only when the path does not already end with it.
         If PervasivePath.EndsWith(ResourceStrings.Lookup(1287122108)) = False Then PervasivePath += ResourceStrings.Lookup(1287122108)
         If PervasiveName.Length > 0 Then
@@ -96,9 +96,9 @@ Friend NotInheritable Class CisSubmissionTable
             Me._fileName = ResourceStrings.Lookup(1287122526)
         End If
 
-        Me.PrivInit(PervasivePath, Index)
+        Me.PrivInit(PervasivePath, OpenMode)
 
-        OpenWithTransaction = MyBase.OpenWithModeAndTransaction(Index, TrxID)
+        OpenWithTransaction = MyBase.OpenWithModeAndTransaction(OpenMode, TrxID)
 
         Me.SeekCurrentUniqueId()
     End Function

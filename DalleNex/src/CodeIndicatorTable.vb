@@ -28,16 +28,16 @@ Friend NotInheritable Class CodeIndicatorTable
     '*---------------------------------------------------------------------------------
     '* Object     : New
     '*---------------------------------------------------------------------------------
-    Public Sub New(ByVal PervasivePath As String, ByVal Index As btrOpen)
+    Public Sub New(ByVal PervasivePath As String, ByVal OpenMode As btrOpen)
         Me._fileName = ResourceStrings.Lookup(1287114371)
-        Me.PrivInit(PervasivePath, Index)
+        Me.PrivInit(PervasivePath, OpenMode)
         MyBase.OpenTable()
         Me.SeekCurrentCodeIndicator()
     End Sub
     '*---------------------------------------------------------------------------------
     '* Object     : New
     '*---------------------------------------------------------------------------------
-    Public Sub New(ByVal PervasivePath As String, ByVal PervasiveName As String, ByVal Index As btrOpen)
+    Public Sub New(ByVal PervasivePath As String, ByVal PervasiveName As String, ByVal OpenMode As btrOpen)
         ' PervasiveName must not be Nothing. Only an empty string falls back to the default file
         ' name.
         If PervasiveName.Length > 0 Then
@@ -45,7 +45,7 @@ Friend NotInheritable Class CodeIndicatorTable
         Else
             Me._fileName = ResourceStrings.Lookup(1287114371)
         End If
-        Me.PrivInit(PervasivePath, Index)
+        Me.PrivInit(PervasivePath, OpenMode)
         MyBase.OpenTable()
         Me.SeekCurrentCodeIndicator()
     End Sub
@@ -78,19 +78,19 @@ Friend NotInheritable Class CodeIndicatorTable
     '* Object      : PrivInit
     '* Description : Sets up the record and key buffers, folder and open mode.
     '*---------------------------------------------------------------------------------
-    Private Sub PrivInit(ByVal PervasivePath As String, ByVal Index As btrOpen)
+    Private Sub PrivInit(ByVal PervasivePath As String, ByVal OpenMode As btrOpen)
         Me._keyPrefix = ResourceStrings.Lookup(1287114339)
         MILANIX036 = New VatEcSalesRecord
         Me.RecordBuffer = MILANIX036._recordBuffer2
         ' Sized 11, exactly key 0: 10 bytes of sCode plus 1 byte of sIndicator.
         Me.KeyBuffer = New RecordBuffer(Me._keyPrefix & CStr(0), 11)
         Me.SetFolderPath(PervasivePath)
-        Me._openMode = Index
+        Me._openMode = OpenMode
 
     End Sub
     Friend Overloads Function OpenWithTransaction(ByVal PervasivePath As String, _
                                                 ByVal PervasiveName As String, _
-                                                ByVal Index As btrOpen, _
+                                                ByVal OpenMode As btrOpen, _
                                                 ByVal TrxID As TransactionIds) As Boolean
         ' The suffix is added only when the path does not already end with it.
         If PervasivePath.EndsWith(ResourceStrings.Lookup(1287122108)) = False Then PervasivePath += ResourceStrings.Lookup(1287122108)
@@ -102,8 +102,8 @@ Friend NotInheritable Class CodeIndicatorTable
 
 
         ' Replaces any record set earlier through SetCurrentRecord.
-        Me.PrivInit(PervasivePath, Index)
-        OpenWithTransaction = MyBase.OpenWithModeAndTransaction(Index, TrxID)
+        Me.PrivInit(PervasivePath, OpenMode)
+        OpenWithTransaction = MyBase.OpenWithModeAndTransaction(OpenMode, TrxID)
         '
         Me.SeekCurrentCodeIndicator()
     End Function

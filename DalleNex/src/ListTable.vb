@@ -23,14 +23,14 @@ Friend NotInheritable Class ListTable
         Me.SeekCurrentUniqueId()
     End Sub
 
-    Public Sub New(ByVal PervasivePath As String, ByVal Index As btrOpen)
+    Public Sub New(ByVal PervasivePath As String, ByVal OpenMode As btrOpen)
         Me._fileName = ResourceStrings.Lookup(1287120786)
-        Me.PrivInit(PervasivePath, Index)
+        Me.PrivInit(PervasivePath, OpenMode)
         MyBase.OpenTable()
         Me.SeekCurrentUniqueId()
     End Sub
 
-    Public Sub New(ByVal PervasivePath As String, ByVal PervasiveName As String, ByVal Index As btrOpen)
+    Public Sub New(ByVal PervasivePath As String, ByVal PervasiveName As String, ByVal OpenMode As btrOpen)
         ' PervasiveName must not be Nothing. Only an empty string falls back to the default file
         ' name.
         If PervasiveName.Length > 0 Then
@@ -38,7 +38,7 @@ Friend NotInheritable Class ListTable
         Else
             Me._fileName = ResourceStrings.Lookup(1287120786)
         End If
-        Me.PrivInit(PervasivePath, Index)
+        Me.PrivInit(PervasivePath, OpenMode)
         MyBase.OpenTable()
         Me.SeekCurrentUniqueId()
     End Sub
@@ -71,19 +71,19 @@ Friend NotInheritable Class ListTable
     '* Object      : PrivInit
     '* Description : Sets up the record and key buffers, folder and open mode.
     '*---------------------------------------------------------------------------------
-    Private Sub PrivInit(ByVal PervasivePath As String, ByVal Index As btrOpen)
+    Private Sub PrivInit(ByVal PervasivePath As String, ByVal OpenMode As btrOpen)
         Me._keyPrefix = ResourceStrings.Lookup(1287120766)
         ListEntry = New ListEntryRecord
         Me.RecordBuffer = ListEntry._recordBuffer2
         ' Sized for the 4-byte key 0. The name is the key prefix followed by "0".
         Me.KeyBuffer = New RecordBuffer(Me._keyPrefix & CStr(0), 4)
         Me.SetFolderPath(PervasivePath)
-        Me._openMode = Index
+        Me._openMode = OpenMode
     End Sub
 
     Friend Overloads Function OpenWithTransaction(ByVal PervasivePath As String, _
                                                 ByVal PervasiveName As String, _
-                                                ByVal Index As btrOpen, _
+                                                ByVal OpenMode As btrOpen, _
                                                 ByVal TrxID As TransactionIds) As Boolean
         ' The suffix is added only when the path does not already end with it.
         If PervasivePath.EndsWith(ResourceStrings.Lookup(1287122108)) = False Then PervasivePath += ResourceStrings.Lookup(1287122108)
@@ -93,9 +93,9 @@ Friend NotInheritable Class ListTable
             Me._fileName = ResourceStrings.Lookup(1287120786)
         End If
         '
-        Me.PrivInit(PervasivePath, Index)
+        Me.PrivInit(PervasivePath, OpenMode)
         '
-        OpenWithTransaction = MyBase.OpenWithModeAndTransaction(Index, TrxID)
+        OpenWithTransaction = MyBase.OpenWithModeAndTransaction(OpenMode, TrxID)
         '
         Me.SeekCurrentUniqueId()
     End Function
