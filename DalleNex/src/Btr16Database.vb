@@ -24,14 +24,14 @@ Friend NotInheritable Class BatchClearTable
         OpenTable()
         RefreshBatchDate()
     End Sub
-    Public Sub New(ByVal databasePath As String, ByVal deletedRecords As btrOpen)
+    Public Sub New(ByVal databasePath As String, ByVal openMode As btrOpen)
         MyBase.New()
         _fileName = "IMTWCLR"
-        INIT(databasePath, deletedRecords)
+        INIT(databasePath, openMode)
         OpenTable()
         RefreshBatchDate()
     End Sub
-    Public Sub New(ByVal databasePath As String, ByVal optionalTableName As String, ByVal deletedRecords As btrOpen)
+    Public Sub New(ByVal databasePath As String, ByVal optionalTableName As String, ByVal openMode As btrOpen)
         MyBase.New()
         ' optionalTableName must not be Nothing, because reading Length on Nothing throws. An
         ' empty string selects the default file.
@@ -40,7 +40,7 @@ Friend NotInheritable Class BatchClearTable
         Else
             _fileName = "IMTWCLR"
         End If
-        INIT(databasePath, deletedRecords)
+        INIT(databasePath, openMode)
         OpenTable()
         RefreshBatchDate()
     End Sub
@@ -66,7 +66,7 @@ Friend NotInheritable Class BatchClearTable
         Return CompactInto(Me, New BatchClearTable(GetFolderPath(), ResourceStrings.Lookup(1287113078), _openMode), ResourceStrings.Lookup(1287113078))
     End Function
 
-    Private Sub INIT(ByVal databaseFilePath As String, ByVal deletedRecords As btrOpen)
+    Private Sub INIT(ByVal databaseFilePath As String, ByVal openMode As btrOpen)
         _keyPrefix = ResourceStrings.Lookup(1287113031)
         ilocalImtwclr = New BatchClearRecord
         ' INIT creates a new record each time, so any record assigned earlier is dropped when
@@ -76,10 +76,10 @@ Friend NotInheritable Class BatchClearTable
         KeyBuffer = New RecordBuffer(_keyPrefix & CStr(0), 4)
         SetFolderPath(databaseFilePath)
         ' ReIndex reuses this mode when it opens the rebuild target.
-        _openMode = deletedRecords
+        _openMode = openMode
     End Sub
 
-    Friend Function OpenWithTransaction(ByVal databaseFilePath As String, ByVal optionalTableName As String, ByVal deletedRecords As btrOpen, ByVal origin As TransactionIds) As Boolean
+    Friend Function OpenWithTransaction(ByVal databaseFilePath As String, ByVal optionalTableName As String, ByVal openMode As btrOpen, ByVal origin As TransactionIds) As Boolean
         ' Only this open path adds the suffix when it is missing. The constructors pass
         ' databasePath to INIT exactly as given.
         If (databaseFilePath.EndsWith(ResourceStrings.Lookup(1287122108)) = False) Then databaseFilePath &= ResourceStrings.Lookup(1287122108)
@@ -88,10 +88,10 @@ Friend NotInheritable Class BatchClearTable
         Else
             _fileName = "IMTWCLR"
         End If
-        INIT(databaseFilePath, deletedRecords)
+        INIT(databaseFilePath, openMode)
         ' This opens with the given mode and transaction origin instead of calling OpenTable, so
         ' the constructors' plain open is not used on this path.
-        OpenWithTransaction = OpenWithModeAndTransaction(deletedRecords, origin)
+        OpenWithTransaction = OpenWithModeAndTransaction(openMode, origin)
         ' The key is rebuilt after the open, from the freshly created record, just as in the
         ' constructors.
         RefreshBatchDate()
@@ -170,21 +170,21 @@ Friend NotInheritable Class AccountPeriodTable
         OpenTable()
         RefreshAccountPeriod()
     End Sub
-    Public Sub New(ByVal databasePath As String, ByVal deletedRecords As btrOpen)
+    Public Sub New(ByVal databasePath As String, ByVal openMode As btrOpen)
         MyBase.New()
         _fileName = ResourceStrings.Lookup(1287119434)
-        INIT(databasePath, deletedRecords)
+        INIT(databasePath, openMode)
         OpenTable()
         RefreshAccountPeriod()
     End Sub
-    Public Sub New(ByVal databasePath As String, ByVal optionalTableName As String, ByVal deletedRecords As btrOpen)
+    Public Sub New(ByVal databasePath As String, ByVal optionalTableName As String, ByVal openMode As btrOpen)
         MyBase.New()
         If (optionalTableName.Length > 0) Then
             _fileName = optionalTableName
         Else
             _fileName = ResourceStrings.Lookup(1287119434)
         End If
-        INIT(databasePath, deletedRecords)
+        INIT(databasePath, openMode)
         OpenTable()
         RefreshAccountPeriod()
     End Sub
@@ -202,24 +202,24 @@ Friend NotInheritable Class AccountPeriodTable
         Return CompactInto(Me, New AccountPeriodTable(GetFolderPath(), ResourceStrings.Lookup(1287119451), _openMode), ResourceStrings.Lookup(1287119451))
     End Function
 
-    Private Sub INIT(ByVal databaseFilePath As String, ByVal deletedRecords As btrOpen)
+    Private Sub INIT(ByVal databaseFilePath As String, ByVal openMode As btrOpen)
         _keyPrefix = ResourceStrings.Lookup(1287119414)
         ilocalAccountPeriod = New TextBlockRecord
         RecordBuffer = ilocalAccountPeriod._recordBuffer2
         KeyBuffer = New RecordBuffer(_keyPrefix & CStr(0), 4)
         SetFolderPath(databaseFilePath)
-        _openMode = deletedRecords
+        _openMode = openMode
     End Sub
 
-    Friend Function OpenWithTransaction(ByVal databaseFilePath As String, ByVal optionalTableName As String, ByVal deletedRecords As btrOpen, ByVal origin As TransactionIds) As Boolean
+    Friend Function OpenWithTransaction(ByVal databaseFilePath As String, ByVal optionalTableName As String, ByVal openMode As btrOpen, ByVal origin As TransactionIds) As Boolean
         If (databaseFilePath.EndsWith(ResourceStrings.Lookup(1287122108)) = False) Then databaseFilePath &= ResourceStrings.Lookup(1287122108)
         If (optionalTableName.Length > 0) Then
             _fileName = optionalTableName
         Else
             _fileName = ResourceStrings.Lookup(1287119434)
         End If
-        INIT(databaseFilePath, deletedRecords)
-        OpenWithTransaction = OpenWithModeAndTransaction(deletedRecords, origin)
+        INIT(databaseFilePath, openMode)
+        OpenWithTransaction = OpenWithModeAndTransaction(openMode, origin)
         RefreshAccountPeriod()
     End Function
 
@@ -291,21 +291,21 @@ Friend NotInheritable Class EffectiveDateTable
         OpenTable()
         RefreshEffectiveDate()
     End Sub
-    Public Sub New(ByVal databasePath As String, ByVal deletedRecords As btrOpen)
+    Public Sub New(ByVal databasePath As String, ByVal openMode As btrOpen)
         MyBase.New()
         _fileName = ResourceStrings.Lookup(1287119378)
-        INIT(databasePath, deletedRecords)
+        INIT(databasePath, openMode)
         OpenTable()
         RefreshEffectiveDate()
     End Sub
-    Public Sub New(ByVal databasePath As String, ByVal optionalTableName As String, ByVal deletedRecords As btrOpen)
+    Public Sub New(ByVal databasePath As String, ByVal optionalTableName As String, ByVal openMode As btrOpen)
         MyBase.New()
         If (optionalTableName.Length > 0) Then
             _fileName = optionalTableName
         Else
             _fileName = ResourceStrings.Lookup(1287119378)
         End If
-        INIT(databasePath, deletedRecords)
+        INIT(databasePath, openMode)
         OpenTable()
         RefreshEffectiveDate()
     End Sub
@@ -323,24 +323,24 @@ Friend NotInheritable Class EffectiveDateTable
         Return CompactInto(Me, New EffectiveDateTable(GetFolderPath(), ResourceStrings.Lookup(1287119843), _openMode), ResourceStrings.Lookup(1287119843))
     End Function
 
-    Private Sub INIT(ByVal databaseFilePath As String, ByVal deletedRecords As btrOpen)
+    Private Sub INIT(ByVal databaseFilePath As String, ByVal openMode As btrOpen)
         _keyPrefix = ResourceStrings.Lookup(1287119870)
         ilocalEffectiveDate = New InterestRateRecord
         RecordBuffer = ilocalEffectiveDate._recordBuffer2
         KeyBuffer = New RecordBuffer(_keyPrefix & CStr(0), 4)
         SetFolderPath(databaseFilePath)
-        _openMode = deletedRecords
+        _openMode = openMode
     End Sub
 
-    Friend Function OpenWithTransaction(ByVal databaseFilePath As String, ByVal optionalTableName As String, ByVal deletedRecords As btrOpen, ByVal origin As TransactionIds) As Boolean
+    Friend Function OpenWithTransaction(ByVal databaseFilePath As String, ByVal optionalTableName As String, ByVal openMode As btrOpen, ByVal origin As TransactionIds) As Boolean
         If (databaseFilePath.EndsWith(ResourceStrings.Lookup(1287122108)) = False) Then databaseFilePath &= ResourceStrings.Lookup(1287122108)
         If (optionalTableName.Length > 0) Then
             _fileName = optionalTableName
         Else
             _fileName = ResourceStrings.Lookup(1287119378)
         End If
-        INIT(databaseFilePath, deletedRecords)
-        OpenWithTransaction = OpenWithModeAndTransaction(deletedRecords, origin)
+        INIT(databaseFilePath, openMode)
+        OpenWithTransaction = OpenWithModeAndTransaction(openMode, origin)
         RefreshEffectiveDate()
     End Function
 
@@ -396,21 +396,21 @@ Friend NotInheritable Class ChartOfAccountsTable
         ' Key 0 is built from both the account and the department of the new record.
         RefreshAccountDept()
     End Sub
-    Public Sub New(ByVal databasePath As String, ByVal deletedRecords As btrOpen)
+    Public Sub New(ByVal databasePath As String, ByVal openMode As btrOpen)
         MyBase.New()
         _fileName = "IMTWCOA"
-        INIT(databasePath, deletedRecords)
+        INIT(databasePath, openMode)
         OpenTable()
         RefreshAccountDept()
     End Sub
-    Public Sub New(ByVal databasePath As String, ByVal optionalTableName As String, ByVal deletedRecords As btrOpen)
+    Public Sub New(ByVal databasePath As String, ByVal optionalTableName As String, ByVal openMode As btrOpen)
         MyBase.New()
         If (optionalTableName.Length > 0) Then
             _fileName = optionalTableName
         Else
             _fileName = "IMTWCOA"
         End If
-        INIT(databasePath, deletedRecords)
+        INIT(databasePath, openMode)
         OpenTable()
         RefreshAccountDept()
     End Sub
@@ -428,7 +428,7 @@ Friend NotInheritable Class ChartOfAccountsTable
         Return CompactInto(Me, New ChartOfAccountsTable(GetFolderPath(), ResourceStrings.Lookup(1287113014), _openMode), ResourceStrings.Lookup(1287113014))
     End Function
 
-    Private Sub INIT(ByVal databaseFilePath As String, ByVal deletedRecords As btrOpen)
+    Private Sub INIT(ByVal databaseFilePath As String, ByVal openMode As btrOpen)
         _keyPrefix = ResourceStrings.Lookup(1287112967)
         ilocalImtwcoa = New ChartOfAccountsRecord
         RecordBuffer = ilocalImtwcoa._recordBuffer2
@@ -436,18 +436,18 @@ Friend NotInheritable Class ChartOfAccountsTable
         ' SetAccountDept writes at offset 4.
         KeyBuffer = New RecordBuffer(_keyPrefix & CStr(0), 7)
         SetFolderPath(databaseFilePath)
-        _openMode = deletedRecords
+        _openMode = openMode
     End Sub
 
-    Friend Function OpenWithTransaction(ByVal databaseFilePath As String, ByVal optionalTableName As String, ByVal deletedRecords As btrOpen, ByVal origin As TransactionIds) As Boolean
+    Friend Function OpenWithTransaction(ByVal databaseFilePath As String, ByVal optionalTableName As String, ByVal openMode As btrOpen, ByVal origin As TransactionIds) As Boolean
         If (databaseFilePath.EndsWith(ResourceStrings.Lookup(1287122108)) = False) Then databaseFilePath &= ResourceStrings.Lookup(1287122108)
         If (optionalTableName.Length > 0) Then
             _fileName = optionalTableName
         Else
             _fileName = "IMTWCOA"
         End If
-        INIT(databaseFilePath, deletedRecords)
-        OpenWithTransaction = OpenWithModeAndTransaction(deletedRecords, origin)
+        INIT(databaseFilePath, openMode)
+        OpenWithTransaction = OpenWithModeAndTransaction(openMode, origin)
         RefreshAccountDept()
     End Function
 
@@ -1080,21 +1080,21 @@ Friend NotInheritable Class SalespersonTable
         OpenTable()
         RefreshSalespersonCode()
     End Sub
-    Public Sub New(ByVal databasePath As String, ByVal deletedRecords As btrOpen)
+    Public Sub New(ByVal databasePath As String, ByVal openMode As btrOpen)
         MyBase.New()
         _fileName = "IMTASLSP"
-        INIT(databasePath, deletedRecords)
+        INIT(databasePath, openMode)
         OpenTable()
         RefreshSalespersonCode()
     End Sub
-    Public Sub New(ByVal databasePath As String, ByVal optionalTableName As String, ByVal deletedRecords As btrOpen)
+    Public Sub New(ByVal databasePath As String, ByVal optionalTableName As String, ByVal openMode As btrOpen)
         MyBase.New()
         If (optionalTableName.Length > 0) Then
             _fileName = optionalTableName
         Else
             _fileName = "IMTASLSP"
         End If
-        INIT(databasePath, deletedRecords)
+        INIT(databasePath, openMode)
         OpenTable()
         RefreshSalespersonCode()
     End Sub
@@ -1112,25 +1112,25 @@ Friend NotInheritable Class SalespersonTable
         Return CompactInto(Me, New SalespersonTable(GetFolderPath(), ResourceStrings.Lookup(1287124317), _openMode), ResourceStrings.Lookup(1287124317))
     End Function
 
-    Private Sub INIT(ByVal databaseFilePath As String, ByVal deletedRecords As btrOpen)
+    Private Sub INIT(ByVal databaseFilePath As String, ByVal openMode As btrOpen)
         _keyPrefix = ResourceStrings.Lookup(1287124267)
         ilocalImtaslsp = New SalespersonRecord
         RecordBuffer = ilocalImtaslsp._recordBuffer2
         ' Length 3 is the salesperson code, which is the only key.
         KeyBuffer = New RecordBuffer(_keyPrefix & CStr(0), 3)
         SetFolderPath(databaseFilePath)
-        _openMode = deletedRecords
+        _openMode = openMode
     End Sub
 
-    Friend Function OpenWithTransaction(ByVal databaseFilePath As String, ByVal optionalTableName As String, ByVal deletedRecords As btrOpen, ByVal origin As TransactionIds) As Boolean
+    Friend Function OpenWithTransaction(ByVal databaseFilePath As String, ByVal optionalTableName As String, ByVal openMode As btrOpen, ByVal origin As TransactionIds) As Boolean
         If (databaseFilePath.EndsWith(ResourceStrings.Lookup(1287122108)) = False) Then databaseFilePath &= ResourceStrings.Lookup(1287122108)
         If (optionalTableName.Length > 0) Then
             _fileName = optionalTableName
         Else
             _fileName = "IMTASLSP"
         End If
-        INIT(databaseFilePath, deletedRecords)
-        OpenWithTransaction = OpenWithModeAndTransaction(deletedRecords, origin)
+        INIT(databaseFilePath, openMode)
+        OpenWithTransaction = OpenWithModeAndTransaction(openMode, origin)
         RefreshSalespersonCode()
     End Function
 
@@ -1661,21 +1661,21 @@ Friend NotInheritable Class SalesLedgerTotalsTable
         OpenTable()
         RefreshLedgerCode()
     End Sub
-    Public Sub New(ByVal databasePath As String, ByVal deletedRecords As btrOpen)
+    Public Sub New(ByVal databasePath As String, ByVal openMode As btrOpen)
         MyBase.New()
         _fileName = "IMTASLTOP"
-        INIT(databasePath, deletedRecords)
+        INIT(databasePath, openMode)
         OpenTable()
         RefreshLedgerCode()
     End Sub
-    Public Sub New(ByVal databasePath As String, ByVal optionalTableName As String, ByVal deletedRecords As btrOpen)
+    Public Sub New(ByVal databasePath As String, ByVal optionalTableName As String, ByVal openMode As btrOpen)
         MyBase.New()
         If (optionalTableName.Length > 0) Then
             _fileName = optionalTableName
         Else
             _fileName = "IMTASLTOP"
         End If
-        INIT(databasePath, deletedRecords)
+        INIT(databasePath, openMode)
         OpenTable()
         RefreshLedgerCode()
     End Sub
@@ -1693,7 +1693,7 @@ Friend NotInheritable Class SalesLedgerTotalsTable
         Return CompactInto(Me, New SalesLedgerTotalsTable(GetFolderPath(), ResourceStrings.Lookup(1287124711), _openMode), ResourceStrings.Lookup(1287124711))
     End Function
 
-    Private Sub INIT(ByVal databaseFilePath As String, ByVal deletedRecords As btrOpen)
+    Private Sub INIT(ByVal databaseFilePath As String, ByVal openMode As btrOpen)
         _keyPrefix = ResourceStrings.Lookup(1287124722)
         ilocalImtasltop = New SalesLedgerTotalRecord
         RecordBuffer = ilocalImtasltop._recordBuffer2
@@ -1701,18 +1701,18 @@ Friend NotInheritable Class SalesLedgerTotalsTable
         ' 8-byte Decimal values, so they fit inside it.
         KeyBuffer = New RecordBuffer(_keyPrefix & CStr(0), 10)
         SetFolderPath(databaseFilePath)
-        _openMode = deletedRecords
+        _openMode = openMode
     End Sub
 
-    Friend Function OpenWithTransaction(ByVal databaseFilePath As String, ByVal optionalTableName As String, ByVal deletedRecords As btrOpen, ByVal origin As TransactionIds) As Boolean
+    Friend Function OpenWithTransaction(ByVal databaseFilePath As String, ByVal optionalTableName As String, ByVal openMode As btrOpen, ByVal origin As TransactionIds) As Boolean
         If (databaseFilePath.EndsWith(ResourceStrings.Lookup(1287122108)) = False) Then databaseFilePath &= ResourceStrings.Lookup(1287122108)
         If (optionalTableName.Length > 0) Then
             _fileName = optionalTableName
         Else
             _fileName = "IMTASLTOP"
         End If
-        INIT(databaseFilePath, deletedRecords)
-        OpenWithTransaction = OpenWithModeAndTransaction(deletedRecords, origin)
+        INIT(databaseFilePath, openMode)
+        OpenWithTransaction = OpenWithModeAndTransaction(openMode, origin)
         RefreshLedgerCode()
     End Function
 
