@@ -68,9 +68,9 @@ Friend NotInheritable Class ExportRecord
     ''' original hold separate buffer objects.
     ''' </summary>
     Public Function Clone() As DalleNex.IMTAVEXCRecord Implements DalleNex.IMTAVEXCRecord.Clone
-        Dim lCloneCustomer As ExportRecord = New ExportRecord()
-        lCloneCustomer._recordBuffer2.CopyFrom(Me._recordBuffer2) ' Update the memory buffer
-        Clone = CType(lCloneCustomer, DalleNex.IMTAVEXCRecord)
+        Dim cloned As ExportRecord = New ExportRecord()
+        cloned._recordBuffer2.CopyFrom(Me._recordBuffer2) ' Update the memory buffer
+        Clone = cloned
     End Function
 
     Public Function RecordLength() As Integer
