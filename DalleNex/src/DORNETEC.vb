@@ -226,7 +226,7 @@ Friend NotInheritable Class TrnTable
 	Public Sub SetRecord(ByVal oRecord As DalleNex.IMTAITRNRecord)
 		' This cast throws unless the object really is an InterestTransactionRecord; implementing
 		' the interface is not enough.
-		moTableDef = CType(CObj(oRecord), InterestTransactionRecord)
+		moTableDef = CType(oRecord, InterestTransactionRecord)
 		' Without this rebinding, table I/O would keep filling the old record.
 		Me.RecordBuffer = moTableDef._recordBuffer2
 	End Sub
@@ -480,7 +480,7 @@ Friend NotInheritable Class MtrnTable
 
 	Public Sub SetRecord(ByVal oRecord As DalleNex.IMTAMTRNRecord)
 		' The cast throws for any IMTAMTRNRecord that is not an AmountTransactionRecord.
-		moTableDef = CType(CObj(oRecord), AmountTransactionRecord)
+		moTableDef = CType(oRecord, AmountTransactionRecord)
 		Me.RecordBuffer = moTableDef._recordBuffer2
 	End Sub
 
@@ -698,7 +698,7 @@ Friend NotInheritable Class PayMtrTable
 
 	Public Sub SetRecord(ByVal oRecord As DalleNex.IMTW3PMTRecord)
 		' The cast throws for any IMTW3PMTRecord that is not a PaymentBatchRecord.
-		moTableDef = CType(CObj(oRecord), PaymentBatchRecord)
+		moTableDef = CType(oRecord, PaymentBatchRecord)
 		Me.RecordBuffer = moTableDef._recordBuffer2
 	End Sub
 
