@@ -22,7 +22,7 @@ Friend NotInheritable Class AccountRecord
         Get
             ' Takes bytes 0–9. The purchase code starts right after at 10, so this width cannot
             ' grow without moving every later field.
-            sSLCode = CStr(_recordBuffer2.ReadStringRaw(0, 10))
+            sSLCode = _recordBuffer2.ReadStringRaw(0, 10)
         End Get
         Set(ByVal Val As String)
             _recordBuffer2.WriteStringRaw(Val, 0, 10)
@@ -33,7 +33,7 @@ Friend NotInheritable Class AccountRecord
     Public Property sPLCode() As String Implements DalleNex.IMTANAMRecord.sPLCode
         Get
             ' Takes bytes 10–19, and the name starts right after at 20.
-            sPLCode = CStr(_recordBuffer2.ReadStringRaw(10, 10))
+            sPLCode = _recordBuffer2.ReadStringRaw(10, 10)
         End Get
         Set(ByVal Val As String)
             _recordBuffer2.WriteStringRaw(Val, 10, 10)
@@ -44,7 +44,7 @@ Friend NotInheritable Class AccountRecord
     Public Property sName() As String Implements DalleNex.IMTANAMRecord.sName
         Get
             ' Takes bytes 20–59.
-            sName = CStr(_recordBuffer2.ReadStringRaw(20, 40))
+            sName = _recordBuffer2.ReadStringRaw(20, 40)
         End Get
         Set(ByVal Val As String)
             _recordBuffer2.WriteStringRaw(Val, 20, 40)
@@ -58,7 +58,7 @@ Friend NotInheritable Class AccountRecord
             ' 60–219, which is why the sales post code starts at 220. The setter passes the same
             ' offset, width and 1–4 bounds as the getter, and the two must stay in step so a value
             ' written to one slot reads back from that slot.
-            sAddr = CStr(_recordBuffer2.ReadStringField(60, x, 40, ResourceStrings.Lookup(1287122163), 1, 4))
+            sAddr = _recordBuffer2.ReadStringField(60, x, 40, ResourceStrings.Lookup(1287122163), 1, 4)
         End Get
         Set(ByVal Val As String)
             _recordBuffer2.WriteStringField(Val, 60, x, 40, ResourceStrings.Lookup(1287122163), 1, 4)
@@ -69,7 +69,7 @@ Friend NotInheritable Class AccountRecord
     Public Property sSLPostCode() As String Implements DalleNex.IMTANAMRecord.sSLPostCode
         Get
             ' The sales and purchase post codes sit side by side at 220–227 and 228–235.
-            sSLPostCode = CStr(_recordBuffer2.ReadStringRaw(220, 8))
+            sSLPostCode = _recordBuffer2.ReadStringRaw(220, 8)
         End Get
         Set(ByVal Val As String)
             _recordBuffer2.WriteStringRaw(Val, 220, 8)
@@ -79,7 +79,7 @@ Friend NotInheritable Class AccountRecord
     '32.6
     Public Property sPLPostCode() As String Implements DalleNex.IMTANAMRecord.sPLPostCode
         Get
-            sPLPostCode = CStr(_recordBuffer2.ReadStringRaw(228, 8))
+            sPLPostCode = _recordBuffer2.ReadStringRaw(228, 8)
         End Get
         Set(ByVal Val As String)
             _recordBuffer2.WriteStringRaw(Val, 228, 8)
@@ -90,7 +90,7 @@ Friend NotInheritable Class AccountRecord
     Public Property sCountry() As String Implements DalleNex.IMTANAMRecord.sCountry
         Get
             ' Takes 236–275.
-            sCountry = CStr(_recordBuffer2.ReadStringRaw(236, 40))
+            sCountry = _recordBuffer2.ReadStringRaw(236, 40)
         End Get
         Set(ByVal Val As String)
             _recordBuffer2.WriteStringRaw(Val, 236, 40)
@@ -101,7 +101,7 @@ Friend NotInheritable Class AccountRecord
     Public Property sWebSite() As String Implements DalleNex.IMTANAMRecord.sWebSite
         Get
             ' Takes 276–335; the contact block begins at 336.
-            sWebSite = CStr(_recordBuffer2.ReadStringRaw(276, 60))
+            sWebSite = _recordBuffer2.ReadStringRaw(276, 60)
         End Get
         Set(ByVal Val As String)
             _recordBuffer2.WriteStringRaw(Val, 276, 60)
@@ -144,7 +144,7 @@ Friend NotInheritable Class AccountRecord
     Public Property sSLTelExt(ByVal x As Integer) As String Implements IMTANAMRecord.sSLTelExt
         Get
             ' Only 4 bytes per extension, so 2 × 4 = 8 bytes at 496–503.
-            sSLTelExt = CStr(_recordBuffer2.ReadStringField(496, x, 4, ResourceStrings.Lookup(1287122163), 1, 2))
+            sSLTelExt = _recordBuffer2.ReadStringField(496, x, 4, ResourceStrings.Lookup(1287122163), 1, 2)
         End Get
         Set(ByVal Val As String)
             _recordBuffer2.WriteStringField(Val, 496, x, 4, ResourceStrings.Lookup(1287122163), 1, 2)
@@ -213,7 +213,7 @@ Friend NotInheritable Class AccountRecord
 
     Public Property sPLTelExt(ByVal x As Integer) As String Implements IMTANAMRecord.sPLTelExt
         Get
-            sPLTelExt = CStr(_recordBuffer2.ReadStringField(826, x, 4, ResourceStrings.Lookup(1287122163), 1, 2))
+            sPLTelExt = _recordBuffer2.ReadStringField(826, x, 4, ResourceStrings.Lookup(1287122163), 1, 2)
         End Get
         Set(ByVal Val As String)
             _recordBuffer2.WriteStringField(Val, 826, x, 4, ResourceStrings.Lookup(1287122163), 1, 2)
@@ -262,7 +262,7 @@ Friend NotInheritable Class AccountRecord
     Public Property sPayVAT() As String Implements IMTANAMRecord.sPayVAT
         Get
             ' Four single-character indicators occupy 1000–1003 one after another.
-            sPayVAT = CStr(_recordBuffer2.ReadStringRaw(1000, 1))
+            sPayVAT = _recordBuffer2.ReadStringRaw(1000, 1)
         End Get
         Set(ByVal Val As String)
             _recordBuffer2.WriteStringRaw(Val, 1000, 1)
@@ -271,7 +271,7 @@ Friend NotInheritable Class AccountRecord
 
     Public Property sGetStmt() As String Implements IMTANAMRecord.sGetStmt
         Get
-            sGetStmt = CStr(_recordBuffer2.ReadStringRaw(1001, 1))
+            sGetStmt = _recordBuffer2.ReadStringRaw(1001, 1)
         End Get
         Set(ByVal Val As String)
             _recordBuffer2.WriteStringRaw(Val, 1001, 1)
@@ -280,7 +280,7 @@ Friend NotInheritable Class AccountRecord
 
     Public Property sCustType() As String Implements IMTANAMRecord.sCustType
         Get
-            sCustType = CStr(_recordBuffer2.ReadStringRaw(1002, 1))
+            sCustType = _recordBuffer2.ReadStringRaw(1002, 1)
         End Get
         Set(ByVal Val As String)
             _recordBuffer2.WriteStringRaw(Val, 1002, 1)
@@ -290,7 +290,7 @@ Friend NotInheritable Class AccountRecord
     '32.11
     Public Property sDynamicDiscount() As String Implements DalleNex.IMTANAMRecord.sDynamicDiscount
         Get
-            sDynamicDiscount = CStr(_recordBuffer2.ReadStringRaw(1003, 1))
+            sDynamicDiscount = _recordBuffer2.ReadStringRaw(1003, 1)
         End Get
         Set(ByVal Val As String)
             _recordBuffer2.WriteStringRaw(Val, 1003, 1)
@@ -311,7 +311,7 @@ Friend NotInheritable Class AccountRecord
     '32.12.5
     Public Property sSendMail() As String Implements DalleNex.IMTANAMRecord.sSendMail
         Get
-            sSendMail = CStr(_recordBuffer2.ReadStringRaw(1007, 1))
+            sSendMail = _recordBuffer2.ReadStringRaw(1007, 1)
         End Get
         Set(ByVal Val As String)
             _recordBuffer2.WriteStringRaw(Val, 1007, 1)
@@ -639,7 +639,7 @@ Friend NotInheritable Class AccountRecord
         Get
             ' Takes 1138. The bank details follow from 1139 with widths 8, 18, 31, 8, 8 and 18,
             ' ending at 1229.
-            sUseEPmt = CStr(_recordBuffer2.ReadStringRaw(1138, 1))
+            sUseEPmt = _recordBuffer2.ReadStringRaw(1138, 1)
         End Get
         Set(ByVal Val As String)
             _recordBuffer2.WriteStringRaw(Val, 1138, 1)
@@ -649,7 +649,7 @@ Friend NotInheritable Class AccountRecord
     '32.44
     Public Property sBACSRef() As String Implements IMTANAMRecord.sBACSRef
         Get
-            sBACSRef = CStr(_recordBuffer2.ReadStringRaw(1139, 8))
+            sBACSRef = _recordBuffer2.ReadStringRaw(1139, 8)
         End Get
         Set(ByVal Val As String)
             _recordBuffer2.WriteStringRaw(Val, 1139, 8)
@@ -659,7 +659,7 @@ Friend NotInheritable Class AccountRecord
     '32.45
     Public Property sBACSBeneficiary() As String Implements IMTANAMRecord.sBACSBeneficiary
         Get
-            sBACSBeneficiary = CStr(_recordBuffer2.ReadStringRaw(1147, 18))
+            sBACSBeneficiary = _recordBuffer2.ReadStringRaw(1147, 18)
         End Get
         Set(ByVal Val As String)
             _recordBuffer2.WriteStringRaw(Val, 1147, 18)
@@ -669,7 +669,7 @@ Friend NotInheritable Class AccountRecord
     '32.46
     Public Property sBACSBankName() As String Implements IMTANAMRecord.sBACSBankName
         Get
-            sBACSBankName = CStr(_recordBuffer2.ReadStringRaw(1165, 31))
+            sBACSBankName = _recordBuffer2.ReadStringRaw(1165, 31)
         End Get
         Set(ByVal Val As String)
             _recordBuffer2.WriteStringRaw(Val, 1165, 31)
@@ -679,7 +679,7 @@ Friend NotInheritable Class AccountRecord
     '32.47
     Public Property sBACSSortCode() As String Implements IMTANAMRecord.sBACSSortCode
         Get
-            sBACSSortCode = CStr(_recordBuffer2.ReadStringRaw(1196, 8))
+            sBACSSortCode = _recordBuffer2.ReadStringRaw(1196, 8)
         End Get
         Set(ByVal Val As String)
             _recordBuffer2.WriteStringRaw(Val, 1196, 8)
@@ -689,7 +689,7 @@ Friend NotInheritable Class AccountRecord
     '32.48
     Public Property sBACSBankAcct() As String Implements IMTANAMRecord.sBACSBankAcct
         Get
-            sBACSBankAcct = CStr(_recordBuffer2.ReadStringRaw(1204, 8))
+            sBACSBankAcct = _recordBuffer2.ReadStringRaw(1204, 8)
         End Get
         Set(ByVal Val As String)
             _recordBuffer2.WriteStringRaw(Val, 1204, 8)
@@ -699,7 +699,7 @@ Friend NotInheritable Class AccountRecord
     '32.49
     Public Property sBACSBuildSoc() As String Implements IMTANAMRecord.sBACSBuildSoc
         Get
-            sBACSBuildSoc = CStr(_recordBuffer2.ReadStringRaw(1212, 18))
+            sBACSBuildSoc = _recordBuffer2.ReadStringRaw(1212, 18)
         End Get
         Set(ByVal Val As String)
             _recordBuffer2.WriteStringRaw(Val, 1212, 18)
@@ -711,7 +711,7 @@ Friend NotInheritable Class AccountRecord
         Get
             ' Card details take 1230–1340. There is a 20-byte number, five Int16 fields at
             ' 1250–1259, a one-byte type and two 40-byte names.
-            sCCNum = CStr(_recordBuffer2.ReadStringRaw(1230, 20))
+            sCCNum = _recordBuffer2.ReadStringRaw(1230, 20)
         End Get
         Set(ByVal Val As String)
             _recordBuffer2.WriteStringRaw(Val, 1230, 20)
@@ -771,7 +771,7 @@ Friend NotInheritable Class AccountRecord
     '32.56
     Public Property sCCType() As String Implements IMTANAMRecord.sCCType
         Get
-            sCCType = CStr(_recordBuffer2.ReadStringRaw(1260, 1))
+            sCCType = _recordBuffer2.ReadStringRaw(1260, 1)
         End Get
         Set(ByVal Val As String)
             _recordBuffer2.WriteStringRaw(Val, 1260, 1)
@@ -781,7 +781,7 @@ Friend NotInheritable Class AccountRecord
     '32.57
     Public Property sCCName() As String Implements IMTANAMRecord.sCCName
         Get
-            sCCName = CStr(_recordBuffer2.ReadStringRaw(1261, 40))
+            sCCName = _recordBuffer2.ReadStringRaw(1261, 40)
         End Get
         Set(ByVal Val As String)
             _recordBuffer2.WriteStringRaw(Val, 1261, 40)
@@ -791,7 +791,7 @@ Friend NotInheritable Class AccountRecord
     '32.58
     Public Property sCCCName() As String Implements IMTANAMRecord.sCCCName
         Get
-            sCCCName = CStr(_recordBuffer2.ReadStringRaw(1301, 40))
+            sCCCName = _recordBuffer2.ReadStringRaw(1301, 40)
         End Get
         Set(ByVal Val As String)
             _recordBuffer2.WriteStringRaw(Val, 1301, 40)
@@ -803,7 +803,7 @@ Friend NotInheritable Class AccountRecord
         Get
             ' Four 40-byte lines at 1341–1500, with the same layout and 1–4 bounds as sAddr. The
             ' card post code follows at 1501.
-            sCCAddr = CStr(_recordBuffer2.ReadStringField(1341, x, 40, ResourceStrings.Lookup(1287122163), 1, 4))
+            sCCAddr = _recordBuffer2.ReadStringField(1341, x, 40, ResourceStrings.Lookup(1287122163), 1, 4)
         End Get
         Set(ByVal Val As String)
             _recordBuffer2.WriteStringField(Val, 1341, x, 40, ResourceStrings.Lookup(1287122163), 1, 4)
@@ -813,7 +813,7 @@ Friend NotInheritable Class AccountRecord
     '32.60
     Public Property sCCPostCode() As String Implements IMTANAMRecord.sCCPostCode
         Get
-            sCCPostCode = CStr(_recordBuffer2.ReadStringRaw(1501, 8))
+            sCCPostCode = _recordBuffer2.ReadStringRaw(1501, 8)
         End Get
         Set(ByVal Val As String)
             _recordBuffer2.WriteStringRaw(Val, 1501, 8)
@@ -823,7 +823,7 @@ Friend NotInheritable Class AccountRecord
     '32.61
     Public Property sCCCountry() As String Implements IMTANAMRecord.sCCCountry
         Get
-            sCCCountry = CStr(_recordBuffer2.ReadStringRaw(1509, 40))
+            sCCCountry = _recordBuffer2.ReadStringRaw(1509, 40)
         End Get
         Set(ByVal Val As String)
             _recordBuffer2.WriteStringRaw(Val, 1509, 40)
@@ -835,7 +835,7 @@ Friend NotInheritable Class AccountRecord
         Get
             ' Takes 1549–1560. No property of this class maps 1561–1582, and the flag array starts
             ' at 1583.
-            sDUNSNumber = CStr(_recordBuffer2.ReadStringRaw(1549, 12))
+            sDUNSNumber = _recordBuffer2.ReadStringRaw(1549, 12)
         End Get
         Set(ByVal Val As String)
             _recordBuffer2.WriteStringRaw(Val, 1549, 12)
@@ -847,7 +847,7 @@ Friend NotInheritable Class AccountRecord
         Get
             ' Six one-byte flags, x from 1 to 6, at 1583–1588. The named flags that follow at
             ' 1589–1592 lie after this span and are not among its indexes.
-            sFlag = CStr(_recordBuffer2.ReadStringField(1583, x, 1, ResourceStrings.Lookup(1287122163), 1, 6))
+            sFlag = _recordBuffer2.ReadStringField(1583, x, 1, ResourceStrings.Lookup(1287122163), 1, 6)
         End Get
         Set(ByVal Val As String)
             _recordBuffer2.WriteStringField(Val, 1583, x, 1, ResourceStrings.Lookup(1287122163), 1, 6)
@@ -857,7 +857,7 @@ Friend NotInheritable Class AccountRecord
     '32.63.01
     Public Property sIsVATRegd() As String Implements IMTANAMRecord.sIsVATRegd
         Get
-            sIsVATRegd = CStr(_recordBuffer2.ReadStringRaw(1589, 1))
+            sIsVATRegd = _recordBuffer2.ReadStringRaw(1589, 1)
         End Get
         Set(ByVal Val As String)
             _recordBuffer2.WriteStringRaw(Val, 1589, 1)
@@ -867,7 +867,7 @@ Friend NotInheritable Class AccountRecord
     '32.63.02
     Public Property IsCis() As String Implements IMTANAMRecord.IsCis
         Get
-            IsCis = CStr(_recordBuffer2.ReadStringRaw(1590, 1))
+            IsCis = _recordBuffer2.ReadStringRaw(1590, 1)
         End Get
         Set(ByVal Val As String)
             _recordBuffer2.WriteStringRaw(Val, 1590, 1)
@@ -877,7 +877,7 @@ Friend NotInheritable Class AccountRecord
     '32.63.03
     Public Property sSLAvgPmtDaysReset() As String Implements IMTANAMRecord.sSLAvgPmtDaysReset
         Get
-            sSLAvgPmtDaysReset = CStr(_recordBuffer2.ReadStringRaw(1591, 1))
+            sSLAvgPmtDaysReset = _recordBuffer2.ReadStringRaw(1591, 1)
         End Get
         Set(ByVal Val As String)
             _recordBuffer2.WriteStringRaw(Val, 1591, 1)
@@ -887,7 +887,7 @@ Friend NotInheritable Class AccountRecord
     '32.63.04
     Public Property sPLAvgPmtDaysReset() As String Implements IMTANAMRecord.sPLAvgPmtDaysReset
         Get
-            sPLAvgPmtDaysReset = CStr(_recordBuffer2.ReadStringRaw(1592, 1))
+            sPLAvgPmtDaysReset = _recordBuffer2.ReadStringRaw(1592, 1)
         End Get
         Set(ByVal Val As String)
             _recordBuffer2.WriteStringRaw(Val, 1592, 1)
@@ -898,7 +898,7 @@ Friend NotInheritable Class AccountRecord
         Get
             ' Takes 1593–1595. The VAT number follows at 1596–1615, then the two 10-byte
             ' categories at 1616–1625 and 1626–1635.
-            sEECCntryCode = CStr(_recordBuffer2.ReadStringRaw(1593, 3))
+            sEECCntryCode = _recordBuffer2.ReadStringRaw(1593, 3)
         End Get
         Set(ByVal Val As String)
             _recordBuffer2.WriteStringRaw(Val, 1593, 3)
@@ -907,7 +907,7 @@ Friend NotInheritable Class AccountRecord
     '32.65
     Public Property sVATNum() As String Implements IMTANAMRecord.sVATNum
         Get
-            sVATNum = CStr(_recordBuffer2.ReadStringRaw(1596, 20))
+            sVATNum = _recordBuffer2.ReadStringRaw(1596, 20)
         End Get
         Set(ByVal Val As String)
             _recordBuffer2.WriteStringRaw(Val, 1596, 20)
@@ -916,7 +916,7 @@ Friend NotInheritable Class AccountRecord
     '32.66
     Public Property SalesCategory() As String Implements IMTANAMRecord.SalesCategory
         Get
-            SalesCategory = CStr(_recordBuffer2.ReadStringRaw(1616, 10))
+            SalesCategory = _recordBuffer2.ReadStringRaw(1616, 10)
         End Get
         Set(ByVal Val As String)
             _recordBuffer2.WriteStringRaw(Val, 1616, 10)
@@ -925,7 +925,7 @@ Friend NotInheritable Class AccountRecord
     '32.67
     Public Property PurchaseCategory() As String Implements IMTANAMRecord.PurchaseCategory
         Get
-            PurchaseCategory = CStr(_recordBuffer2.ReadStringRaw(1626, 10))
+            PurchaseCategory = _recordBuffer2.ReadStringRaw(1626, 10)
         End Get
         Set(ByVal Val As String)
             _recordBuffer2.WriteStringRaw(Val, 1626, 10)
@@ -957,7 +957,7 @@ Friend NotInheritable Class AccountRecord
         Get
             ' Takes 13 × 3 = 39 bytes at 1740–1778. The sales counterpart follows at 1779 and ends
             ' at 1817.
-            sDefPLExpDep = CStr(_recordBuffer2.ReadStringField(1740, x, 3, ResourceStrings.Lookup(1287122163), 1, 13))
+            sDefPLExpDep = _recordBuffer2.ReadStringField(1740, x, 3, ResourceStrings.Lookup(1287122163), 1, 13)
         End Get
         Set(ByVal Val As String)
             _recordBuffer2.WriteStringField(Val, 1740, x, 3, ResourceStrings.Lookup(1287122163), 1, 13)
@@ -966,7 +966,7 @@ Friend NotInheritable Class AccountRecord
     '32.71
     Public Property sDefSLIncDep(ByVal x As Integer) As String Implements IMTANAMRecord.sDefSLIncDep
         Get
-            sDefSLIncDep = CStr(_recordBuffer2.ReadStringField(1779, x, 3, ResourceStrings.Lookup(1287122163), 1, 13))
+            sDefSLIncDep = _recordBuffer2.ReadStringField(1779, x, 3, ResourceStrings.Lookup(1287122163), 1, 13)
         End Get
         Set(ByVal Val As String)
             _recordBuffer2.WriteStringField(Val, 1779, x, 3, ResourceStrings.Lookup(1287122163), 1, 13)
@@ -976,7 +976,7 @@ Friend NotInheritable Class AccountRecord
     Public Property sMarketCode() As String Implements IMTANAMRecord.sMarketCode
         Get
             ' Takes 1818–1827; the period totals start at 1828.
-            sMarketCode = CStr(_recordBuffer2.ReadStringRaw(1818, 10))
+            sMarketCode = _recordBuffer2.ReadStringRaw(1818, 10)
         End Get
         Set(ByVal Val As String)
             _recordBuffer2.WriteStringRaw(Val, 1818, 10)
@@ -1070,7 +1070,7 @@ Friend NotInheritable Class AccountRecord
     Public Property sBACSBIC() As String Implements IMTANAMRecord.sBACSBIC
         Get
             ' Takes 3455–3466; the IBAN takes 44 bytes at 3467–3510.
-            sBACSBIC = CStr(_recordBuffer2.ReadStringRaw(3455, 12))
+            sBACSBIC = _recordBuffer2.ReadStringRaw(3455, 12)
         End Get
         Set(ByVal Val As String)
             _recordBuffer2.WriteStringRaw(Val, 3455, 12)
@@ -1078,7 +1078,7 @@ Friend NotInheritable Class AccountRecord
     End Property
     Public Property sBACSIBAN() As String Implements IMTANAMRecord.sBACSIBAN
         Get
-            sBACSIBAN = CStr(_recordBuffer2.ReadStringRaw(3467, 44))
+            sBACSIBAN = _recordBuffer2.ReadStringRaw(3467, 44)
         End Get
         Set(ByVal Val As String)
             _recordBuffer2.WriteStringRaw(Val, 3467, 44)
@@ -1088,7 +1088,7 @@ Friend NotInheritable Class AccountRecord
     Public Property sInactiveSL() As String Implements IMTANAMRecord.sInactiveSL
         Get
             ' No property of this class maps 3511–3724, and the fields resume here at 3725.
-            sInactiveSL = CStr(_recordBuffer2.ReadStringRaw(3725, 1))
+            sInactiveSL = _recordBuffer2.ReadStringRaw(3725, 1)
         End Get
         Set(ByVal Val As String)
             _recordBuffer2.WriteStringRaw(Val, 3725, 1)
@@ -1096,7 +1096,7 @@ Friend NotInheritable Class AccountRecord
     End Property
     Public Property sInactivePL() As String Implements IMTANAMRecord.sInactivePL
         Get
-            sInactivePL = CStr(_recordBuffer2.ReadStringRaw(3726, 1))
+            sInactivePL = _recordBuffer2.ReadStringRaw(3726, 1)
         End Get
         Set(ByVal Val As String)
             _recordBuffer2.WriteStringRaw(Val, 3726, 1)
@@ -1104,7 +1104,7 @@ Friend NotInheritable Class AccountRecord
     End Property
     Public Property sChargeODueInterest() As String Implements IMTANAMRecord.sChargeODueInterest
         Get
-            sChargeODueInterest = CStr(_recordBuffer2.ReadStringRaw(3727, 1))
+            sChargeODueInterest = _recordBuffer2.ReadStringRaw(3727, 1)
         End Get
         Set(ByVal Val As String)
             _recordBuffer2.WriteStringRaw(Val, 3727, 1)
@@ -1121,7 +1121,7 @@ Friend NotInheritable Class AccountRecord
     End Property
     Public Property sSLDefaultDelCode() As String Implements IMTANAMRecord.sSLDefaultDelCode
         Get
-            sSLDefaultDelCode = CStr(_recordBuffer2.ReadStringRaw(3730, 10))
+            sSLDefaultDelCode = _recordBuffer2.ReadStringRaw(3730, 10)
         End Get
         Set(ByVal Val As String)
             _recordBuffer2.WriteStringRaw(Val, 3730, 10)
@@ -1129,7 +1129,7 @@ Friend NotInheritable Class AccountRecord
     End Property
     Public Property sSuppRefForUs() As String Implements IMTANAMRecord.sSuppRefForUs
         Get
-            sSuppRefForUs = CStr(_recordBuffer2.ReadStringRaw(3740, 20))
+            sSuppRefForUs = _recordBuffer2.ReadStringRaw(3740, 20)
         End Get
         Set(ByVal Val As String)
             _recordBuffer2.WriteStringRaw(Val, 3740, 20)
@@ -1192,7 +1192,7 @@ Friend NotInheritable Class AccountRecord
     Public Property sUnusedSpace() As String Implements IMTANAMRecord.sUnusedSpace
         Get
             ' Spans 24 bytes at 3964–3987, which places the Double at 3988.
-            sUnusedSpace = CStr(_recordBuffer2.ReadStringRaw(3964, 24))
+            sUnusedSpace = _recordBuffer2.ReadStringRaw(3964, 24)
         End Get
         Set(ByVal Val As String)
             _recordBuffer2.WriteStringRaw(Val, 3964, 24)
@@ -1269,7 +1269,7 @@ Friend NotInheritable Class ListEntryRecord
 
     Public Property sDesc() As String Implements DalleNex.IMTALISTSRecord.sDesc
         Get
-            sDesc = CStr(_recordBuffer2.ReadStringRaw(8, 40))
+            sDesc = _recordBuffer2.ReadStringRaw(8, 40)
         End Get
         Set(ByVal Val As String)
             _recordBuffer2.WriteStringRaw(Val, 8, 40)
@@ -1326,7 +1326,7 @@ Friend NotInheritable Class BatchRecord
     End Property
     Public Property sCode() As String Implements DalleNex.IMTW441Record.sCode
         Get
-            sCode = CStr(_recordBuffer2.ReadStringRaw(8, 10))
+            sCode = _recordBuffer2.ReadStringRaw(8, 10)
         End Get
         Set(ByVal Val As String)
             _recordBuffer2.WriteStringRaw(Val, 8, 10)
@@ -1334,7 +1334,7 @@ Friend NotInheritable Class BatchRecord
     End Property
     Public Property sSource() As String Implements DalleNex.IMTW441Record.sSource
         Get
-            sSource = CStr(_recordBuffer2.ReadStringRaw(18, 2))
+            sSource = _recordBuffer2.ReadStringRaw(18, 2)
         End Get
         Set(ByVal Val As String)
             _recordBuffer2.WriteStringRaw(Val, 18, 2)
@@ -1342,7 +1342,7 @@ Friend NotInheritable Class BatchRecord
     End Property
     Public Property sInvNum() As String Implements DalleNex.IMTW441Record.sInvNum
         Get
-            sInvNum = CStr(_recordBuffer2.ReadStringRaw(20, 8))
+            sInvNum = _recordBuffer2.ReadStringRaw(20, 8)
         End Get
         Set(ByVal Val As String)
             _recordBuffer2.WriteStringRaw(Val, 20, 8)
@@ -1351,7 +1351,7 @@ Friend NotInheritable Class BatchRecord
     Public Property sDesc() As String Implements DalleNex.IMTW441Record.sDesc
         Get
             ' Takes 29 bytes at 28–56.
-            sDesc = CStr(_recordBuffer2.ReadStringRaw(28, 29))
+            sDesc = _recordBuffer2.ReadStringRaw(28, 29)
         End Get
         Set(ByVal Val As String)
             _recordBuffer2.WriteStringRaw(Val, 28, 29)
@@ -1368,7 +1368,7 @@ Friend NotInheritable Class BatchRecord
     End Property
     Public Property sReconRef() As String Implements DalleNex.IMTW441Record.sReconRef
         Get
-            sReconRef = CStr(_recordBuffer2.ReadStringRaw(68, 6))
+            sReconRef = _recordBuffer2.ReadStringRaw(68, 6)
         End Get
         Set(ByVal Val As String)
             _recordBuffer2.WriteStringRaw(Val, 68, 6)
@@ -1376,7 +1376,7 @@ Friend NotInheritable Class BatchRecord
     End Property
     Public Property sReconciled() As String Implements DalleNex.IMTW441Record.sReconciled
         Get
-            sReconciled = CStr(_recordBuffer2.ReadStringRaw(74, 1))
+            sReconciled = _recordBuffer2.ReadStringRaw(74, 1)
         End Get
         Set(ByVal Val As String)
             _recordBuffer2.WriteStringRaw(Val, 74, 1)
@@ -1417,7 +1417,7 @@ Friend NotInheritable Class VatEcSalesRecord
     End Property
     Public Property sCode() As String Implements DalleNex.IMTW036Record.sCode
         Get
-            sCode = CStr(_recordBuffer2.ReadStringRaw(8, 10))
+            sCode = _recordBuffer2.ReadStringRaw(8, 10)
         End Get
         Set(ByVal Val As String)
             _recordBuffer2.WriteStringRaw(Val, 8, 10)
@@ -1427,7 +1427,7 @@ Friend NotInheritable Class VatEcSalesRecord
         Get
             ' Only 3 bytes, the width of AccountRecord.sEECCntryCode rather than its 40-byte
             ' sCountry.
-            sCountry = CStr(_recordBuffer2.ReadStringRaw(18, 3))
+            sCountry = _recordBuffer2.ReadStringRaw(18, 3)
         End Get
         Set(ByVal Val As String)
             _recordBuffer2.WriteStringRaw(Val, 18, 3)
@@ -1435,7 +1435,7 @@ Friend NotInheritable Class VatEcSalesRecord
     End Property
     Public Property sVATNum() As String Implements DalleNex.IMTW036Record.sVATNum
         Get
-            sVATNum = CStr(_recordBuffer2.ReadStringRaw(21, 20))
+            sVATNum = _recordBuffer2.ReadStringRaw(21, 20)
         End Get
         Set(ByVal Val As String)
             _recordBuffer2.WriteStringRaw(Val, 21, 20)
@@ -1443,7 +1443,7 @@ Friend NotInheritable Class VatEcSalesRecord
     End Property
     Public Property sIndicator() As String Implements DalleNex.IMTW036Record.sIndicator
         Get
-            sIndicator = CStr(_recordBuffer2.ReadStringRaw(41, 1))
+            sIndicator = _recordBuffer2.ReadStringRaw(41, 1)
         End Get
         Set(ByVal Val As String)
             _recordBuffer2.WriteStringRaw(Val, 41, 1)
@@ -1522,7 +1522,7 @@ Friend NotInheritable Class ArchiveLogRecord
 
     Public Property sSource() As String Implements DalleNex.IMTARLOGRecord.sSource
         Get
-            sSource = CStr(_recordBuffer2.ReadStringRaw(0, 2))
+            sSource = _recordBuffer2.ReadStringRaw(0, 2)
         End Get
         Set(ByVal Val As String)
             _recordBuffer2.WriteStringRaw(Val, 0, 2)
@@ -1530,7 +1530,7 @@ Friend NotInheritable Class ArchiveLogRecord
     End Property
     Public Property sRefCode() As String Implements DalleNex.IMTARLOGRecord.sRefCode
         Get
-            sRefCode = CStr(_recordBuffer2.ReadStringRaw(2, 8))
+            sRefCode = _recordBuffer2.ReadStringRaw(2, 8)
         End Get
         Set(ByVal Val As String)
             _recordBuffer2.WriteStringRaw(Val, 2, 8)
@@ -1555,7 +1555,7 @@ Friend NotInheritable Class ArchiveLogRecord
     End Property
     Public Property sDone() As String Implements DalleNex.IMTARLOGRecord.sDone
         Get
-            sDone = CStr(_recordBuffer2.ReadStringRaw(20, 1))
+            sDone = _recordBuffer2.ReadStringRaw(20, 1)
         End Get
         Set(ByVal Val As String)
             _recordBuffer2.WriteStringRaw(Val, 20, 1)
@@ -1563,7 +1563,7 @@ Friend NotInheritable Class ArchiveLogRecord
     End Property
     Public Property sTagCode() As String Implements DalleNex.IMTARLOGRecord.sTagCode
         Get
-            sTagCode = CStr(_recordBuffer2.ReadStringRaw(22, 10))
+            sTagCode = _recordBuffer2.ReadStringRaw(22, 10)
         End Get
         Set(ByVal Val As String)
             _recordBuffer2.WriteStringRaw(Val, 22, 10)
