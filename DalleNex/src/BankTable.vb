@@ -92,7 +92,7 @@ Friend NotInheritable Class BankTable
     End Function
 
     Public Sub SetKeyOne(ByVal id As Int16)
-        SetIndex(CType(0, Int16), 2L)
+        SetIndex(0, 2L)
 
         KeyBuffer.WriteInt16(id, 0)
     End Sub
@@ -107,7 +107,7 @@ Friend NotInheritable Class BankTable
 
     Public Sub SetKeyTwo(ByVal assignNum As Integer, ByVal dept As String)
         ' The 7 bytes are the Int32 at offset 0 plus the 3-character department at offset 4.
-        SetIndex(CType(1, Int16), 7L)
+        SetIndex(1, 7L)
 
         KeyBuffer.WriteInt32(assignNum, 0)
         KeyBuffer.WriteStringRaw(dept, 4, 3)

@@ -85,7 +85,7 @@ Friend NotInheritable Class BatchHeaderTable
     End Function
 
     Public Sub WriteKey(ByVal id As Integer)
-        Call SetIndex(CShort(0), CLng(4))
+        Call SetIndex(0, 4)
         KeyBuffer.WriteInt32(id, 0)
     End Sub
 
@@ -102,7 +102,7 @@ Friend NotInheritable Class BatchHeaderTable
     ''' 4-5).
     ''' </summary>
     Public Sub WriteKeys(ByVal dateValue As Integer, ByVal lineNo As Short)
-        Call SetIndex(CShort(1), CLng(6))
+        Call SetIndex(1, 6)
         KeyBuffer.WriteInt32(dateValue, 0)
         KeyBuffer.WriteInt16(lineNo, 4)
     End Sub

@@ -99,7 +99,7 @@ Friend NotInheritable Class BatchClearTable
 
     Public Sub SetBatchDate(ByVal rBatchDate As Integer)
         ' Key 0 is the 4-byte batch date at key offset 0.
-        SetIndex(CShort(0), 4)
+        SetIndex(0, 4)
         KeyBuffer.WriteInt32(rBatchDate, 0)
     End Sub
 
@@ -119,7 +119,7 @@ Friend NotInheritable Class BatchClearTable
     Public Sub SetBatch(ByVal rBatch As Int32)
         ' Key 1 is the 4-byte batch number. It shares the key buffer with key 0, so setting one
         ' replaces the other.
-        SetIndex(CShort(1), 4)
+        SetIndex(1, 4)
         KeyBuffer.WriteInt32(rBatch, 0)
     End Sub
 
@@ -224,7 +224,7 @@ Friend NotInheritable Class AccountPeriodTable
     End Function
 
     Public Sub SetAccountPeriod(ByVal rPeriod As Integer)
-        SetIndex(CShort(0), 4)
+        SetIndex(0, 4)
         KeyBuffer.WriteInt32(rPeriod, 0)
     End Sub
 
@@ -240,7 +240,7 @@ Friend NotInheritable Class AccountPeriodTable
     Public Sub SetPeriodValues(ByVal rValue1 As Integer, ByVal rValue2 As Integer)
         ' The key buffer is created with a length of 4, but key 1 is 8 bytes wide, made of two
         ' Int32 values. The length is passed to SetIndex for each key.
-        SetIndex(CShort(1), 8)
+        SetIndex(1, 8)
         KeyBuffer.WriteInt32(rValue1, 0)
         KeyBuffer.WriteInt32(rValue2, 4)
     End Sub
@@ -345,7 +345,7 @@ Friend NotInheritable Class EffectiveDateTable
     End Function
 
     Public Sub SetEffectiveDate(ByVal rEffectiveDate As Integer)
-        SetIndex(CShort(0), 4)
+        SetIndex(0, 4)
         KeyBuffer.WriteInt32(rEffectiveDate, 0)
     End Sub
 
@@ -452,7 +452,7 @@ Friend NotInheritable Class ChartOfAccountsTable
     End Function
 
     Public Sub SetAccountDept(ByVal rNLAcct As Int32, ByVal rNLDept As String)
-        SetIndex(CShort(0), 7)
+        SetIndex(0, 7)
         ' The account goes in bytes 0 to 3 and the department in bytes 4 to 6. This matches
         ' lNLAcct at 0 and sNLDept at 4 in the 68-byte record.
         KeyBuffer.WriteInt32(rNLAcct, 0)
@@ -1135,7 +1135,7 @@ Friend NotInheritable Class SalespersonTable
     End Function
 
     Public Sub SetSalespersonCode(ByVal rCode As String)
-        SetIndex(CShort(0), 3)
+        SetIndex(0, 3)
         ' The code fills bytes 0 to 2 of the key, the same width as sCode in the 3814-byte record.
         KeyBuffer.WriteStringRaw(rCode, 0, 3)
     End Sub
@@ -1717,7 +1717,7 @@ Friend NotInheritable Class SalesLedgerTotalsTable
     End Function
 
     Public Sub SetLedgerCode(ByVal rSLCode As String)
-        SetIndex(CShort(0), 10)
+        SetIndex(0, 10)
         ' The code fills all 10 bytes of key 0, the same width as sSLCode at offset 0.
         KeyBuffer.WriteStringRaw(rSLCode, 0, 10)
     End Sub
@@ -1733,7 +1733,7 @@ Friend NotInheritable Class SalesLedgerTotalsTable
     Public Sub SetOpeningBalance(ByVal rOSBal As Decimal)
         ' Keys 1, 2 and 3 are each a single 8-byte Decimal at key offset 0, matching the 8-byte
         ' gaps between cOSBal (12), cYTDSales (20) and cLifetimeSales (28).
-        SetIndex(CShort(1), 8)
+        SetIndex(1, 8)
         KeyBuffer.WriteDecimal(rOSBal, 0)
     End Sub
 
@@ -1748,7 +1748,7 @@ Friend NotInheritable Class SalesLedgerTotalsTable
     End Sub
 
     Public Sub SetYtdSales(ByVal rYTDSales As Decimal)
-        SetIndex(CShort(2), 8)
+        SetIndex(2, 8)
         KeyBuffer.WriteDecimal(rYTDSales, 0)
     End Sub
 
@@ -1761,7 +1761,7 @@ Friend NotInheritable Class SalesLedgerTotalsTable
     End Sub
 
     Public Sub SetLifetimeSales(ByVal rLifetimeSales As Decimal)
-        SetIndex(CShort(3), 8)
+        SetIndex(3, 8)
         KeyBuffer.WriteDecimal(rLifetimeSales, 0)
     End Sub
 

@@ -93,7 +93,7 @@ Friend NotInheritable Class CalendarTable
     End Function
 
     Public Sub WriteKeys(ByVal lUniqueID As Integer, ByVal dPostDate As Integer)
-        Call SetIndex(CShort(0), CLng(8))
+        Call SetIndex(0, 8)
         KeyBuffer.WriteInt32(lUniqueID, 0)
         KeyBuffer.WriteInt32(dPostDate, 4)
     End Sub

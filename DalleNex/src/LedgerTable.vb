@@ -103,7 +103,7 @@ Friend NotInheritable Class LedgerTable
 
     Public Sub SetKeyOne(ByVal id As Integer)
         ' SetIndex may replace KeyBuffer, so the key bytes must be written after it.
-        SetIndex(CType(0, Int16), 4L)
+        SetIndex(0, 4L)
 
         KeyBuffer.WriteInt32(id, 0)
     End Sub
@@ -117,7 +117,7 @@ Friend NotInheritable Class LedgerTable
     End Sub
 
     Public Sub SetKeyTwo(ByVal iDept As Integer, ByVal id As Integer)
-        SetIndex(CType(1, Int16), 8L)
+        SetIndex(1, 8L)
 
         KeyBuffer.WriteInt32(iDept, 0)
         KeyBuffer.WriteInt32(id, 4)
@@ -132,7 +132,7 @@ Friend NotInheritable Class LedgerTable
     End Sub
 
     Public Sub SetKeyThree(ByVal id As Integer)
-        SetIndex(CType(2, Int16), 4L)
+        SetIndex(2, 4L)
 
         KeyBuffer.WriteInt32(id, 0)
     End Sub
@@ -146,7 +146,7 @@ Friend NotInheritable Class LedgerTable
     End Sub
 
     Public Sub SetKeyFour(ByVal id As Integer)
-        SetIndex(CType(3, Int16), 4L)
+        SetIndex(3, 4L)
 
         KeyBuffer.WriteInt32(id, 0)
     End Sub
@@ -160,7 +160,7 @@ Friend NotInheritable Class LedgerTable
     End Sub
 
     Public Sub SetKeyNameNumber(ByVal code As String, ByVal id As Integer)
-        SetIndex(CType(4, Int16), 16L)
+        SetIndex(4, 16L)
 
         ' A 12-byte code plus a 4-byte id fills the 16 bytes requested above.
         KeyBuffer.WriteStringRaw(code, 0, 12)

@@ -89,7 +89,7 @@ Friend NotInheritable Class LogTable
     End Function
 
     Public Sub WriteSourceRef(ByVal sSource As String, ByVal sRefCode As String)
-        Call SetIndex(CShort(0), CLng(10))
+        Call SetIndex(0, 10)
         KeyBuffer.WriteStringRaw(sSource, 0, 2)
         KeyBuffer.WriteStringRaw(sRefCode, 2, 8)
     End Sub
@@ -108,7 +108,7 @@ Friend NotInheritable Class LogTable
     ''' written to bytes 10-11.
     ''' </summary>
     Public Sub WriteSourceRefDate(ByVal sSource As String, ByVal sRefCode As String, ByVal dDate As Integer)
-        Call SetIndex(CShort(1), CLng(16))
+        Call SetIndex(1, 16)
         KeyBuffer.WriteStringRaw(sSource, 0, 2)
         KeyBuffer.WriteStringRaw(sRefCode, 2, 8)
         KeyBuffer.WriteInt32(dDate, 12)
@@ -128,7 +128,7 @@ Friend NotInheritable Class LogTable
     ''' 8-15. Byte 3 is not written.
     ''' </summary>
     Public Sub WriteFullKey(ByVal sSource As String, ByVal sDone As String, ByVal dDate As Integer, ByVal sRefCode As String)
-        Call SetIndex(CShort(2), CLng(16))
+        Call SetIndex(2, 16)
         KeyBuffer.WriteStringRaw(sSource, 0, 2)
         KeyBuffer.WriteStringRaw(sDone, 2, 1)
         KeyBuffer.WriteInt32(dDate, 4)
