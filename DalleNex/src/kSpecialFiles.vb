@@ -92,20 +92,20 @@ Friend NotInheritable Class PurchaseOrderDetailTable
         Me._openMode = aMode
 
     End Sub
-    Friend Overloads Function OpenWithTransaction(ByVal afilename As String, ByVal aFilePath As String, ByVal aMode As DalleNex.btrOpen, ByVal aClientID As DalleNex.TransactionIds) As Boolean
-        ' Appends the extension only when it is missing. A Nothing afilename throws here.
-        If Not afilename.EndsWith(ResourceStrings.Lookup(1287122108)) Then afilename += ResourceStrings.Lookup(1287122108)
-        If aFilePath.Length > 0 Then
-            ' The aFilePath argument goes into _fileName, the table name. An empty value restores
+    Friend Overloads Function OpenWithTransaction(ByVal aFolderPath As String, ByVal aTableName As String, ByVal aMode As DalleNex.btrOpen, ByVal aTrxID As DalleNex.TransactionIds) As Boolean
+        ' Appends the extension only when it is missing. A Nothing aFolderPath throws here.
+        If Not aFolderPath.EndsWith(ResourceStrings.Lookup(1287122108)) Then aFolderPath += ResourceStrings.Lookup(1287122108)
+        If aTableName.Length > 0 Then
+            ' The aTableName argument goes into _fileName, the table name. An empty value restores
             ' the default name.
-            Me._fileName = aFilePath
+            Me._fileName = aTableName
         Else
             Me._fileName = ResourceStrings.Lookup(1287126625)
         End If
         ' Initialise creates a new record, so any record passed earlier to SetCurrentRecord is
         ' dropped here.
-        Me.Initialise(afilename, aMode)
-        OpenWithTransaction = Me.OpenWithModeAndTransaction(aMode, aClientID)
+        Me.Initialise(aFolderPath, aMode)
+        OpenWithTransaction = Me.OpenWithModeAndTransaction(aMode, aTrxID)
         Me.WriteCurrentKey()
     End Function
 #End Region
@@ -263,15 +263,15 @@ Friend NotInheritable Class PurchaseOrderHeaderTable
     ''' <summary>
     ''' Same steps as PurchaseOrderDetailTable.OpenWithTransaction, ending on index 0 by sCode.
     ''' </summary>
-    Friend Overloads Function OpenWithTransaction(ByVal afilename As String, ByVal aFilePath As String, ByVal aMode As DalleNex.btrOpen, ByVal aClientID As DalleNex.TransactionIds) As Boolean
-        If Not afilename.EndsWith(ResourceStrings.Lookup(1287122108)) Then afilename += ResourceStrings.Lookup(1287122108)
-        If aFilePath.Length > 0 Then
-            Me._fileName = aFilePath
+    Friend Overloads Function OpenWithTransaction(ByVal aFolderPath As String, ByVal aTableName As String, ByVal aMode As DalleNex.btrOpen, ByVal aTrxID As DalleNex.TransactionIds) As Boolean
+        If Not aFolderPath.EndsWith(ResourceStrings.Lookup(1287122108)) Then aFolderPath += ResourceStrings.Lookup(1287122108)
+        If aTableName.Length > 0 Then
+            Me._fileName = aTableName
         Else
             Me._fileName = ResourceStrings.Lookup(1287126573)
         End If
-        Me.Initialise(afilename, aMode)
-        OpenWithTransaction = Me.OpenWithModeAndTransaction(aMode, aClientID)
+        Me.Initialise(aFolderPath, aMode)
+        OpenWithTransaction = Me.OpenWithModeAndTransaction(aMode, aTrxID)
         Me.WriteCurrentCode()
     End Function
 #End Region
@@ -701,17 +701,17 @@ Friend NotInheritable Class VatRateTable
         Me._openMode = aMode
     End Sub
 
-    Friend Overloads Function OpenWithTransaction(ByVal afilename As String, ByVal aFilePath As String, ByVal aMode As DalleNex.btrOpen, ByVal aClientID As DalleNex.TransactionIds) As Boolean
-        If Not afilename.EndsWith(ResourceStrings.Lookup(1287122108)) Then afilename += ResourceStrings.Lookup(1287122108)
+    Friend Overloads Function OpenWithTransaction(ByVal aFolderPath As String, ByVal aTableName As String, ByVal aMode As DalleNex.btrOpen, ByVal aTrxID As DalleNex.TransactionIds) As Boolean
+        If Not aFolderPath.EndsWith(ResourceStrings.Lookup(1287122108)) Then aFolderPath += ResourceStrings.Lookup(1287122108)
 
-        If aFilePath.Length > 0 Then
-            Me._fileName = aFilePath
+        If aTableName.Length > 0 Then
+            Me._fileName = aTableName
         Else
             Me._fileName = ResourceStrings.Lookup(1287123212)
         End If
 
-        Me.Initialise(afilename, aMode)
-        OpenWithTransaction = Me.OpenWithModeAndTransaction(aMode, aClientID)
+        Me.Initialise(aFolderPath, aMode)
+        OpenWithTransaction = Me.OpenWithModeAndTransaction(aMode, aTrxID)
         Me.WriteCurrentNumber()
     End Function
 #End Region
@@ -1147,16 +1147,16 @@ Friend NotInheritable Class ControlSettingsTable
         Me.SetFolderPath(aFilename)
         Me._openMode = aMode
     End Sub
-    Friend Overloads Function OpenWithTransaction(ByVal afilename As String, ByVal aFilePath As String, ByVal aMode As DalleNex.btrOpen, ByVal aClientID As DalleNex.TransactionIds) As Boolean
-        If Not afilename.EndsWith(ResourceStrings.Lookup(1287122108)) Then afilename += ResourceStrings.Lookup(1287122108)
+    Friend Overloads Function OpenWithTransaction(ByVal aFolderPath As String, ByVal aTableName As String, ByVal aMode As DalleNex.btrOpen, ByVal aTrxID As DalleNex.TransactionIds) As Boolean
+        If Not aFolderPath.EndsWith(ResourceStrings.Lookup(1287122108)) Then aFolderPath += ResourceStrings.Lookup(1287122108)
 
-        If aFilePath.Length > 0 Then
-            Me._fileName = aFilePath
+        If aTableName.Length > 0 Then
+            Me._fileName = aTableName
         Else
             Me._fileName = ResourceStrings.Lookup(1287123657)
         End If
-        Me.Initialise(afilename, aMode)
-        OpenWithTransaction = Me.OpenWithModeAndTransaction(aMode, aClientID)
+        Me.Initialise(aFolderPath, aMode)
+        OpenWithTransaction = Me.OpenWithModeAndTransaction(aMode, aTrxID)
         Me.WriteCurrentId()
     End Function
 #End Region
@@ -1316,17 +1316,17 @@ Friend NotInheritable Class AuditTrailTable
         Me._openMode = aMode
     End Sub
 
-    Friend Overloads Function OpenWithTransaction(ByVal afilename As String, ByVal aFilePath As String, ByVal aMode As DalleNex.btrOpen, ByVal aClientID As DalleNex.TransactionIds) As Boolean
-        If Not afilename.EndsWith(ResourceStrings.Lookup(1287122108)) Then afilename += ResourceStrings.Lookup(1287122108)
+    Friend Overloads Function OpenWithTransaction(ByVal aFolderPath As String, ByVal aTableName As String, ByVal aMode As DalleNex.btrOpen, ByVal aTrxID As DalleNex.TransactionIds) As Boolean
+        If Not aFolderPath.EndsWith(ResourceStrings.Lookup(1287122108)) Then aFolderPath += ResourceStrings.Lookup(1287122108)
 
-        If aFilePath.Length > 0 Then
-            Me._fileName = aFilePath
+        If aTableName.Length > 0 Then
+            Me._fileName = aTableName
         Else
             Me._fileName = ResourceStrings.Lookup(1287123600)
         End If
 
-        Me.Initialise(afilename, aMode)
-        OpenWithTransaction = Me.OpenWithModeAndTransaction(aMode, aClientID)
+        Me.Initialise(aFolderPath, aMode)
+        OpenWithTransaction = Me.OpenWithModeAndTransaction(aMode, aTrxID)
         Me.WriteCurrentId()
     End Function
 #End Region
@@ -1583,16 +1583,16 @@ Friend NotInheritable Class FixedAssetTable
         Me.SetFolderPath(aFilename)
         Me._openMode = aMode
     End Sub
-    Friend Overloads Function OpenWithTransaction(ByVal afilename As String, ByVal aFilePath As String, ByVal aMode As DalleNex.btrOpen, ByVal aClientID As DalleNex.TransactionIds) As Boolean
-        If Not afilename.EndsWith(ResourceStrings.Lookup(1287122108)) Then afilename += ResourceStrings.Lookup(1287122108)
+    Friend Overloads Function OpenWithTransaction(ByVal aFolderPath As String, ByVal aTableName As String, ByVal aMode As DalleNex.btrOpen, ByVal aTrxID As DalleNex.TransactionIds) As Boolean
+        If Not aFolderPath.EndsWith(ResourceStrings.Lookup(1287122108)) Then aFolderPath += ResourceStrings.Lookup(1287122108)
 
-        If aFilePath.Length > 0 Then
-            Me._fileName = aFilePath
+        If aTableName.Length > 0 Then
+            Me._fileName = aTableName
         Else
             Me._fileName = ResourceStrings.Lookup(1287121789)
         End If
-        Me.Initialise(afilename, aMode)
-        OpenWithTransaction = Me.OpenWithModeAndTransaction(aMode, aClientID)
+        Me.Initialise(aFolderPath, aMode)
+        OpenWithTransaction = Me.OpenWithModeAndTransaction(aMode, aTrxID)
         Me.WriteCurrentUniqueId()
     End Function
 #End Region
