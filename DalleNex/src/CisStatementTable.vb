@@ -24,9 +24,9 @@ Friend NotInheritable Class CisStatementTable
         OpenTable()
         WriteCurrentUniqueIdKey()
     End Sub
-    Public Sub New(ByVal DataPath As String, ByVal TaskID As String, ByVal Mode As btrOpen)
-        If TaskID.Length > 0 Then
-            _fileName = TaskID
+    Public Sub New(ByVal DataPath As String, ByVal TableFileName As String, ByVal Mode As btrOpen)
+        If TableFileName.Length > 0 Then
+            _fileName = TableFileName
         Else
             _fileName = ResourceStrings.Lookup(1287122918)
         End If
@@ -59,14 +59,14 @@ Friend NotInheritable Class CisStatementTable
 
     Private m_Data As CisStatementRecord
     ''' <summary>
-    ''' A TaskID of Nothing throws on the Length check. An empty one keeps the default file name.
+    ''' A TableFileName of Nothing throws on the Length check. An empty one keeps the default file name.
     ''' </summary>
-    Friend Overloads Function OpenWithTransaction(ByVal DataPath As String, ByVal TaskID As String, ByVal Mode As btrOpen, ByVal TransactionId As TransactionIds) As Boolean
+    Friend Overloads Function OpenWithTransaction(ByVal DataPath As String, ByVal TableFileName As String, ByVal Mode As btrOpen, ByVal TransactionId As TransactionIds) As Boolean
         If Not DataPath.EndsWith(ResourceStrings.Lookup(1287122108)) Then
             DataPath &= ResourceStrings.Lookup(1287122108)
         End If
-        If TaskID.Length > 0 Then
-            _fileName = TaskID
+        If TableFileName.Length > 0 Then
+            _fileName = TableFileName
         Else
             _fileName = ResourceStrings.Lookup(1287122918)
         End If

@@ -26,12 +26,12 @@ Friend NotInheritable Class InvoiceLineTable
         WriteCurrentSupplierInvoiceKey()
     End Sub
     ''' <summary>
-    ''' A non-empty TaskID replaces the default file name, which is how ReIndex opens its work file.
-    ''' A TaskID of Nothing throws on the Length check.
+    ''' A non-empty TableFileName replaces the default file name, which is how ReIndex opens its work file.
+    ''' A TableFileName of Nothing throws on the Length check.
     ''' </summary>
-    Public Sub New(ByVal DataPath As String, ByVal TaskID As String, ByVal Mode As btrOpen)
-        If TaskID.Length > 0 Then
-            _fileName = TaskID
+    Public Sub New(ByVal DataPath As String, ByVal TableFileName As String, ByVal Mode As btrOpen)
+        If TableFileName.Length > 0 Then
+            _fileName = TableFileName
         Else
             _fileName = ResourceStrings.Lookup(1287124353)
         End If
@@ -68,13 +68,13 @@ Friend NotInheritable Class InvoiceLineTable
     End Sub
 
     Private m_Data As TransactionLineRecord
-    Friend Overloads Function OpenWithTransaction(ByVal DataPath As String, ByVal TaskID As String, ByVal Mode As btrOpen, ByVal TransactionId As TransactionIds) As Boolean
+    Friend Overloads Function OpenWithTransaction(ByVal DataPath As String, ByVal TableFileName As String, ByVal Mode As btrOpen, ByVal TransactionId As TransactionIds) As Boolean
         ' The suffix is appended only when it is missing, so repeated calls never double it.
         If Not DataPath.EndsWith(ResourceStrings.Lookup(1287122108)) Then
             DataPath &= ResourceStrings.Lookup(1287122108)
         End If
-        If TaskID.Length > 0 Then
-            _fileName = TaskID
+        If TableFileName.Length > 0 Then
+            _fileName = TableFileName
         Else
             _fileName = ResourceStrings.Lookup(1287124353)
         End If
