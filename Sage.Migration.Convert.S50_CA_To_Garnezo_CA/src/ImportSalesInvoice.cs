@@ -940,7 +940,7 @@ namespace Sage.Migration.Convert.S50_CA_To_Garnezo_CA
         }
 
         /// <summary>
-        /// PMSC-308: Create a corresponding invoice to the correct discount amount in Sage50
+        /// Create a corresponding invoice to the correct discount amount in Sage50
         /// Use negative total amount so it can be identified as a discount for users and Sage50 users can see it correctly
         /// </summary>
         /// <param name="data">credit note from Sage50 source</param>
@@ -1255,7 +1255,7 @@ namespace Sage.Migration.Convert.S50_CA_To_Garnezo_CA
 
 
         /// <summary>
-        /// PMSC-542 Create Journal entry for S1Sales Invoice if it has fieght 
+        /// Create Journal entry for S1Sales Invoice if it has fieght 
         /// For which need to know if the Sales invoice has Fieght Line or not
         /// Fetch the Ledger account id for Fieght Amount
         /// Create Journal Entries.
