@@ -1192,23 +1192,23 @@ namespace Sage.Migration.Convert.S50_CA_To_Garnezo_CA
                 Entity.business.bank_opening_balances = new List<xmlImport.BankOpeningBalances>();
             }
 
-            xmlImport.BankOpeningBalances obj = new xmlImport.BankOpeningBalances();
-            obj.id = BelviVanImportHelper.GetItemId(BelviVanImportHelper.DataPrefix.BNK, data.Id.ToStr());
+            xmlImport.BankOpeningBalances openingBalance = new xmlImport.BankOpeningBalances();
+            openingBalance.id = BelviVanImportHelper.GetItemId(BelviVanImportHelper.DataPrefix.BNK, data.Id.ToStr());
 
-            obj.bank_account_id = ConvertHelper.GetBankAccountId(data.Id.ToString());
+            openingBalance.bank_account_id = ConvertHelper.GetBankAccountId(data.Id.ToString());
 
             // We don't get a balance date from Sage 50
-            obj.date = BelviVanImportHelper.GetOpeningBalanceDate();
+            openingBalance.date = BelviVanImportHelper.GetOpeningBalanceDate();
 
             // Debit when a debit-type account is positive or a credit-type account is negative.
             // Example: a liability at -500 becomes a debit of 500. Zero falls to credit 0.
             bool isDebit = Sage50Helper.IsAccountDebitType(data.AccountGroup) && data.Balance > 0 || !Sage50Helper.IsAccountDebitType(data.AccountGroup) && data.Balance < 0;
 
-            obj.credit = isDebit ? 0 : Math.Abs(data.Balance);
-            obj.debit = isDebit ? Math.Abs(data.Balance) : 0;
+            openingBalance.credit = isDebit ? 0 : Math.Abs(data.Balance);
+            openingBalance.debit = isDebit ? Math.Abs(data.Balance) : 0;
 
-            Validate(obj, data.GetIdentifiableInfo(), true, true);
-            _bankAccountOpeningBalanceList.Add(obj);
+            Validate(openingBalance, data.GetIdentifiableInfo(), true, true);
+            _bankAccountOpeningBalanceList.Add(openingBalance);
         }
 
         private void SetNominalAccountOpeningBalance(NominalAccount data)
@@ -1223,22 +1223,22 @@ namespace Sage.Migration.Convert.S50_CA_To_Garnezo_CA
                 Entity.business.nominal_opening_balances.journal_lines = new List<xmlImport.OpeningBalanceJournalLine>();
             }
 
-            xmlImport.OpeningBalanceJournalLine obj = null;
+            xmlImport.OpeningBalanceJournalLine journalLine = null;
             // An existing line for the same ledger account means two source accounts were merged;
             // the balance is added to that line rather than duplicated.
             int obIndex = BelviVanImportHelper.FindOpeningBalanceIndex(Entity, GetLedgerAccountId(data.Id.ToStr()));
-            bool createObj = false;
+            bool isNewJournalLine = false;
             if (obIndex < 0)
             {
-                obj = new xmlImport.OpeningBalanceJournalLine { credit = 0.0M, debit = 0.0M };
-                obj.id = BelviVanImportHelper.GetItemId(BelviVanImportHelper.DataPrefix.JNL,
+                journalLine = new xmlImport.OpeningBalanceJournalLine { credit = 0.0M, debit = 0.0M };
+                journalLine.id = BelviVanImportHelper.GetItemId(BelviVanImportHelper.DataPrefix.JNL,
                     ConvertHelper.GetLedgerAccountNumber(GetLedgerAccountId(data.Id.ToStr())));
-                createObj = true;
+                isNewJournalLine = true;
             }
             else
             {
-                obj = Entity.business.nominal_opening_balances.journal_lines[obIndex];
-                createObj = false;
+                journalLine = Entity.business.nominal_opening_balances.journal_lines[obIndex];
+                isNewJournalLine = false;
             }
 
             bool isDebit = Sage50Helper.IsAccountDebitType(data.AccountGroup) && data.Balance > 0 || !Sage50Helper.IsAccountDebitType(data.AccountGroup) && data.Balance < 0;
@@ -1247,21 +1247,21 @@ namespace Sage.Migration.Convert.S50_CA_To_Garnezo_CA
             // an asset of -200 gives -200.
             decimal balance = isDebit ? Math.Abs(data.Balance) : -Math.Abs(data.Balance);
 
-            BelviVanImportHelper.AddNominalOpeningBalance(obj, balance);
-            obj.details = data.AccountNotes;
-            obj.ledger_account_id = GetLedgerAccountId(data.Id.ToString());            
-            Validate(obj, data.AccountNo, true, true);
+            BelviVanImportHelper.AddNominalOpeningBalance(journalLine, balance);
+            journalLine.details = data.AccountNotes;
+            journalLine.ledger_account_id = GetLedgerAccountId(data.Id.ToString());            
+            Validate(journalLine, data.AccountNo, true, true);
 
-            if (createObj)
+            if (isNewJournalLine)
             {
-                _nominalAccountOpeningBalanceList.Add(obj);
+                _nominalAccountOpeningBalanceList.Add(journalLine);
             }
             else
             {
                 // Merged lines get a fixed description that replaces the account notes set above,
                 // and they are written back in place.
-                obj.details = "Merged Opening Balance (Account Receivable and Deposit, Account Payable and Prepayments)";
-                Entity.business.nominal_opening_balances.journal_lines[obIndex] = obj;
+                journalLine.details = "Merged Opening Balance (Account Receivable and Deposit, Account Payable and Prepayments)";
+                Entity.business.nominal_opening_balances.journal_lines[obIndex] = journalLine;
             }
 
             // The journal date is reset on every call to the same opening-balance date.
