@@ -231,9 +231,9 @@ namespace Sage.Migration.Convert.S50_CA_To_Garnezo_CA
             updateProgress.UpdateLabel("#Progress_CreateJsonOutput#");
             
             string xmlInputFile = InputXmlFile;
-            string ukOutputFile = SageMigration.OutputFolder;
+            string outputFolder = SageMigration.OutputFolder;
             // The output folder is passed where the importer expects its output location.
-            var resultsOk = Importer.Import(xmlInputFile, ukOutputFile, updateProgress, cancelTokenSource);
+            var resultsOk = Importer.Import(xmlInputFile, outputFolder, updateProgress, cancelTokenSource);
             updateProgress.FinishProgress("#Progress_OutputCreated#");
             return resultsOk;
         }
