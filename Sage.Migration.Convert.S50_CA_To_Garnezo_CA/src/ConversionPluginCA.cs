@@ -131,7 +131,7 @@ namespace Sage.Migration.Convert.S50_CA_To_Garnezo_CA
         public override IGenericMapper GetNewMapper(MapperType type)
         {
             var stepModel = Contents.PageContent(S50PageName.PAGE_OPTION) as MappingModel;
-            bool activeSuppliersOnly = false;
+            bool activeAccountsOnly = false;
             foreach (var mapper in stepModel.Mappers)
             {
                 if (mapper.Type == MapperType.MigrationOptions)
@@ -142,7 +142,7 @@ namespace Sage.Migration.Convert.S50_CA_To_Garnezo_CA
                         {
                             // The answer to the accounts question is stored as a string key and compared
                             // as a number with the exclude-inactive (active accounts) option value.
-                            activeSuppliersOnly = (MigrationOptions.AllAccounts_None.ToShort() == System.Convert.ToInt32(mapper.Mappings[x].Key));
+                            activeAccountsOnly = (MigrationOptions.AllAccounts_None.ToShort() == System.Convert.ToInt32(mapper.Mappings[x].Key));
                         }
                     }
                 }
@@ -150,7 +150,7 @@ namespace Sage.Migration.Convert.S50_CA_To_Garnezo_CA
             
             var builder = new MapperBuilder(Source.AsExportPlugin(), Target.AsImportPlugin(), this);
 
-            (Source as ExportPluginCA).ActiveAccountsOnly = activeSuppliersOnly;
+            (Source as ExportPluginCA).ActiveAccountsOnly = activeAccountsOnly;
             
             
             IGenericMapper newMapper = null;
