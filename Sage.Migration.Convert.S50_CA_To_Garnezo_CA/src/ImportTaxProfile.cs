@@ -61,9 +61,9 @@ namespace Sage.Migration.Convert.S50_CA_To_Garnezo_CA
 			if (taxType.Contains("PST"))
 			{
 				// The authority is cloned so the caller's TaxType is left unchanged.
-				S50Data.Entities.XmlObjects.TaxAuthority _Data = data.Clone() as S50Data.Entities.XmlObjects.TaxAuthority;
-				_Data.TaxType = "GST HST";
-				CreateTaxProfile(provision, _Data, province);
+				S50Data.Entities.XmlObjects.TaxAuthority gstHstAuthority = data.Clone() as S50Data.Entities.XmlObjects.TaxAuthority;
+				gstHstAuthority.TaxType = "GST HST";
+				CreateTaxProfile(provision, gstHstAuthority, province);
 			}
 		}
 
