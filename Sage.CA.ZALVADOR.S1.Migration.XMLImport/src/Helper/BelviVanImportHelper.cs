@@ -411,7 +411,7 @@ namespace Sage.CA.ZALVADOR.S1.Migration.XMLImport.Helper
         /// </summary>
         public static string GetItemId(DataPrefix[] prefixes, params string[] itemIds)
         {
-            bool foundic = false;
+            bool foundItemId = false;
             StringBuilder sb = new StringBuilder();
 
             string prefixString = string.Empty;
@@ -431,11 +431,11 @@ namespace Sage.CA.ZALVADOR.S1.Migration.XMLImport.Helper
                 if (!string.IsNullOrWhiteSpace(itemId))
                 {
                     sb.Append("_" + itemId);
-                    foundic = true;
+                    foundItemId = true;
                 }
             }
 
-            if (!foundic)
+            if (!foundItemId)
             {
                 Status.Debug("GetItemId", "ItemId is empty - " + sb.ToString());
                 return null;
