@@ -21,7 +21,7 @@ namespace Sage.CA.ZALVADOR.S1.Migration.XMLImport.Modifier
         {
             // The property must carry SchemaStringValueAttribute; the attribute members are read
             // below with no null check.
-            var attribute = property.GetCustomAttribute<SchemaStringValueAttribute>() as SchemaStringValueAttribute;
+            var attribute = property.GetCustomAttribute<SchemaStringValueAttribute>();
 
             var oldStringVal = value as String;
             var newStringVal = default(String);
