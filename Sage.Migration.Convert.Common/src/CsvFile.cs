@@ -153,7 +153,7 @@ namespace Sage.Migration.Convert.Common
         public bool CheckFileNotAlreadyOpen()
         {
             // If file has been selected by user and is now open skip out.
-            if (!((IFileAlreadyOpen)new FileAlreadyOpen()).IsFileOpen(_outputFile))
+            if (!new FileAlreadyOpen().IsFileOpen(_outputFile))
             {
                 return true;
             }
