@@ -242,56 +242,56 @@ namespace Sage.Migration.Convert.S50_CA_To_Garnezo_CA
 
         private string GetLinkedAccountID(int S1defaultAccountName)
         {
-            if (System.Convert.ToBoolean(S1defaultAccountName == (int)ControlAccountName.BankCharges))
+            if (S1defaultAccountName == (int)ControlAccountName.BankCharges)
             {
                 return Utility.GetDefaultAccount("BANK_CHARGES");
             }
-            else if (System.Convert.ToBoolean(S1defaultAccountName == (int)ControlAccountName.RetainedEarningsControl))
+            else if (S1defaultAccountName == (int)ControlAccountName.RetainedEarningsControl)
             {
                 return Utility.GetDefaultAccount("RETAINED_EARNING");
             }
-            else if (System.Convert.ToBoolean(S1defaultAccountName == (int)ControlAccountName.AccountPayable))
+            else if (S1defaultAccountName == (int)ControlAccountName.AccountPayable)
             {
                 return Utility.GetDefaultAccount("ACCOUNT_PAYABLE");
             }
-            else if (System.Convert.ToBoolean(S1defaultAccountName == (int)ControlAccountName.AccountReceivable))
+            else if (S1defaultAccountName == (int)ControlAccountName.AccountReceivable)
             {
                 return Utility.GetDefaultAccount("ACCOUNT_RECEIVABLE");
             }
-            else if (System.Convert.ToBoolean(S1defaultAccountName == (int)ControlAccountName.ARDepositsAndPrepaidClearing))
+            else if (S1defaultAccountName == (int)ControlAccountName.ARDepositsAndPrepaidClearing)
             {
                 return Utility.GetDefaultAccount("RECEIVABLE_DEPOSITS_AND_PREPAID");
             }
-            else if (System.Convert.ToBoolean(S1defaultAccountName == (int)ControlAccountName.APPrepaymentsAndPrepaidClearing))
+            else if (S1defaultAccountName == (int)ControlAccountName.APPrepaymentsAndPrepaidClearing)
             {
                 return Utility.GetDefaultAccount("PAYABLE_PREPAYMENT_AND_PREPAID");
             }
-            else if (System.Convert.ToBoolean(S1defaultAccountName == (int)ControlAccountName.QSTPurchase))
+            else if (S1defaultAccountName == (int)ControlAccountName.QSTPurchase)
             {
                 return GetLinkedTaxAcctId("QST", false);
 
             }
-            else if (System.Convert.ToBoolean(S1defaultAccountName == (int)ControlAccountName.QSTSales))
+            else if (S1defaultAccountName == (int)ControlAccountName.QSTSales)
             {
                 return GetLinkedTaxAcctId("QST", true);
             }
-            else if (System.Convert.ToBoolean(S1defaultAccountName == (int)ControlAccountName.GSTPurchase))
+            else if (S1defaultAccountName == (int)ControlAccountName.GSTPurchase)
             {
                 return GetLinkedTaxAcctId("GST HST", false);
             }
-            else if (System.Convert.ToBoolean(S1defaultAccountName == (int)ControlAccountName.GSTSales))
+            else if (S1defaultAccountName == (int)ControlAccountName.GSTSales)
             {
                 return GetLinkedTaxAcctId("GST HST", true);
             }
-            else if (System.Convert.ToBoolean(S1defaultAccountName == (int)ControlAccountName.PSTSalesBC))
+            else if (S1defaultAccountName == (int)ControlAccountName.PSTSalesBC)
             {
                 return GetLinkedTaxAcctId("PST BC", true);
             }
-            else if (System.Convert.ToBoolean(S1defaultAccountName == (int)ControlAccountName.PSTSalesMB))
+            else if (S1defaultAccountName == (int)ControlAccountName.PSTSalesMB)
             {
                 return GetLinkedTaxAcctId("PST MB", true);
             }
-            else if (System.Convert.ToBoolean(S1defaultAccountName == (int)ControlAccountName.PSTSalesSK))
+            else if (S1defaultAccountName == (int)ControlAccountName.PSTSalesSK)
             {
                 return GetLinkedTaxAcctId("PST SK", true);
             }
