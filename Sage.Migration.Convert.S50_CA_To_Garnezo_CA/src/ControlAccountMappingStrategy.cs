@@ -93,10 +93,10 @@ namespace Sage.Migration.Convert.S50_CA_To_Garnezo_CA
             // The linked payable, receivable, deposit and prepayment accounts are never offered as
             // options. This check runs for every option, so it reads those four default accounts
             // each time.
-            if (GetLinkedAccountID((int)ControlAccountName.AccountPayable.ToShort()) == optionItem.Key
-                  || GetLinkedAccountID((int)ControlAccountName.AccountReceivable.ToShort()) == optionItem.Key
-                  || GetLinkedAccountID((int)ControlAccountName.ARDepositsAndPrepaidClearing.ToShort()) == optionItem.Key
-                  || GetLinkedAccountID((int)ControlAccountName.APPrepaymentsAndPrepaidClearing.ToShort()) == optionItem.Key)
+            if (GetLinkedAccountID(ControlAccountName.AccountPayable.ToShort()) == optionItem.Key
+                  || GetLinkedAccountID(ControlAccountName.AccountReceivable.ToShort()) == optionItem.Key
+                  || GetLinkedAccountID(ControlAccountName.ARDepositsAndPrepaidClearing.ToShort()) == optionItem.Key
+                  || GetLinkedAccountID(ControlAccountName.APPrepaymentsAndPrepaidClearing.ToShort()) == optionItem.Key)
             {
                 return false;
             }
