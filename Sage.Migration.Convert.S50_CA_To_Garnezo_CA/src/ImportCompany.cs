@@ -40,8 +40,8 @@ namespace Sage.Migration.Convert.S50_CA_To_Garnezo_CA
         /// </summary>
         protected override bool ProcessEntity(ISourceEntity source)
         {
-            Company _source = source as Company;
-            if (_source == null)
+            Company company = source as Company;
+            if (company == null)
             {
                 return false;
             }
@@ -52,8 +52,8 @@ namespace Sage.Migration.Convert.S50_CA_To_Garnezo_CA
 
             //Set Provision
             Entity.source_product = "Sage 50 CA";
-            Entity.source_product_version = _source.DatabaseVersion.ToStr();
-            Entity.source_license = _source.ReleaseNumber;
+            Entity.source_product_version = company.DatabaseVersion.ToStr();
+            Entity.source_license = company.ReleaseNumber;
             // The time is UTC, but the format writes the literal letter Z only for the first
             // custom specifier. Z in a custom DateTime format is not a specifier, so it is emitted
             // as written.
@@ -63,8 +63,8 @@ namespace Sage.Migration.Convert.S50_CA_To_Garnezo_CA
             Entity.schema_id = "https://bdp-service.example/schema/ca/v1/provision.json";
 
             //Set Name
-            SetBusinessOwnerName(_source);
-            Entity.business_name = _source.Name.GetNonEmptyOrNull();
+            SetBusinessOwnerName(company);
+            Entity.business_name = company.Name.GetNonEmptyOrNull();
 
             //Create Record Count - migration wizard will update all values before posting
             RecordCount recordCount = Entity.record_count;
@@ -72,7 +72,7 @@ namespace Sage.Migration.Convert.S50_CA_To_Garnezo_CA
                 recordCount.bank_account_count = 0;
                 // The wizard overwrites these counts before posting, so zero for bank accounts is
                 // only a starting value.
-                Entity.record_count.contact_count = _source.ContactCount;
+                Entity.record_count.contact_count = company.ContactCount;
             }
 
             //Validate
@@ -84,8 +84,8 @@ namespace Sage.Migration.Convert.S50_CA_To_Garnezo_CA
             //Set Business
             Business business = Entity.business;
             {
-                business.telephone = _source.Phone1.GetNonEmpty();
-                business.mobile = _source.Phone2.GetNonEmpty();
+                business.telephone = company.Phone1.GetNonEmpty();
+                business.mobile = company.Phone2.GetNonEmpty();
 
                 //Initialise Business Settings
                 if (Entity.business.business_settings == null) Entity.business.business_settings = new BusinessSettings();
@@ -94,7 +94,7 @@ namespace Sage.Migration.Convert.S50_CA_To_Garnezo_CA
                 business.business_settings.accounts_start_date = BelviVanImportHelper.GetAccountAsOfStartDate();
                 // accounts_start_date comes from the helper, not from the source company; only the
                 // year end comes from the fiscal data.
-                business.business_settings.year_end_date = GetDate(_source.FiscalEndDate);
+                business.business_settings.year_end_date = GetDate(company.FiscalEndDate);
 
                 //Set Mapped Default Ledger Account
                 business.business_settings.bank_interest_charges_paid_ledger_account_id = BelviVanImportHelper.GetItemId(BelviVanImportHelper.DataPrefix.LedgerAccount, GetMappedDefaultAccount("1"));
@@ -123,26 +123,26 @@ namespace Sage.Migration.Convert.S50_CA_To_Garnezo_CA
                 //Set Business Address
                 BusinessAddress address = Entity.business_address;
                 {
-                    address.postcode = _source.PostCode.GetNonEmpty();
-                    address.street_1 = _source.Street1.GetNonEmpty();
-                    address.street_2 = _source.Street2.GetNonEmpty();
+                    address.postcode = company.PostCode.GetNonEmpty();
+                    address.street_1 = company.Street1.GetNonEmpty();
+                    address.street_2 = company.Street2.GetNonEmpty();
 
-                    address.city = _source.City.GetNonEmpty();
+                    address.city = company.City.GetNonEmpty();
                     // An unknown province is only reported to the wizard for US or Canadian
                     // addresses. The import still goes on, leaving county unset for other
                     // countries too.
-                    if (BelviVanImportHelper.IsCountryUSorCanada(_source.Country) && AddressRegion.FindByAny(_source.Prov, true) == null)
+                    if (BelviVanImportHelper.IsCountryUSorCanada(company.Country) && AddressRegion.FindByAny(company.Prov, true) == null)
                     {
-                        ValidationMessage msg = new ValidationMessage(_source.Name,
-                            typeof(BusinessAddress).GetProperty("county"), _source.Prov ?? "",
-                            string.Format(ResourceUtil.GetString("ErrorReport_InvalidProvince"), _source.Prov),
-                             _source.GetIdentifiableInfo(), null);
+                        ValidationMessage msg = new ValidationMessage(company.Name,
+                            typeof(BusinessAddress).GetProperty("county"), company.Prov ?? "",
+                            string.Format(ResourceUtil.GetString("ErrorReport_InvalidProvince"), company.Prov),
+                             company.GetIdentifiableInfo(), null);
                         Status.Error(StatusArea.MigrationWizard, msg.ToString());
                     }
 
                     // The region lookup runs again so county and the default province are set
                     // whenever it matches, even where the check above was skipped.
-                    AddressRegion reg = AddressRegion.FindByAny(_source.Prov, true);
+                    AddressRegion reg = AddressRegion.FindByAny(company.Prov, true);
                     if (reg != null) address.county = reg.Id;
 
                     // Other importers that read BelviVanImportHelper.DefaultProvince see this
@@ -150,7 +150,7 @@ namespace Sage.Migration.Convert.S50_CA_To_Garnezo_CA
                     if (reg != null) BelviVanImportHelper.DefaultProvince = reg.Id;
                     // "CA" is passed as the fallback when the source country can't be turned into
                     // a two-letter code.
-                    address.country = BelviVanImportHelper.GetTwoLetterCountryCode(_source.Country, _source.GetIdentifiableInfo(), "CA").GetNonEmpty();
+                    address.country = BelviVanImportHelper.GetTwoLetterCountryCode(company.Country, company.GetIdentifiableInfo(), "CA").GetNonEmpty();
 
                     //Validate
                     Validate(address, Entity.business_name, true);
