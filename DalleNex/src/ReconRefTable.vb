@@ -24,14 +24,14 @@ Friend NotInheritable Class ReconRefTable
         Me.SeekCurrentReconRef()
     End Sub
 
-    Public Sub New(ByVal PervasivePath As String, ByVal Index As btrOpen)
+    Public Sub New(ByVal PervasivePath As String, ByVal OpenMode As btrOpen)
         Me._fileName = ResourceStrings.Lookup(1287112927)
-        Me.PrivInit(PervasivePath, Index)
+        Me.PrivInit(PervasivePath, OpenMode)
         MyBase.OpenTable()
         Me.SeekCurrentReconRef()
     End Sub
 
-    Public Sub New(ByVal PervasivePath As String, ByVal PervasiveName As String, ByVal Index As btrOpen)
+    Public Sub New(ByVal PervasivePath As String, ByVal PervasiveName As String, ByVal OpenMode As btrOpen)
         ' PervasiveName must not be Nothing. Only an empty string falls back to the default file
         ' name.
         If PervasiveName.Length > 0 Then
@@ -39,7 +39,7 @@ Friend NotInheritable Class ReconRefTable
         Else
             Me._fileName = ResourceStrings.Lookup(1287112927)
         End If
-        Me.PrivInit(PervasivePath, Index)
+        Me.PrivInit(PervasivePath, OpenMode)
         MyBase.OpenTable()
         Me.SeekCurrentReconRef()
     End Sub
@@ -72,18 +72,18 @@ Friend NotInheritable Class ReconRefTable
     '* Object      : PrivInit
     '* Description : Sets up the record and key buffers, folder and open mode.
     '*---------------------------------------------------------------------------------
-    Private Sub PrivInit(ByVal PervasivePath As String, ByVal Index As btrOpen)
+    Private Sub PrivInit(ByVal PervasivePath As String, ByVal OpenMode As btrOpen)
         Me._keyPrefix = ResourceStrings.Lookup(1287112895)
         ReconRecord = New BatchRecord
         Me.RecordBuffer = ReconRecord._recordBuffer2
         Me.KeyBuffer = New RecordBuffer(Me._keyPrefix & CStr(0), 11)
         Me.SetFolderPath(PervasivePath)
-        Me._openMode = Index
+        Me._openMode = OpenMode
     End Sub
 
     Friend Overloads Function OpenWithTransaction(ByVal PervasivePath As String, _
                                                 ByVal PervasiveName As String, _
-                                                ByVal Index As btrOpen, _
+                                                ByVal OpenMode As btrOpen, _
                                                 ByVal TrxID As TransactionIds) As Boolean
         ' The suffix is added only when the path does not already end with it.
         If PervasivePath.EndsWith(ResourceStrings.Lookup(1287122108)) = False Then PervasivePath += ResourceStrings.Lookup(1287122108)
@@ -93,9 +93,9 @@ Friend NotInheritable Class ReconRefTable
             Me._fileName = ResourceStrings.Lookup(1287112927)
         End If
         '
-        Me.PrivInit(PervasivePath, Index)
+        Me.PrivInit(PervasivePath, OpenMode)
         '
-        OpenWithTransaction = MyBase.OpenWithModeAndTransaction(Index, TrxID)
+        OpenWithTransaction = MyBase.OpenWithModeAndTransaction(OpenMode, TrxID)
         '
         Me.SeekCurrentReconRef()
     End Function
