@@ -23,9 +23,9 @@ Friend NotInheritable Class NoteTable
         OpenTable()
         WriteCurrentNoteIdKey()
     End Sub
-    Public Sub New(ByVal DataPath As String, ByVal TaskID As String, ByVal Mode As btrOpen)
-        If TaskID.Length > 0 Then
-            _fileName = TaskID
+    Public Sub New(ByVal DataPath As String, ByVal TableFileName As String, ByVal Mode As btrOpen)
+        If TableFileName.Length > 0 Then
+            _fileName = TableFileName
         Else
             _fileName = ResourceStrings.Lookup(1287119490)
         End If
@@ -58,15 +58,15 @@ Friend NotInheritable Class NoteTable
 
     Private m_Data As NoteRecord
     ''' <summary>
-    ''' The suffix is appended only when missing. An empty TaskID keeps the default file name, and
+    ''' The suffix is appended only when missing. An empty TableFileName keeps the default file name, and
     ''' Nothing throws.
     ''' </summary>
-    Friend Overloads Function OpenWithTransaction(ByVal DataPath As String, ByVal TaskID As String, ByVal Mode As btrOpen, ByVal TransactionId As TransactionIds) As Boolean
+    Friend Overloads Function OpenWithTransaction(ByVal DataPath As String, ByVal TableFileName As String, ByVal Mode As btrOpen, ByVal TransactionId As TransactionIds) As Boolean
         If Not DataPath.EndsWith(ResourceStrings.Lookup(1287122108)) Then
             DataPath &= ResourceStrings.Lookup(1287122108)
         End If
-        If TaskID.Length > 0 Then
-            _fileName = TaskID
+        If TableFileName.Length > 0 Then
+            _fileName = TableFileName
         Else
             _fileName = ResourceStrings.Lookup(1287119490)
         End If

@@ -23,9 +23,9 @@ Friend NotInheritable Class WageBalanceTable
         OpenTable()
         WriteCurrentBatchKey()
     End Sub
-    Public Sub New(ByVal DataPath As String, ByVal TaskID As String, ByVal Mode As btrOpen)
-        If TaskID.Length > 0 Then
-            _fileName = TaskID
+    Public Sub New(ByVal DataPath As String, ByVal TableFileName As String, ByVal Mode As btrOpen)
+        If TableFileName.Length > 0 Then
+            _fileName = TableFileName
         Else
             _fileName = ResourceStrings.Lookup(1287113176)
         End If
@@ -57,12 +57,12 @@ Friend NotInheritable Class WageBalanceTable
     End Sub
 
     Private m_Data As WageBalanceRecord
-    Friend Overloads Function OpenWithTransaction(ByVal DataPath As String, ByVal TaskID As String, ByVal Mode As btrOpen, ByVal TransactionId As TransactionIds) As Boolean
+    Friend Overloads Function OpenWithTransaction(ByVal DataPath As String, ByVal TableFileName As String, ByVal Mode As btrOpen, ByVal TransactionId As TransactionIds) As Boolean
         If Not DataPath.EndsWith(ResourceStrings.Lookup(1287122108)) Then
             DataPath &= ResourceStrings.Lookup(1287122108)
         End If
-        If TaskID.Length > 0 Then
-            _fileName = TaskID
+        If TableFileName.Length > 0 Then
+            _fileName = TableFileName
         Else
             _fileName = ResourceStrings.Lookup(1287113176)
         End If
