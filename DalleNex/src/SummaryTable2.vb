@@ -85,7 +85,7 @@ Friend NotInheritable Class SummaryTable2
     End Function
 
     Public Sub WriteKey(ByVal keyValue As Integer)
-        Call SetIndex(CShort(0), CLng(4))
+        Call SetIndex(0, 4)
         KeyBuffer.WriteInt32(keyValue, 0)
     End Sub
 

@@ -85,7 +85,7 @@ Friend NotInheritable Class TransactionTable
     End Function
 
     Public Sub WriteKeys(ByVal lUniqueID As Integer, ByVal iLine As Short)
-        Call SetIndex(CShort(0), CLng(6))
+        Call SetIndex(0, 6)
         KeyBuffer.WriteInt32(lUniqueID, 0)
         KeyBuffer.WriteInt16(iLine, 4)
     End Sub

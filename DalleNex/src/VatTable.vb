@@ -85,7 +85,7 @@ Friend NotInheritable Class VatTable
     End Function
 
     Public Sub WriteKey(ByVal lUniqueID As Integer)
-        Call SetIndex(CShort(0), CLng(4))
+        Call SetIndex(0, 4)
         KeyBuffer.WriteInt32(lUniqueID, 0)
     End Sub
 
