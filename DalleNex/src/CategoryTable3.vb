@@ -36,13 +36,13 @@ Friend NotInheritable Class CategoryTable3
 	End Sub
 	
 	''' <summary>
-	''' JobCode must not be Nothing. An empty value keeps the default file name, while a non-empty
+	''' TableFileName must not be Nothing. An empty value keeps the default file name, while a non-empty
 	''' one replaces it; TableName still reports the default.
 	''' </summary>
-	Public Sub New(ByVal BtrvFilename As String, ByVal JobCode As String, ByVal OpenMode As DalleNex.btrOpen)
+	Public Sub New(ByVal BtrvFilename As String, ByVal TableFileName As String, ByVal OpenMode As DalleNex.btrOpen)
 		MyBase.New()
-		If JobCode.Length > 0 Then
-			_fileName = JobCode
+		If TableFileName.Length > 0 Then
+			_fileName = TableFileName
 		Else
 			_fileName = ResourceStrings.Lookup(1287119769)
 		End If
@@ -61,7 +61,7 @@ Friend NotInheritable Class CategoryTable3
 		' A "~" file name is cleared with Zap before the rebuild.
 		If _fileName.StartsWith("~") Then Me.Zap()
 		Me.CreateFile(ResourceStrings.Lookup(1287119721))
-		' The rebuild name is passed as JobCode, so a non-empty name makes the target open that
+		' The rebuild name is passed as TableFileName, so a non-empty name makes the target open that
 		' file in this folder and mode.
 		ReIndex = Me.CompactInto(Me, New CategoryTable3(GetFolderPath(), ResourceStrings.Lookup(1287119721), _openMode), ResourceStrings.Lookup(1287119721))
 
@@ -78,11 +78,11 @@ Friend NotInheritable Class CategoryTable3
         _openMode = OpenMode
     End Sub
 
-    Friend Function OpenTransactional(ByVal BtrvFilename As String, ByVal JobCode As String, ByVal OpenMode As DalleNex.btrOpen, ByVal trxID As DalleNex.TransactionIds) As Boolean
+    Friend Function OpenTransactional(ByVal BtrvFilename As String, ByVal TableFileName As String, ByVal OpenMode As DalleNex.btrOpen, ByVal trxID As DalleNex.TransactionIds) As Boolean
         ' Only this path adds the trailing backslash to the folder.
         If Not BtrvFilename.EndsWith("\") Then BtrvFilename = BtrvFilename & "\"
-        If JobCode.Length > 0 Then
-            _fileName = JobCode
+        If TableFileName.Length > 0 Then
+            _fileName = TableFileName
         Else
             _fileName = ResourceStrings.Lookup(1287119769)
         End If

@@ -33,13 +33,13 @@ Friend NotInheritable Class CostCentreTable
     End Sub
 
     ''' <summary>
-    ''' JobCode must not be Nothing. An empty value keeps the default file name and a non-empty one
+    ''' TableFileName must not be Nothing. An empty value keeps the default file name and a non-empty one
     ''' replaces it, while TableName still returns the default.
     ''' </summary>
-    Public Sub New(ByVal BtrvFilename As String, ByVal JobCode As String, ByVal OpenMode As DalleNex.btrOpen)
+    Public Sub New(ByVal BtrvFilename As String, ByVal TableFileName As String, ByVal OpenMode As DalleNex.btrOpen)
         MyBase.New()
-        If JobCode.Length > 0 Then
-            _fileName = JobCode
+        If TableFileName.Length > 0 Then
+            _fileName = TableFileName
         Else
             _fileName = ResourceStrings.Lookup(1287119650)
         End If
@@ -58,7 +58,7 @@ Friend NotInheritable Class CostCentreTable
         ' A file name starting with "~" is cleared with Zap first.
         If _fileName.StartsWith("~") Then Me.Zap()
         Me.CreateFile(ResourceStrings.Lookup(1287119667))
-        ' The rebuild name goes in as JobCode, so when non-empty the new table opens that file
+        ' The rebuild name goes in as TableFileName, so when non-empty the new table opens that file
         ' with the same folder and mode.
         ReIndex = Me.CompactInto(Me, New CostCentreTable(GetFolderPath(), ResourceStrings.Lookup(1287119667), _openMode), ResourceStrings.Lookup(1287119667))
 
@@ -74,11 +74,11 @@ Friend NotInheritable Class CostCentreTable
         _openMode = OpenMode
     End Sub
 
-    Friend Function OpenTransactional(ByVal BtrvFilename As String, ByVal JobCode As String, ByVal OpenMode As DalleNex.btrOpen, ByVal trxID As DalleNex.TransactionIds) As Boolean
+    Friend Function OpenTransactional(ByVal BtrvFilename As String, ByVal TableFileName As String, ByVal OpenMode As DalleNex.btrOpen, ByVal trxID As DalleNex.TransactionIds) As Boolean
         ' Only this path forces a trailing backslash on the folder.
         If Not BtrvFilename.EndsWith("\") Then BtrvFilename = BtrvFilename & "\"
-        If JobCode.Length > 0 Then
-            _fileName = JobCode
+        If TableFileName.Length > 0 Then
+            _fileName = TableFileName
         Else
             _fileName = ResourceStrings.Lookup(1287119650)
         End If

@@ -34,13 +34,13 @@ Friend NotInheritable Class PartTable
     End Sub
 
     ''' <summary>
-    ''' JobCode must not be Nothing. An empty string keeps the default file name, while any other
+    ''' TableFileName must not be Nothing. An empty string keeps the default file name, while any other
     ''' value becomes the file name, though TableName still returns the default.
     ''' </summary>
-    Public Sub New(ByVal BtrvFilename As String, ByVal JobCode As String, ByVal OpenMode As DalleNex.btrOpen)
+    Public Sub New(ByVal BtrvFilename As String, ByVal TableFileName As String, ByVal OpenMode As DalleNex.btrOpen)
         MyBase.New()
-        If JobCode.Length > 0 Then
-            _fileName = JobCode
+        If TableFileName.Length > 0 Then
+            _fileName = TableFileName
         Else
             _fileName = ResourceStrings.Lookup(1287119837)
         End If
@@ -60,7 +60,7 @@ Friend NotInheritable Class PartTable
         If _fileName.StartsWith("~") Then Me.Zap()
 
         Me.CreateFile(ResourceStrings.Lookup(1287119789))
-        ' The target table receives the rebuild name as its JobCode, so a non-empty name makes it
+        ' The target table receives the rebuild name as its TableFileName, so a non-empty name makes it
         ' open that file in this table's folder and mode.
         ReIndex = Me.CompactInto(Me, New PartTable(GetFolderPath(), ResourceStrings.Lookup(1287119789), _openMode), ResourceStrings.Lookup(1287119789))
 
@@ -78,12 +78,12 @@ Friend NotInheritable Class PartTable
         _openMode = OpenMode
     End Sub
 
-    Friend Function OpenTransactional(ByVal BtrvFilename As String, ByVal JobCode As String, ByVal OpenMode As DalleNex.btrOpen, ByVal trxID As DalleNex.TransactionIds) As Boolean
+    Friend Function OpenTransactional(ByVal BtrvFilename As String, ByVal TableFileName As String, ByVal OpenMode As DalleNex.btrOpen, ByVal trxID As DalleNex.TransactionIds) As Boolean
         ' Only this path forces a trailing backslash on the folder; BtrvFilename must not be
         ' Nothing.
         If Not BtrvFilename.EndsWith("\") Then BtrvFilename = BtrvFilename & "\"
-        If JobCode.Length > 0 Then
-            _fileName = JobCode
+        If TableFileName.Length > 0 Then
+            _fileName = TableFileName
         Else
             _fileName = ResourceStrings.Lookup(1287119837)
         End If

@@ -34,13 +34,13 @@ Friend NotInheritable Class PlayTableFile
     End Sub
 
     ''' <summary>
-    ''' JobCode must not be Nothing. An empty value keeps the default file name, while a non-empty
+    ''' TableFileName must not be Nothing. An empty value keeps the default file name, while a non-empty
     ''' one replaces it, though TableName keeps returning the default.
     ''' </summary>
-    Public Sub New(ByVal BtrvFilename As String, ByVal JobCode As String, ByVal OpenMode As DalleNex.btrOpen)
+    Public Sub New(ByVal BtrvFilename As String, ByVal TableFileName As String, ByVal OpenMode As DalleNex.btrOpen)
         MyBase.New()
-        If JobCode.Length > 0 Then
-            _fileName = JobCode
+        If TableFileName.Length > 0 Then
+            _fileName = TableFileName
         Else
             _fileName = ResourceStrings.Lookup(1287113377)
         End If
@@ -60,7 +60,7 @@ Friend NotInheritable Class PlayTableFile
         If _fileName.StartsWith("~") Then Me.Zap()
 
         Me.CreateFile(ResourceStrings.Lookup(1287113406))
-        ' The rebuild name is given as the target's JobCode, so when non-empty the target opens
+        ' The rebuild name is given as the target's TableFileName, so when non-empty the target opens
         ' that file with this table's folder and open mode.
         ReIndex = Me.CompactInto(Me, New PlayTableFile(GetFolderPath(), ResourceStrings.Lookup(1287113406), _openMode), ResourceStrings.Lookup(1287113406))
 
@@ -77,11 +77,11 @@ Friend NotInheritable Class PlayTableFile
         _openMode = OpenMode
     End Sub
 
-    Friend Function OpenTransactional(ByVal BtrvFilename As String, ByVal JobCode As String, ByVal OpenMode As DalleNex.btrOpen, ByVal trxID As DalleNex.TransactionIds) As Boolean
+    Friend Function OpenTransactional(ByVal BtrvFilename As String, ByVal TableFileName As String, ByVal OpenMode As DalleNex.btrOpen, ByVal trxID As DalleNex.TransactionIds) As Boolean
         ' Only this entry point appends a backslash to the folder.
         If Not BtrvFilename.EndsWith("\") Then BtrvFilename = BtrvFilename & "\"
-        If JobCode.Length > 0 Then
-            _fileName = JobCode
+        If TableFileName.Length > 0 Then
+            _fileName = TableFileName
         Else
             _fileName = ResourceStrings.Lookup(1287113377)
         End If

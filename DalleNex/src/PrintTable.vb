@@ -36,13 +36,13 @@ Friend NotInheritable Class PrintTable
 	End Sub
 	
 	''' <summary>
-	''' JobCode must not be Nothing. An empty value keeps the default file name and a non-empty one
+	''' TableFileName must not be Nothing. An empty value keeps the default file name and a non-empty one
 	''' replaces it, while TableName still returns the default.
 	''' </summary>
-	Public Sub New(ByVal BtrvFilename As String, ByVal JobCode As String, ByVal OpenMode As DalleNex.btrOpen)
+	Public Sub New(ByVal BtrvFilename As String, ByVal TableFileName As String, ByVal OpenMode As DalleNex.btrOpen)
 		MyBase.New()
-		If JobCode.Length > 0 Then
-			_fileName = JobCode
+		If TableFileName.Length > 0 Then
+			_fileName = TableFileName
 		Else
 			_fileName = ResourceStrings.Lookup(1287113321)
 		End If
@@ -61,7 +61,7 @@ Friend NotInheritable Class PrintTable
 		' Names starting with "~" are cleared with Zap before the rebuild file is made.
 		If _fileName.StartsWith("~") Then Me.Zap()
 		Me.CreateFile(ResourceStrings.Lookup(1287113286))
-		' The rebuild name is passed as JobCode, so when non-empty the new table opens that file
+		' The rebuild name is passed as TableFileName, so when non-empty the new table opens that file
 		' in the same folder and mode.
 		ReIndex = Me.CompactInto(Me, New PrintTable(GetFolderPath(), ResourceStrings.Lookup(1287113286), _openMode), ResourceStrings.Lookup(1287113286))
 
@@ -78,11 +78,11 @@ Friend NotInheritable Class PrintTable
         _openMode = OpenMode
     End Sub
 
-    Friend Function OpenTransactional(ByVal BtrvFilename As String, ByVal JobCode As String, ByVal OpenMode As DalleNex.btrOpen, ByVal thistrx As DalleNex.TransactionIds) As Boolean
+    Friend Function OpenTransactional(ByVal BtrvFilename As String, ByVal TableFileName As String, ByVal OpenMode As DalleNex.btrOpen, ByVal thistrx As DalleNex.TransactionIds) As Boolean
         ' Unlike the constructors, this path makes sure the folder ends with a backslash.
         If Not BtrvFilename.EndsWith("\") Then BtrvFilename = BtrvFilename & "\"
-        If JobCode.Length > 0 Then
-            _fileName = JobCode
+        If TableFileName.Length > 0 Then
+            _fileName = TableFileName
         Else
             _fileName = ResourceStrings.Lookup(1287113321)
         End If

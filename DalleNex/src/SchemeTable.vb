@@ -33,13 +33,13 @@ Friend NotInheritable Class SchemeTable
     End Sub
 
     ''' <summary>
-    ''' JobCode must not be Nothing. An empty string keeps the default file name and any other value
+    ''' TableFileName must not be Nothing. An empty string keeps the default file name and any other value
     ''' replaces it, but TableName still reports the default.
     ''' </summary>
-    Public Sub New(ByVal BtrvFilename As String, ByVal JobCode As String, ByVal OpenMode As DalleNex.btrOpen)
+    Public Sub New(ByVal BtrvFilename As String, ByVal TableFileName As String, ByVal OpenMode As DalleNex.btrOpen)
         MyBase.New()
-        If JobCode.Length > 0 Then
-            _fileName = JobCode
+        If TableFileName.Length > 0 Then
+            _fileName = TableFileName
         Else
             _fileName = ResourceStrings.Lookup(1287120961)
         End If
@@ -59,7 +59,7 @@ Friend NotInheritable Class SchemeTable
         If _fileName.StartsWith("~") Then Me.Zap()
 
         Me.CreateFile(ResourceStrings.Lookup(1287120977))
-        ' The rebuild name goes in the JobCode slot, so when it is non-empty the target table
+        ' The rebuild name goes in the TableFileName slot, so when it is non-empty the target table
         ' opens that file in the same folder and mode.
         ReIndex = Me.CompactInto(Me, New SchemeTable(GetFolderPath(), ResourceStrings.Lookup(1287120977), _openMode), ResourceStrings.Lookup(1287120977))
 
@@ -80,11 +80,11 @@ Friend NotInheritable Class SchemeTable
         _openMode = OpenMode
     End Sub
 
-    Friend Function OpenTransactional(ByVal BtrvFilename As String, ByVal JobCode As String, ByVal OpenMode As DalleNex.btrOpen, ByVal trxID As DalleNex.TransactionIds) As Boolean
+    Friend Function OpenTransactional(ByVal BtrvFilename As String, ByVal TableFileName As String, ByVal OpenMode As DalleNex.btrOpen, ByVal trxID As DalleNex.TransactionIds) As Boolean
         ' Only this path adds a trailing backslash; the constructors pass the folder as given.
         If Not BtrvFilename.EndsWith("\") Then BtrvFilename = BtrvFilename & "\"
-        If JobCode.Length > 0 Then
-            _fileName = JobCode
+        If TableFileName.Length > 0 Then
+            _fileName = TableFileName
         Else
             _fileName = ResourceStrings.Lookup(1287120961)
         End If

@@ -35,13 +35,13 @@ Friend NotInheritable Class WorkflowTable
     End Sub
 
     ''' <summary>
-    ''' JobPrefix must not be Nothing. An empty prefix keeps the default file name, while any other
+    ''' TableFileName must not be Nothing. An empty name keeps the default file name, while any other
     ''' value replaces it; TableName always returns the default.
     ''' </summary>
-    Public Sub New(ByVal BtrvFilename As String, ByVal JobPrefix As String, ByVal OpenMode As DalleNex.btrOpen)
+    Public Sub New(ByVal BtrvFilename As String, ByVal TableFileName As String, ByVal OpenMode As DalleNex.btrOpen)
         MyBase.New()
-        If JobPrefix.Length > 0 Then
-            _fileName = JobPrefix
+        If TableFileName.Length > 0 Then
+            _fileName = TableFileName
         Else
             _fileName = ResourceStrings.Lookup(1287113444)
         End If
@@ -61,7 +61,7 @@ Friend NotInheritable Class WorkflowTable
         If _fileName.StartsWith("~") Then Me.Zap()
 
         Me.CreateFile(ResourceStrings.Lookup(1287113460))
-        ' The rebuild name is passed as the new table's JobPrefix, so a non-empty name makes it
+        ' The rebuild name is passed as the new table's TableFileName, so a non-empty name makes it
         ' open that file with the same folder and mode.
         ReIndex = Me.CompactInto(Me, New WorkflowTable(GetFolderPath(), ResourceStrings.Lookup(1287113460), _openMode), ResourceStrings.Lookup(1287113460))
 
@@ -79,11 +79,11 @@ Friend NotInheritable Class WorkflowTable
         _openMode = OpenMode
     End Sub
 
-    Friend Function OpenTransactional(ByVal BtrvFilename As String, ByVal JobPrefix As String, ByVal OpenMode As DalleNex.btrOpen, ByVal thisTrx As DalleNex.TransactionIds) As Boolean
+    Friend Function OpenTransactional(ByVal BtrvFilename As String, ByVal TableFileName As String, ByVal OpenMode As DalleNex.btrOpen, ByVal thisTrx As DalleNex.TransactionIds) As Boolean
         ' Only this path adds the trailing backslash to the folder.
         If Not BtrvFilename.EndsWith("\") Then BtrvFilename = BtrvFilename & "\"
-        If JobPrefix.Length > 0 Then
-            _fileName = JobPrefix
+        If TableFileName.Length > 0 Then
+            _fileName = TableFileName
         Else
             _fileName = ResourceStrings.Lookup(1287113444)
         End If
