@@ -19,18 +19,18 @@ Friend NotInheritable Class CategoryTable3
 		Initialise(String.Empty, DalleNex.btrOpen.Normal)
 	End Sub
 	
-	Public Sub New(ByVal BtrvFilename As String)
+	Public Sub New(ByVal DataPath As String)
 		MyBase.New()
 		_fileName = ResourceStrings.Lookup(1287119769)
-		Initialise(BtrvFilename, DalleNex.btrOpen.Normal)
+		Initialise(DataPath, DalleNex.btrOpen.Normal)
 		OpenTable()
 		WriteCurrentCategory()
 	End Sub
 	
-	Public Sub New(ByVal BtrvFilename As String, ByVal OpenMode As DalleNex.btrOpen)
+	Public Sub New(ByVal DataPath As String, ByVal OpenMode As DalleNex.btrOpen)
 		MyBase.New()
 		_fileName = ResourceStrings.Lookup(1287119769)
-		Initialise(BtrvFilename, OpenMode)
+		Initialise(DataPath, OpenMode)
 		OpenTable()
 		WriteCurrentCategory()
 	End Sub
@@ -39,14 +39,14 @@ Friend NotInheritable Class CategoryTable3
 	''' TableFileName must not be Nothing. An empty value keeps the default file name, while a non-empty
 	''' one replaces it; TableName still reports the default.
 	''' </summary>
-	Public Sub New(ByVal BtrvFilename As String, ByVal TableFileName As String, ByVal OpenMode As DalleNex.btrOpen)
+	Public Sub New(ByVal DataPath As String, ByVal TableFileName As String, ByVal OpenMode As DalleNex.btrOpen)
 		MyBase.New()
 		If TableFileName.Length > 0 Then
 			_fileName = TableFileName
 		Else
 			_fileName = ResourceStrings.Lookup(1287119769)
 		End If
-		Initialise(BtrvFilename, OpenMode)
+		Initialise(DataPath, OpenMode)
 		OpenTable()
 		WriteCurrentCategory()
 	End Sub
@@ -68,25 +68,25 @@ Friend NotInheritable Class CategoryTable3
 
     End Function
 
-    Private Sub Initialise(ByVal BtrvFilename As String, ByVal OpenMode As DalleNex.btrOpen)
+    Private Sub Initialise(ByVal DataPath As String, ByVal OpenMode As DalleNex.btrOpen)
         _keyPrefix = ResourceStrings.Lookup(1287119687)
         mRec1 = New CategoryRecord3
         RecordBuffer = mRec1._recordBuffer2
         ' Twenty bytes fits key 0. Key 1 sets 40 through SetIndex before writing.
         KeyBuffer = New RecordBuffer(_keyPrefix & 0, 20)
-        SetFolderPath(BtrvFilename)
+        SetFolderPath(DataPath)
         _openMode = OpenMode
     End Sub
 
-    Friend Function OpenTransactional(ByVal BtrvFilename As String, ByVal TableFileName As String, ByVal OpenMode As DalleNex.btrOpen, ByVal trxID As DalleNex.TransactionIds) As Boolean
+    Friend Function OpenTransactional(ByVal DataPath As String, ByVal TableFileName As String, ByVal OpenMode As DalleNex.btrOpen, ByVal trxID As DalleNex.TransactionIds) As Boolean
         ' Only this path adds the trailing backslash to the folder.
-        If Not BtrvFilename.EndsWith("\") Then BtrvFilename = BtrvFilename & "\"
+        If Not DataPath.EndsWith("\") Then DataPath = DataPath & "\"
         If TableFileName.Length > 0 Then
             _fileName = TableFileName
         Else
             _fileName = ResourceStrings.Lookup(1287119769)
         End If
-        Initialise(BtrvFilename, OpenMode)
+        Initialise(DataPath, OpenMode)
         OpenTransactional = Me.OpenWithModeAndTransaction(OpenMode, trxID)
         Me.WriteCurrentCategory()
     End Function

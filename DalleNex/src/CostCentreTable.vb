@@ -16,18 +16,18 @@ Friend NotInheritable Class CostCentreTable
         Initialise(String.Empty, DalleNex.btrOpen.Normal)
     End Sub
 
-    Public Sub New(ByVal BtrvFilename As String)
+    Public Sub New(ByVal DataPath As String)
         MyBase.New()
         _fileName = ResourceStrings.Lookup(1287119650)
-        Initialise(BtrvFilename, DalleNex.btrOpen.Normal)
+        Initialise(DataPath, DalleNex.btrOpen.Normal)
         OpenTable()
         WriteCurrentUniqueId()
     End Sub
 
-    Public Sub New(ByVal BtrvFilename As String, ByVal OpenMode As DalleNex.btrOpen)
+    Public Sub New(ByVal DataPath As String, ByVal OpenMode As DalleNex.btrOpen)
         MyBase.New()
         _fileName = ResourceStrings.Lookup(1287119650)
-        Initialise(BtrvFilename, OpenMode)
+        Initialise(DataPath, OpenMode)
         OpenTable()
         WriteCurrentUniqueId()
     End Sub
@@ -36,14 +36,14 @@ Friend NotInheritable Class CostCentreTable
     ''' TableFileName must not be Nothing. An empty value keeps the default file name and a non-empty one
     ''' replaces it, while TableName still returns the default.
     ''' </summary>
-    Public Sub New(ByVal BtrvFilename As String, ByVal TableFileName As String, ByVal OpenMode As DalleNex.btrOpen)
+    Public Sub New(ByVal DataPath As String, ByVal TableFileName As String, ByVal OpenMode As DalleNex.btrOpen)
         MyBase.New()
         If TableFileName.Length > 0 Then
             _fileName = TableFileName
         Else
             _fileName = ResourceStrings.Lookup(1287119650)
         End If
-        Initialise(BtrvFilename, OpenMode)
+        Initialise(DataPath, OpenMode)
         OpenTable()
         WriteCurrentUniqueId()
     End Sub
@@ -64,25 +64,25 @@ Friend NotInheritable Class CostCentreTable
 
     End Function
 
-    Private Sub Initialise(ByVal BtrvFilename As String, ByVal OpenMode As DalleNex.btrOpen)
+    Private Sub Initialise(ByVal DataPath As String, ByVal OpenMode As DalleNex.btrOpen)
         _keyPrefix = ResourceStrings.Lookup(1287119630)
         mRec = New CostCentreRecord
         RecordBuffer = mRec._recordBuffer2
         ' Four bytes is the whole key, matching lUniqueID at record offset 0.
         KeyBuffer = New RecordBuffer(_keyPrefix & 0, 4)
-        SetFolderPath(BtrvFilename)
+        SetFolderPath(DataPath)
         _openMode = OpenMode
     End Sub
 
-    Friend Function OpenTransactional(ByVal BtrvFilename As String, ByVal TableFileName As String, ByVal OpenMode As DalleNex.btrOpen, ByVal trxID As DalleNex.TransactionIds) As Boolean
+    Friend Function OpenTransactional(ByVal DataPath As String, ByVal TableFileName As String, ByVal OpenMode As DalleNex.btrOpen, ByVal trxID As DalleNex.TransactionIds) As Boolean
         ' Only this path forces a trailing backslash on the folder.
-        If Not BtrvFilename.EndsWith("\") Then BtrvFilename = BtrvFilename & "\"
+        If Not DataPath.EndsWith("\") Then DataPath = DataPath & "\"
         If TableFileName.Length > 0 Then
             _fileName = TableFileName
         Else
             _fileName = ResourceStrings.Lookup(1287119650)
         End If
-        Initialise(BtrvFilename, OpenMode)
+        Initialise(DataPath, OpenMode)
         OpenTransactional = Me.OpenWithModeAndTransaction(OpenMode, trxID)
         Me.WriteCurrentUniqueId()
     End Function

@@ -16,19 +16,19 @@ Friend NotInheritable Class PartTable
         Initialise(String.Empty, DalleNex.btrOpen.Normal)
     End Sub
 
-    Public Sub New(ByVal BtrvFilename As String)
+    Public Sub New(ByVal DataPath As String)
         MyBase.New()
         _fileName = ResourceStrings.Lookup(1287119837)
-        Initialise(BtrvFilename, DalleNex.btrOpen.Normal)
+        Initialise(DataPath, DalleNex.btrOpen.Normal)
         ' Opening primes key 0 from the current record's code.
         OpenTable()
         WriteCurrentCode()
     End Sub
 
-    Public Sub New(ByVal BtrvFilename As String, ByVal OpenMode As DalleNex.btrOpen)
+    Public Sub New(ByVal DataPath As String, ByVal OpenMode As DalleNex.btrOpen)
         MyBase.New()
         _fileName = ResourceStrings.Lookup(1287119837)
-        Initialise(BtrvFilename, OpenMode)
+        Initialise(DataPath, OpenMode)
         OpenTable()
         WriteCurrentCode()
     End Sub
@@ -37,14 +37,14 @@ Friend NotInheritable Class PartTable
     ''' TableFileName must not be Nothing. An empty string keeps the default file name, while any other
     ''' value becomes the file name, though TableName still returns the default.
     ''' </summary>
-    Public Sub New(ByVal BtrvFilename As String, ByVal TableFileName As String, ByVal OpenMode As DalleNex.btrOpen)
+    Public Sub New(ByVal DataPath As String, ByVal TableFileName As String, ByVal OpenMode As DalleNex.btrOpen)
         MyBase.New()
         If TableFileName.Length > 0 Then
             _fileName = TableFileName
         Else
             _fileName = ResourceStrings.Lookup(1287119837)
         End If
-        Initialise(BtrvFilename, OpenMode)
+        Initialise(DataPath, OpenMode)
         OpenTable()
         WriteCurrentCode()
     End Sub
@@ -67,27 +67,27 @@ Friend NotInheritable Class PartTable
 
     End Function
 
-    Private Sub Initialise(ByVal BtrvFilename As String, ByVal OpenMode As DalleNex.btrOpen)
+    Private Sub Initialise(ByVal DataPath As String, ByVal OpenMode As DalleNex.btrOpen)
         _keyPrefix = ResourceStrings.Lookup(1287119803)
         mRec1 = New PartRecord
         RecordBuffer = mRec1._recordBuffer2
         ' Sized for key 0 (20 bytes). Key 1 is longer, and SetIndex is given 22 before its bytes
         ' are written.
         KeyBuffer = New RecordBuffer(_keyPrefix & 0, 20)
-        SetFolderPath(BtrvFilename)
+        SetFolderPath(DataPath)
         _openMode = OpenMode
     End Sub
 
-    Friend Function OpenTransactional(ByVal BtrvFilename As String, ByVal TableFileName As String, ByVal OpenMode As DalleNex.btrOpen, ByVal trxID As DalleNex.TransactionIds) As Boolean
-        ' Only this path forces a trailing backslash on the folder; BtrvFilename must not be
+    Friend Function OpenTransactional(ByVal DataPath As String, ByVal TableFileName As String, ByVal OpenMode As DalleNex.btrOpen, ByVal trxID As DalleNex.TransactionIds) As Boolean
+        ' Only this path forces a trailing backslash on the folder; DataPath must not be
         ' Nothing.
-        If Not BtrvFilename.EndsWith("\") Then BtrvFilename = BtrvFilename & "\"
+        If Not DataPath.EndsWith("\") Then DataPath = DataPath & "\"
         If TableFileName.Length > 0 Then
             _fileName = TableFileName
         Else
             _fileName = ResourceStrings.Lookup(1287119837)
         End If
-        Initialise(BtrvFilename, OpenMode)
+        Initialise(DataPath, OpenMode)
         OpenTransactional = Me.OpenWithModeAndTransaction(OpenMode, trxID)
         Me.WriteCurrentCode()
     End Function

@@ -17,18 +17,18 @@ Friend NotInheritable Class PlayTableFile
         Initialise(String.Empty, DalleNex.btrOpen.Normal)
     End Sub
 
-    Public Sub New(ByVal BtrvFilename As String)
+    Public Sub New(ByVal DataPath As String)
         MyBase.New()
         _fileName = ResourceStrings.Lookup(1287113377)
-        Initialise(BtrvFilename, DalleNex.btrOpen.Normal)
+        Initialise(DataPath, DalleNex.btrOpen.Normal)
         OpenTable()
         WriteCurrentInstanceAndItem()
     End Sub
 
-    Public Sub New(ByVal BtrvFilename As String, ByVal OpenMode As DalleNex.btrOpen)
+    Public Sub New(ByVal DataPath As String, ByVal OpenMode As DalleNex.btrOpen)
         MyBase.New()
         _fileName = ResourceStrings.Lookup(1287113377)
-        Initialise(BtrvFilename, OpenMode)
+        Initialise(DataPath, OpenMode)
         OpenTable()
         WriteCurrentInstanceAndItem()
     End Sub
@@ -37,14 +37,14 @@ Friend NotInheritable Class PlayTableFile
     ''' TableFileName must not be Nothing. An empty value keeps the default file name, while a non-empty
     ''' one replaces it, though TableName keeps returning the default.
     ''' </summary>
-    Public Sub New(ByVal BtrvFilename As String, ByVal TableFileName As String, ByVal OpenMode As DalleNex.btrOpen)
+    Public Sub New(ByVal DataPath As String, ByVal TableFileName As String, ByVal OpenMode As DalleNex.btrOpen)
         MyBase.New()
         If TableFileName.Length > 0 Then
             _fileName = TableFileName
         Else
             _fileName = ResourceStrings.Lookup(1287113377)
         End If
-        Initialise(BtrvFilename, OpenMode)
+        Initialise(DataPath, OpenMode)
         OpenTable()
         WriteCurrentInstanceAndItem()
     End Sub
@@ -67,25 +67,25 @@ Friend NotInheritable Class PlayTableFile
 
     End Function
 
-    Private Sub Initialise(ByVal BtrvFilename As String, ByVal OpenMode As DalleNex.btrOpen)
+    Private Sub Initialise(ByVal DataPath As String, ByVal OpenMode As DalleNex.btrOpen)
         _keyPrefix = ResourceStrings.Lookup(1287113357)
         mRec1 = New PlayRecord
         RecordBuffer = mRec1._recordBuffer2
         ' Four bytes is exactly instance plus item, the same bytes 0–3 the play record holds.
         KeyBuffer = New RecordBuffer(_keyPrefix & 0, 4)
-        SetFolderPath(BtrvFilename)
+        SetFolderPath(DataPath)
         _openMode = OpenMode
     End Sub
 
-    Friend Function OpenTransactional(ByVal BtrvFilename As String, ByVal TableFileName As String, ByVal OpenMode As DalleNex.btrOpen, ByVal trxID As DalleNex.TransactionIds) As Boolean
+    Friend Function OpenTransactional(ByVal DataPath As String, ByVal TableFileName As String, ByVal OpenMode As DalleNex.btrOpen, ByVal trxID As DalleNex.TransactionIds) As Boolean
         ' Only this entry point appends a backslash to the folder.
-        If Not BtrvFilename.EndsWith("\") Then BtrvFilename = BtrvFilename & "\"
+        If Not DataPath.EndsWith("\") Then DataPath = DataPath & "\"
         If TableFileName.Length > 0 Then
             _fileName = TableFileName
         Else
             _fileName = ResourceStrings.Lookup(1287113377)
         End If
-        Initialise(BtrvFilename, OpenMode)
+        Initialise(DataPath, OpenMode)
         OpenTransactional = Me.OpenWithModeAndTransaction(OpenMode, trxID)
         Me.WriteCurrentInstanceAndItem()
     End Function

@@ -19,18 +19,18 @@ Friend NotInheritable Class PrintTable
 		Initialise(String.Empty, DalleNex.btrOpen.Normal)
 	End Sub
 	
-	Public Sub New(ByVal BtrvFilename As String)
+	Public Sub New(ByVal DataPath As String)
 		MyBase.New()
 		_fileName = ResourceStrings.Lookup(1287113321)
-		Initialise(BtrvFilename, DalleNex.btrOpen.Normal)
+		Initialise(DataPath, DalleNex.btrOpen.Normal)
 		OpenTable()
 		WriteCurrentInstancePageItem()
 	End Sub
 	
-	Public Sub New(ByVal BtrvFilename As String, ByVal OpenMode As DalleNex.btrOpen)
+	Public Sub New(ByVal DataPath As String, ByVal OpenMode As DalleNex.btrOpen)
 		MyBase.New()
 		_fileName = ResourceStrings.Lookup(1287113321)
-		Initialise(BtrvFilename, OpenMode)
+		Initialise(DataPath, OpenMode)
 		OpenTable()
 		WriteCurrentInstancePageItem()
 	End Sub
@@ -39,14 +39,14 @@ Friend NotInheritable Class PrintTable
 	''' TableFileName must not be Nothing. An empty value keeps the default file name and a non-empty one
 	''' replaces it, while TableName still returns the default.
 	''' </summary>
-	Public Sub New(ByVal BtrvFilename As String, ByVal TableFileName As String, ByVal OpenMode As DalleNex.btrOpen)
+	Public Sub New(ByVal DataPath As String, ByVal TableFileName As String, ByVal OpenMode As DalleNex.btrOpen)
 		MyBase.New()
 		If TableFileName.Length > 0 Then
 			_fileName = TableFileName
 		Else
 			_fileName = ResourceStrings.Lookup(1287113321)
 		End If
-		Initialise(BtrvFilename, OpenMode)
+		Initialise(DataPath, OpenMode)
 		OpenTable()
 		WriteCurrentInstancePageItem()
 	End Sub
@@ -68,25 +68,25 @@ Friend NotInheritable Class PrintTable
 
     End Function
 
-    Private Sub Initialise(ByVal BtrvFilename As String, ByVal OpenMode As DalleNex.btrOpen)
+    Private Sub Initialise(ByVal DataPath As String, ByVal OpenMode As DalleNex.btrOpen)
         _keyPrefix = ResourceStrings.Lookup(1287113301)
         mRec = New PrintRecord
         RecordBuffer = mRec._recordBuffer2
         ' Six bytes: instance at 0–1, page at 2–3 and item at 4–5.
         KeyBuffer = New RecordBuffer(_keyPrefix & 0, 6)
-        SetFolderPath(BtrvFilename)
+        SetFolderPath(DataPath)
         _openMode = OpenMode
     End Sub
 
-    Friend Function OpenTransactional(ByVal BtrvFilename As String, ByVal TableFileName As String, ByVal OpenMode As DalleNex.btrOpen, ByVal thistrx As DalleNex.TransactionIds) As Boolean
+    Friend Function OpenTransactional(ByVal DataPath As String, ByVal TableFileName As String, ByVal OpenMode As DalleNex.btrOpen, ByVal thistrx As DalleNex.TransactionIds) As Boolean
         ' Unlike the constructors, this path makes sure the folder ends with a backslash.
-        If Not BtrvFilename.EndsWith("\") Then BtrvFilename = BtrvFilename & "\"
+        If Not DataPath.EndsWith("\") Then DataPath = DataPath & "\"
         If TableFileName.Length > 0 Then
             _fileName = TableFileName
         Else
             _fileName = ResourceStrings.Lookup(1287113321)
         End If
-        Initialise(BtrvFilename, OpenMode)
+        Initialise(DataPath, OpenMode)
         OpenTransactional = Me.OpenWithModeAndTransaction(OpenMode, thistrx)
         Me.WriteCurrentInstancePageItem()
     End Function

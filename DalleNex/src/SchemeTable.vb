@@ -16,18 +16,18 @@ Friend NotInheritable Class SchemeTable
         Initialise(String.Empty, DalleNex.btrOpen.Normal)
     End Sub
 
-    Public Sub New(ByVal BtrvFilename As String)
+    Public Sub New(ByVal DataPath As String)
         MyBase.New()
         _fileName = ResourceStrings.Lookup(1287120961)
-        Initialise(BtrvFilename, DalleNex.btrOpen.Normal)
+        Initialise(DataPath, DalleNex.btrOpen.Normal)
         OpenTable()
         WriteCurrentSchemeId()
     End Sub
 
-    Public Sub New(ByVal BtrvFilename As String, ByVal OpenMode As DalleNex.btrOpen)
+    Public Sub New(ByVal DataPath As String, ByVal OpenMode As DalleNex.btrOpen)
         MyBase.New()
         _fileName = ResourceStrings.Lookup(1287120961)
-        Initialise(BtrvFilename, OpenMode)
+        Initialise(DataPath, OpenMode)
         OpenTable()
         WriteCurrentSchemeId()
     End Sub
@@ -36,14 +36,14 @@ Friend NotInheritable Class SchemeTable
     ''' TableFileName must not be Nothing. An empty string keeps the default file name and any other value
     ''' replaces it, but TableName still reports the default.
     ''' </summary>
-    Public Sub New(ByVal BtrvFilename As String, ByVal TableFileName As String, ByVal OpenMode As DalleNex.btrOpen)
+    Public Sub New(ByVal DataPath As String, ByVal TableFileName As String, ByVal OpenMode As DalleNex.btrOpen)
         MyBase.New()
         If TableFileName.Length > 0 Then
             _fileName = TableFileName
         Else
             _fileName = ResourceStrings.Lookup(1287120961)
         End If
-        Initialise(BtrvFilename, OpenMode)
+        Initialise(DataPath, OpenMode)
         OpenTable()
         WriteCurrentSchemeId()
     End Sub
@@ -66,7 +66,7 @@ Friend NotInheritable Class SchemeTable
 
     End Function
 
-    Private Sub Initialise(ByVal BtrvFilename As String, ByVal OpenMode As DalleNex.btrOpen)
+    Private Sub Initialise(ByVal DataPath As String, ByVal OpenMode As DalleNex.btrOpen)
         ' The prefix must be set before the key buffer is built from it.
         _keyPrefix = ResourceStrings.Lookup(1287120943)
         mRec1 = New SchemeRecord
@@ -76,19 +76,19 @@ Friend NotInheritable Class SchemeTable
         ' Sized for key 0 (4 bytes). Each Write method calls SetIndex with its own key length
         ' before writing the key bytes.
         KeyBuffer = New RecordBuffer(_keyPrefix & 0, 4)
-        SetFolderPath(BtrvFilename)
+        SetFolderPath(DataPath)
         _openMode = OpenMode
     End Sub
 
-    Friend Function OpenTransactional(ByVal BtrvFilename As String, ByVal TableFileName As String, ByVal OpenMode As DalleNex.btrOpen, ByVal trxID As DalleNex.TransactionIds) As Boolean
+    Friend Function OpenTransactional(ByVal DataPath As String, ByVal TableFileName As String, ByVal OpenMode As DalleNex.btrOpen, ByVal trxID As DalleNex.TransactionIds) As Boolean
         ' Only this path adds a trailing backslash; the constructors pass the folder as given.
-        If Not BtrvFilename.EndsWith("\") Then BtrvFilename = BtrvFilename & "\"
+        If Not DataPath.EndsWith("\") Then DataPath = DataPath & "\"
         If TableFileName.Length > 0 Then
             _fileName = TableFileName
         Else
             _fileName = ResourceStrings.Lookup(1287120961)
         End If
-        Initialise(BtrvFilename, OpenMode)
+        Initialise(DataPath, OpenMode)
         OpenTransactional = Me.OpenWithModeAndTransaction(OpenMode, trxID)
         Me.WriteCurrentSchemeId()
     End Function

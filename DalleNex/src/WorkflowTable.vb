@@ -18,18 +18,18 @@ Friend NotInheritable Class WorkflowTable
         Initialise(String.Empty, DalleNex.btrOpen.Normal)
     End Sub
 
-    Public Sub New(ByVal BtrvFilename As String)
+    Public Sub New(ByVal DataPath As String)
         MyBase.New()
         _fileName = ResourceStrings.Lookup(1287113444)
-        Initialise(BtrvFilename, DalleNex.btrOpen.Normal)
+        Initialise(DataPath, DalleNex.btrOpen.Normal)
         OpenTable()
         WriteCurrentAcctDeptDate()
     End Sub
 
-    Public Sub New(ByVal BtrvFilename As String, ByVal OpenMode As DalleNex.btrOpen)
+    Public Sub New(ByVal DataPath As String, ByVal OpenMode As DalleNex.btrOpen)
         MyBase.New()
         _fileName = ResourceStrings.Lookup(1287113444)
-        Initialise(BtrvFilename, OpenMode)
+        Initialise(DataPath, OpenMode)
         OpenTable()
         WriteCurrentAcctDeptDate()
     End Sub
@@ -38,14 +38,14 @@ Friend NotInheritable Class WorkflowTable
     ''' TableFileName must not be Nothing. An empty name keeps the default file name, while any other
     ''' value replaces it; TableName always returns the default.
     ''' </summary>
-    Public Sub New(ByVal BtrvFilename As String, ByVal TableFileName As String, ByVal OpenMode As DalleNex.btrOpen)
+    Public Sub New(ByVal DataPath As String, ByVal TableFileName As String, ByVal OpenMode As DalleNex.btrOpen)
         MyBase.New()
         If TableFileName.Length > 0 Then
             _fileName = TableFileName
         Else
             _fileName = ResourceStrings.Lookup(1287113444)
         End If
-        Initialise(BtrvFilename, OpenMode)
+        Initialise(DataPath, OpenMode)
         OpenTable()
         WriteCurrentAcctDeptDate()
     End Sub
@@ -68,26 +68,26 @@ Friend NotInheritable Class WorkflowTable
 
     End Function
 
-    Private Sub Initialise(ByVal BtrvFilename As String, ByVal OpenMode As DalleNex.btrOpen)
+    Private Sub Initialise(ByVal DataPath As String, ByVal OpenMode As DalleNex.btrOpen)
         ' The prefix is needed before the key buffer below is built from it.
         _keyPrefix = ResourceStrings.Lookup(1287113410)
         mRec = New WorkFlowRecord
         RecordBuffer = mRec._recordBuffer2
         ' Twelve bytes matches key 0. Keys 1 and 2 set their own lengths through SetIndex.
         KeyBuffer = New RecordBuffer(_keyPrefix & 0, 12)
-        SetFolderPath(BtrvFilename)
+        SetFolderPath(DataPath)
         _openMode = OpenMode
     End Sub
 
-    Friend Function OpenTransactional(ByVal BtrvFilename As String, ByVal TableFileName As String, ByVal OpenMode As DalleNex.btrOpen, ByVal thisTrx As DalleNex.TransactionIds) As Boolean
+    Friend Function OpenTransactional(ByVal DataPath As String, ByVal TableFileName As String, ByVal OpenMode As DalleNex.btrOpen, ByVal thisTrx As DalleNex.TransactionIds) As Boolean
         ' Only this path adds the trailing backslash to the folder.
-        If Not BtrvFilename.EndsWith("\") Then BtrvFilename = BtrvFilename & "\"
+        If Not DataPath.EndsWith("\") Then DataPath = DataPath & "\"
         If TableFileName.Length > 0 Then
             _fileName = TableFileName
         Else
             _fileName = ResourceStrings.Lookup(1287113444)
         End If
-        Initialise(BtrvFilename, OpenMode)
+        Initialise(DataPath, OpenMode)
         OpenTransactional = Me.OpenWithModeAndTransaction(OpenMode, thisTrx)
         Me.WriteCurrentAcctDeptDate()
     End Function
