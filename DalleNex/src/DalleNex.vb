@@ -8,26 +8,26 @@ Friend NotInheritable Class AtradTable
         _fileName = ResourceStrings.Lookup(1287124845)
         Call InitBtrieveATRADCursor(String.Empty, DalleNex.btrOpen.Normal)
     End Sub
-    Public Sub New(ByVal newFileName As String)
+    Public Sub New(ByVal folderPath As String)
         _fileName = ResourceStrings.Lookup(1287124845)
-        Call InitBtrieveATRADCursor(newFileName, DalleNex.btrOpen.Normal)
+        Call InitBtrieveATRADCursor(folderPath, DalleNex.btrOpen.Normal)
         OpenTable()
         Call SeekByOrder()
     End Sub
-    Public Sub New(ByVal newFileName As String, ByVal newOpenMode As DalleNex.btrOpen)
+    Public Sub New(ByVal folderPath As String, ByVal newOpenMode As DalleNex.btrOpen)
         _fileName = ResourceStrings.Lookup(1287124845)
-        Call InitBtrieveATRADCursor(newFileName, newOpenMode)
+        Call InitBtrieveATRADCursor(folderPath, newOpenMode)
         OpenTable()
         Call SeekByOrder()
     End Sub
 
-    Public Sub New(ByVal newFileName As String, ByVal tableName As String, ByVal newOpenMode As DalleNex.btrOpen)
+    Public Sub New(ByVal folderPath As String, ByVal tableName As String, ByVal newOpenMode As DalleNex.btrOpen)
         If tableName.Length > 0 Then
             _fileName = tableName
         Else
             _fileName = ResourceStrings.Lookup(1287124845)
         End If
-        Call InitBtrieveATRADCursor(newFileName, newOpenMode)
+        Call InitBtrieveATRADCursor(folderPath, newOpenMode)
         OpenTable()
         Call SeekByOrder()
     End Sub
@@ -50,23 +50,23 @@ Friend NotInheritable Class AtradTable
 
         Return CompactInto(Me, New AtradTable(GetFolderPath(), ResourceStrings.Lookup(1287124861), _openMode), ResourceStrings.Lookup(1287124861))
     End Function
-    Private Sub InitBtrieveATRADCursor(ByVal newFileName As String, ByVal newOpenMode As DalleNex.btrOpen)
+    Private Sub InitBtrieveATRADCursor(ByVal folderPath As String, ByVal newOpenMode As DalleNex.btrOpen)
         _keyPrefix = ResourceStrings.Lookup(1287124811)
         B_IMTATRADRecord = New AtrTradeRecord
         RecordBuffer = B_IMTATRADRecord._recordBuffer2
         KeyBuffer = New Global.DalleNex.RecordBuffer(_keyPrefix & CStr(0), 10)
 
-        SetFolderPath(newFileName)
+        SetFolderPath(folderPath)
         _openMode = newOpenMode
 
     End Sub
 
-    Friend Overloads Function OpenTable(ByVal newFileName As String, _
+    Friend Overloads Function OpenTable(ByVal folderPath As String, _
                               ByVal tableName As String, ByVal newOpenMode As DalleNex.btrOpen, _
                               ByVal TrxID As DalleNex.TransactionIds) As Boolean
 
-        If Not newFileName.EndsWith(ResourceStrings.Lookup(1287122108)) Then
-            newFileName = newFileName & ResourceStrings.Lookup(1287122108)
+        If Not folderPath.EndsWith(ResourceStrings.Lookup(1287122108)) Then
+            folderPath = folderPath & ResourceStrings.Lookup(1287122108)
         End If
 
         If tableName.Length > 0 Then
@@ -75,7 +75,7 @@ Friend NotInheritable Class AtradTable
             _fileName = ResourceStrings.Lookup(1287124845)
         End If
 
-        Call InitBtrieveATRADCursor(newFileName, newOpenMode)
+        Call InitBtrieveATRADCursor(folderPath, newOpenMode)
 
         OpenTable = OpenWithModeAndTransaction(newOpenMode, TrxID)
 
@@ -187,26 +187,26 @@ Friend NotInheritable Class TransactionTable2
         _fileName = ResourceStrings.Lookup(1287124776)
         Call InitBtrieveATRNCursor(String.Empty, DalleNex.btrOpen.Normal)
     End Sub
-    Public Sub New(ByVal newFileName As String)
+    Public Sub New(ByVal folderPath As String)
         _fileName = ResourceStrings.Lookup(1287124776)
-        Call InitBtrieveATRNCursor(newFileName, DalleNex.btrOpen.Normal)
+        Call InitBtrieveATRNCursor(folderPath, DalleNex.btrOpen.Normal)
         OpenTable()
         Call SeekByCode()
     End Sub
-    Public Sub New(ByVal newFileName As String, ByVal newOpenMode As DalleNex.btrOpen)
+    Public Sub New(ByVal folderPath As String, ByVal newOpenMode As DalleNex.btrOpen)
         _fileName = ResourceStrings.Lookup(1287124776)
-        Call InitBtrieveATRNCursor(newFileName, newOpenMode)
+        Call InitBtrieveATRNCursor(folderPath, newOpenMode)
         OpenTable()
         Call SeekByCode()
     End Sub
 
-    Public Sub New(ByVal newFileName As String, ByVal tableName As String, ByVal newOpenMode As DalleNex.btrOpen)
+    Public Sub New(ByVal folderPath As String, ByVal tableName As String, ByVal newOpenMode As DalleNex.btrOpen)
         If tableName.Length > 0 Then
             _fileName = tableName
         Else
             _fileName = ResourceStrings.Lookup(1287124776)
         End If
-        Call InitBtrieveATRNCursor(newFileName, newOpenMode)
+        Call InitBtrieveATRNCursor(folderPath, newOpenMode)
         OpenTable()
         Call SeekByCode()
     End Sub
@@ -229,23 +229,23 @@ Friend NotInheritable Class TransactionTable2
 
         Return CompactInto(Me, New TransactionTable2(GetFolderPath(), ResourceStrings.Lookup(1287124795), _openMode), ResourceStrings.Lookup(1287124795))
     End Function
-    Private Sub InitBtrieveATRNCursor(ByVal newFileName As String, ByVal newOpenMode As DalleNex.btrOpen)
+    Private Sub InitBtrieveATRNCursor(ByVal folderPath As String, ByVal newOpenMode As DalleNex.btrOpen)
         _keyPrefix = ResourceStrings.Lookup(1287124744)
         B_IMTATRNRecord = New TransactionRecord
         RecordBuffer = B_IMTATRNRecord._recordBuffer2
         KeyBuffer = New Global.DalleNex.RecordBuffer(_keyPrefix & CStr(0), 10)
 
-        SetFolderPath(newFileName)
+        SetFolderPath(folderPath)
         _openMode = newOpenMode
 
     End Sub
 
-    Friend Overloads Function OpenTable(ByVal newFileName As String, _
+    Friend Overloads Function OpenTable(ByVal folderPath As String, _
                               ByVal tableName As String, ByVal newOpenMode As DalleNex.btrOpen, _
                               ByVal TrxID As DalleNex.TransactionIds) As Boolean
 
-        If Not newFileName.EndsWith(ResourceStrings.Lookup(1287122108)) Then
-            newFileName = newFileName & ResourceStrings.Lookup(1287122108)
+        If Not folderPath.EndsWith(ResourceStrings.Lookup(1287122108)) Then
+            folderPath = folderPath & ResourceStrings.Lookup(1287122108)
         End If
 
         If tableName.Length > 0 Then
@@ -254,7 +254,7 @@ Friend NotInheritable Class TransactionTable2
             _fileName = ResourceStrings.Lookup(1287124776)
         End If
 
-        Call InitBtrieveATRNCursor(newFileName, newOpenMode)
+        Call InitBtrieveATRNCursor(folderPath, newOpenMode)
 
         OpenTable = OpenWithModeAndTransaction(newOpenMode, TrxID)
 
@@ -397,26 +397,26 @@ Friend NotInheritable Class FontTable
         _fileName = ResourceStrings.Lookup(1287123190)
         Call InitBtrieveAUFONTCursor(String.Empty, DalleNex.btrOpen.Normal)
     End Sub
-    Public Sub New(ByVal newFileName As String)
+    Public Sub New(ByVal folderPath As String)
         _fileName = ResourceStrings.Lookup(1287123190)
-        Call InitBtrieveAUFONTCursor(newFileName, DalleNex.btrOpen.Normal)
+        Call InitBtrieveAUFONTCursor(folderPath, DalleNex.btrOpen.Normal)
         OpenTable()
         Call SeekByUserReport()
     End Sub
-    Public Sub New(ByVal newFileName As String, ByVal newOpenMode As DalleNex.btrOpen)
+    Public Sub New(ByVal folderPath As String, ByVal newOpenMode As DalleNex.btrOpen)
         _fileName = ResourceStrings.Lookup(1287123190)
-        Call InitBtrieveAUFONTCursor(newFileName, newOpenMode)
+        Call InitBtrieveAUFONTCursor(folderPath, newOpenMode)
         OpenTable()
         Call SeekByUserReport()
     End Sub
 
-    Public Sub New(ByVal newFileName As String, ByVal tableName As String, ByVal newOpenMode As DalleNex.btrOpen)
+    Public Sub New(ByVal folderPath As String, ByVal tableName As String, ByVal newOpenMode As DalleNex.btrOpen)
         If tableName.Length > 0 Then
             _fileName = tableName
         Else
             _fileName = ResourceStrings.Lookup(1287123190)
         End If
-        Call InitBtrieveAUFONTCursor(newFileName, newOpenMode)
+        Call InitBtrieveAUFONTCursor(folderPath, newOpenMode)
         OpenTable()
         Call SeekByUserReport()
     End Sub
@@ -439,23 +439,23 @@ Friend NotInheritable Class FontTable
 
         Return CompactInto(Me, New FontTable(GetFolderPath(), ResourceStrings.Lookup(1287123143), _openMode), ResourceStrings.Lookup(1287123143))
     End Function
-    Private Sub InitBtrieveAUFONTCursor(ByVal newFileName As String, ByVal newOpenMode As DalleNex.btrOpen)
+    Private Sub InitBtrieveAUFONTCursor(ByVal folderPath As String, ByVal newOpenMode As DalleNex.btrOpen)
         _keyPrefix = ResourceStrings.Lookup(1287123154)
         B_IMTAUFONTRecord = New FontRecord
         RecordBuffer = B_IMTAUFONTRecord._recordBuffer2
         KeyBuffer = New Global.DalleNex.RecordBuffer(_keyPrefix & CStr(0), 12)
 
-        SetFolderPath(newFileName)
+        SetFolderPath(folderPath)
         _openMode = newOpenMode
 
     End Sub
 
-    Friend Overloads Function OpenTable(ByVal newFileName As String, _
+    Friend Overloads Function OpenTable(ByVal folderPath As String, _
                               ByVal tableName As String, ByVal newOpenMode As DalleNex.btrOpen, _
                               ByVal TrxID As DalleNex.TransactionIds) As Boolean
 
-        If Not newFileName.EndsWith(ResourceStrings.Lookup(1287122108)) Then
-            newFileName = newFileName & ResourceStrings.Lookup(1287122108)
+        If Not folderPath.EndsWith(ResourceStrings.Lookup(1287122108)) Then
+            folderPath = folderPath & ResourceStrings.Lookup(1287122108)
         End If
 
         If tableName.Length > 0 Then
@@ -464,7 +464,7 @@ Friend NotInheritable Class FontTable
             _fileName = ResourceStrings.Lookup(1287123190)
         End If
 
-        Call InitBtrieveAUFONTCursor(newFileName, newOpenMode)
+        Call InitBtrieveAUFONTCursor(folderPath, newOpenMode)
 
         OpenTable = OpenWithModeAndTransaction(newOpenMode, TrxID)
 
@@ -508,26 +508,26 @@ Friend NotInheritable Class DeliveryTable
         _fileName = ResourceStrings.Lookup(1287121232)
         Call InitBtrieveDELCursor(String.Empty, DalleNex.btrOpen.Normal)
     End Sub
-    Public Sub New(ByVal newFileName As String)
+    Public Sub New(ByVal folderPath As String)
         _fileName = ResourceStrings.Lookup(1287121232)
-        Call InitBtrieveDELCursor(newFileName, DalleNex.btrOpen.Normal)
+        Call InitBtrieveDELCursor(folderPath, DalleNex.btrOpen.Normal)
         OpenTable()
         Call SeekByDelivery()
     End Sub
-    Public Sub New(ByVal newFileName As String, ByVal newOpenMode As DalleNex.btrOpen)
+    Public Sub New(ByVal folderPath As String, ByVal newOpenMode As DalleNex.btrOpen)
         _fileName = ResourceStrings.Lookup(1287121232)
-        Call InitBtrieveDELCursor(newFileName, newOpenMode)
+        Call InitBtrieveDELCursor(folderPath, newOpenMode)
         OpenTable()
         Call SeekByDelivery()
     End Sub
 
-    Public Sub New(ByVal newFileName As String, ByVal tableName As String, ByVal newOpenMode As DalleNex.btrOpen)
+    Public Sub New(ByVal folderPath As String, ByVal tableName As String, ByVal newOpenMode As DalleNex.btrOpen)
         If tableName.Length > 0 Then
             _fileName = tableName
         Else
             _fileName = ResourceStrings.Lookup(1287121232)
         End If
-        Call InitBtrieveDELCursor(newFileName, newOpenMode)
+        Call InitBtrieveDELCursor(folderPath, newOpenMode)
         OpenTable()
         Call SeekByDelivery()
     End Sub
@@ -550,23 +550,23 @@ Friend NotInheritable Class DeliveryTable
 
         Return CompactInto(Me, New DeliveryTable(GetFolderPath(), ResourceStrings.Lookup(1287121187), _openMode), ResourceStrings.Lookup(1287121187))
     End Function
-    Private Sub InitBtrieveDELCursor(ByVal newFileName As String, ByVal newOpenMode As DalleNex.btrOpen)
+    Private Sub InitBtrieveDELCursor(ByVal folderPath As String, ByVal newOpenMode As DalleNex.btrOpen)
         _keyPrefix = ResourceStrings.Lookup(1287121200)
         B_IMTADELRecord = New AddressRecord
         RecordBuffer = B_IMTADELRecord._recordBuffer2
         KeyBuffer = New Global.DalleNex.RecordBuffer(_keyPrefix & CStr(0), 21)
 
-        SetFolderPath(newFileName)
+        SetFolderPath(folderPath)
         _openMode = newOpenMode
 
     End Sub
 
-    Friend Overloads Function OpenTable(ByVal newFileName As String, _
+    Friend Overloads Function OpenTable(ByVal folderPath As String, _
                               ByVal tableName As String, ByVal newOpenMode As DalleNex.btrOpen, _
                               ByVal TrxID As DalleNex.TransactionIds) As Boolean
 
-        If Not newFileName.EndsWith(ResourceStrings.Lookup(1287122108)) Then
-            newFileName = newFileName & ResourceStrings.Lookup(1287122108)
+        If Not folderPath.EndsWith(ResourceStrings.Lookup(1287122108)) Then
+            folderPath = folderPath & ResourceStrings.Lookup(1287122108)
         End If
 
         If tableName.Length > 0 Then
@@ -575,7 +575,7 @@ Friend NotInheritable Class DeliveryTable
             _fileName = ResourceStrings.Lookup(1287121232)
         End If
 
-        Call InitBtrieveDELCursor(newFileName, newOpenMode)
+        Call InitBtrieveDELCursor(folderPath, newOpenMode)
 
         OpenTable = OpenWithModeAndTransaction(newOpenMode, TrxID)
 
