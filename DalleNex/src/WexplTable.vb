@@ -92,11 +92,11 @@ Friend NotInheritable Class WexplTable
   End Sub
 
 
-  Friend Overloads Function OpenWithTransaction(ByVal sData As String, ByVal sDir As String, ByVal eMode As btrOpen, ByVal eTrxID As TransactionIds) As Boolean
+  Friend Overloads Function OpenWithTransaction(ByVal sData As String, ByVal sTableName As String, ByVal eMode As btrOpen, ByVal eTrxID As TransactionIds) As Boolean
     ' The suffix is appended only if it is missing, so a path that already ends with it is not
     ' doubled.
     If Not sData.EndsWith(ResourceStrings.Lookup(1287122108)) Then sData &= ResourceStrings.Lookup(1287122108)
-    If sDir.Length > 0 Then _fileName = sDir Else _fileName = ResourceStrings.Lookup(1287123808)
+    If sTableName.Length > 0 Then _fileName = sTableName Else _fileName = ResourceStrings.Lookup(1287123808)
 
     ' InitRecord replaces _row, dropping any row set through SetRow.
     InitRecord(sData, eMode)
