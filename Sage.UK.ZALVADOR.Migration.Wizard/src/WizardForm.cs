@@ -4,7 +4,6 @@ using System.Drawing;
 using System.Windows.Forms;
 using Sage.UK.ZALVADOR.Migration.Wizard.Contracts;
 using Sage.UK.ZALVADOR.S50.Migration.Common.Resources;
-using WindowsFormsHost = System.Windows.Forms.Integration.ElementHost;
 
 namespace Sage.UK.ZALVADOR.Migration.Wizard
 {
@@ -210,7 +209,7 @@ namespace Sage.UK.ZALVADOR.Migration.Wizard
         private global::System.Windows.Forms.Panel LeftPanel;
         private global::System.Windows.Forms.Button backButton;
         private global::System.Windows.Forms.Button nextButton;
-        private WindowsFormsHost elementHost1;
+        private System.Windows.Forms.Integration.ElementHost elementHost1;
         private Sage.UK.ZALVADOR.Migration.XAMLUI.ChapterProgress ChapterList;
         private global::System.Windows.Forms.Panel pnlMain;
         private global::System.Windows.Forms.Label PageBanner;
