@@ -72,7 +72,7 @@ namespace Sage.UK.ZALVADOR.Migration.Wizard
             ResourceUtil.UpdateControlsWithLocalizedText(this);
 		}
 
-        private void OnPageSetLoaded(object source, MigrationPathEventArgs pagemoved)
+        private void OnPageSetLoaded(object source, MigrationPathEventArgs migrationPath)
         {
             // Load Pages needed for the PageSet/MigrationPath
             LoadPages();

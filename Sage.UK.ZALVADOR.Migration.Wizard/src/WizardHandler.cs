@@ -313,8 +313,8 @@ namespace Sage.UK.ZALVADOR.Migration.Wizard
             if (MigrationPathChanged == null)
                 return;
 
-            var companySelectedEventArgs = new MigrationPathEventArgs(sourceName, targetName);
-            MigrationPathChanged(this, companySelectedEventArgs);
+            var migrationPathEventArgs = new MigrationPathEventArgs(sourceName, targetName);
+            MigrationPathChanged(this, migrationPathEventArgs);
         }
 
         public void RaiseUpdate()
