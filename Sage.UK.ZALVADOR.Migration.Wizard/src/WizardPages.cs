@@ -38,10 +38,7 @@ namespace Sage.UK.ZALVADOR.Migration.Wizard
 
     public delegate void WizardPageOnChapterMoved(object source, ChapterMovedEventArgs chapterMoved);
 
-    /// <summary>
-    /// The parameter carries the company name, despite its name.
-    /// </summary>
-    public delegate void WizardPageOnCompanySelected(object source, CompanySelectedEventArgs chapterMoved);
+    public delegate void WizardPageOnCompanySelected(object source, CompanySelectedEventArgs companySelected);
 
     public delegate void WizardPageOnMigrationPathChanged(object source, MigrationPathEventArgs migrationPath);
 
