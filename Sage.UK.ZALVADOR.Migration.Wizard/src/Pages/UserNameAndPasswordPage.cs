@@ -77,8 +77,8 @@ namespace Sage.UK.ZALVADOR.Migration.Wizard.Pages
         {
             // Falls back to an empty path when the company-selection page holds no
             // SelectCompanyModel.
-            string companyName = ReadCompanyFileName(Handler);
-            IOpenSourceCompany company = new OpenPasswordedCompany(Handler.CompanyName, companyName, GetUserName(), GetPassword());
+            string companyFileName = ReadCompanyFileName(Handler);
+            IOpenSourceCompany company = new OpenPasswordedCompany(Handler.CompanyName, companyFileName, GetUserName(), GetPassword());
             return PluginManager.Source.LoadCompany(company);
         }
 
