@@ -271,7 +271,7 @@ namespace Sage.UK.ZALVADOR.Migration.Wizard
            
             NextButtonEnabled = isValidCompany ? ButtonState.Enabled : ButtonState.Disabled;
             // The tooltip shows the full path, which may not fit in the box.
-            _companyTextBoxToolTip.SetToolTip((Control)txtCompanyBrowse, txtCompanyBrowse.Text); 
+            _companyTextBoxToolTip.SetToolTip(txtCompanyBrowse, txtCompanyBrowse.Text); 
             var validatedEvent = new ValidInfoEventArgs(isValidCompany);
             OnValidate(validatedEvent);
         }
