@@ -614,18 +614,18 @@ namespace Sage.CA.ZALVADOR.S50.Migration.S50
             _migrationProgress = updateProgress;
             _cancellationToken = cancelTokenSource;
 
-            SelectCompanyModel companyPath = pageContent.PageContent(S50PageName.PAGE_COMPANY_SELECTION) as SelectCompanyModel;
-            S50CACompanySettingsModel companyName = pageContent.PageContent(S50PageName.PAGE_SETTING1) as S50CACompanySettingsModel;
+            SelectCompanyModel selectCompanyModel = pageContent.PageContent(S50PageName.PAGE_COMPANY_SELECTION) as SelectCompanyModel;
+            S50CACompanySettingsModel companySettingsModel = pageContent.PageContent(S50PageName.PAGE_SETTING1) as S50CACompanySettingsModel;
 
              IEnumerable<S50FileVer> s50filever = null;
             // The release number is taken from the first file-version record, or is null when
             // there is none.
             RecordsScanner.Instance.GetEntities(ref s50filever);
 
-            // companyPath and companyName are cast with as, so a missing or different page model
-            // throws NullReferenceException here.
-            DatabasePath = companyPath.CompanyPath;
-            CompanyName = companyName.CompanyName;
+            // selectCompanyModel and companySettingsModel are cast with as, so a missing or
+            // different page model throws NullReferenceException here.
+            DatabasePath = selectCompanyModel.CompanyPath;
+            CompanyName = companySettingsModel.CompanyName;
             CompanyVer = s50filever.FirstOrDefault()?.ReleaseNo;
 
             SageMigration.SourceProductName = PluginShortName;
