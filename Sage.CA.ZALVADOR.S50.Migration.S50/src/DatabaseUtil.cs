@@ -202,15 +202,15 @@ namespace Sage.CA.ZALVADOR.S50.Migration.S50
             Cursor.Current = Cursors.WaitCursor;
             // The open runs on a pool thread but Wait blocks the UI thread, so the form does not
             // repaint until it finishes.
-            Task<bool> depositOpening = Task.Run(() =>
+            Task<bool> connectionOpening = Task.Run(() =>
             {
-                DatabaseUtil dslist = new DatabaseUtil();
-                return dslist.OpenConnection(path, userName, psw);
+                DatabaseUtil databaseUtil = new DatabaseUtil();
+                return databaseUtil.OpenConnection(path, userName, psw);
             });
-            depositOpening.Wait();
+            connectionOpening.Wait();
             // The cursor is reset only on the normal path; if Wait throws, the wait cursor stays.
             Cursor.Current = Cursors.Arrow;
-            return depositOpening.Result;
+            return connectionOpening.Result;
         }
 
         public void Disconnect()
