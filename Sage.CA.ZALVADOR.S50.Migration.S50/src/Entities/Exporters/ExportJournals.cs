@@ -308,7 +308,7 @@ namespace Sage.CA.ZALVADOR.S50.Migration.S50.Entities.Exporters
             reLine.AccountID = ExportGlobals.S50LinkedAccount.DefaultRetainedEarnings;
             reLine.AccountName = reLine.AccountID.ToString();
             reLine.AccountNameF = reLine.AccountID.ToString();
-            reLine.AccountClass = 3; // Equity
+            reLine.AccountClass = (int)S50AccountRange.S50AccountClass.Equity;
             reLine.Amount = retainedEarnings;
             journalEntry.JournalLines.Add(reLine);
 
