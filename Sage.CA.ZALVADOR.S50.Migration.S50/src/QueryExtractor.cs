@@ -132,7 +132,6 @@ namespace Sage.CA.ZALVADOR.S50.Migration.S50
             Status.Debug(StatusArea.FileToArray, ResourceUtil.GetString("InfoReport_QueryExtractor_ReadData") + typeof(T).FullName);
             try
             {
-                QueryExtractor qe = new QueryExtractor();
                 model = QuerySingleRecord<T>(query);
 
 

@@ -192,11 +192,9 @@ namespace Sage.CA.ZALVADOR.S50.Migration.S50
                 queryStr = string.Format(Utility.GetQueryStr("S50_SCANNER_SQLSELECT_HISTORICAL_FISCAL_START_DATE"), histSetNo.ToString());
             }
 
-            QueryExtractor extractor = new QueryExtractor();
             Query query = new Query { SqlQuery = queryStr };
 
             DatabaseUtil db = new DatabaseUtil();
-            // The extractor created above is never used; the date is read through DatabaseUtil.
             Object value = db.RunScalerQuery(query);
             
             // A null scalar result gives null. Any other value must convert to a DateTime, or
