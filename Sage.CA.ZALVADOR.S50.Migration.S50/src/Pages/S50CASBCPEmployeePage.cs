@@ -134,21 +134,21 @@ namespace Sage.CA.ZALVADOR.S50.Migration.S50.Pages
         /// </summary>
         private void ValidateGrid()
         {
-            var isHidden = false;
+            var hasInvalidRow = false;
 
             foreach (DataGridViewRow row in MappingGrid.Rows)
             {
                 if (!row.Visible) continue;
 
-                if (!ValidateRow(row) && !isHidden)
+                if (!ValidateRow(row) && !hasInvalidRow)
                 {
-                    isHidden = true;
+                    hasInvalidRow = true;
                 }
             }
 
             MappingGrid.Refresh();
 
-            if (isHidden)
+            if (hasInvalidRow)
             {
                 mtInfor.Message = ResourceUtil.GetString("#EmployeePage_EmployeeMissingInfo#");
                 mtInfor.Visible = true;
