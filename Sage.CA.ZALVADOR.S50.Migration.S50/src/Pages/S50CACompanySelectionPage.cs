@@ -138,10 +138,10 @@ namespace Sage.CA.ZALVADOR.S50.Migration.S50.Pages
 				RecordsScanner.PurgeInstance();
 			  ConnectionManager.Instance.Disconnect();
 
-              var dbName = (GetContent() as SelectCompanyModel).CompanyPath;
+              var companyPath = (GetContent() as SelectCompanyModel).CompanyPath;
               DatabaseUtil util = new DatabaseUtil();
               // The connection opens asynchronously, so navigation goes on before it has finished.
-              util.OpenConnectionAync(dbName, "sysadmin", "");
+              util.OpenConnectionAync(companyPath, "sysadmin", "");
 
 			 return base.OnNextClick();
 			}
@@ -202,51 +202,51 @@ namespace Sage.CA.ZALVADOR.S50.Migration.S50.Pages
 		private void txtCompanyBrowse_TextChanged(object sender, EventArgs e)
 		{
 			//S50: CompanySetting page content depends on company selected, reset the page
-			var handler = Handler.GetPage(S50PageName.PAGE_SETTING1);
+			var page = Handler.GetPage(S50PageName.PAGE_SETTING1);
 			// NullPage means the page is not registered, so it is skipped. Registered pages are
 			// reset because their content came from the earlier company.
-			if (!(handler is NullPage))
+			if (!(page is NullPage))
 			{
-				S50CACompanyAddressPage siSetting = handler as S50CACompanyAddressPage;
-                if (siSetting == null)
+				S50CACompanyAddressPage addressPage = page as S50CACompanyAddressPage;
+                if (addressPage == null)
                 {
-                    (handler as S50CACompanySettingPage).ResetPage();
+                    (page as S50CACompanySettingPage).ResetPage();
                 }
                 else
                 {
-                    siSetting.ResetPage();
+                    addressPage.ResetPage();
 	            }
             }
 
             //mapping content also need to be reset
-            handler = Handler.GetPage(S50PageName.PAGE_MAPPING_ACT_CATEGORY);
-            if (!(handler is NullPage))
+            page = Handler.GetPage(S50PageName.PAGE_MAPPING_ACT_CATEGORY);
+            if (!(page is NullPage))
             {
-                (handler as S50CAMappingPage).ClearMappers();
+                (page as S50CAMappingPage).ClearMappers();
             }
 
-            handler = Handler.GetPage(S50PageName.PAGE_MAPPING_CONTROL_ACT);
-            if (!(handler is NullPage))
+            page = Handler.GetPage(S50PageName.PAGE_MAPPING_CONTROL_ACT);
+            if (!(page is NullPage))
             {
-                (handler as S50CAMappingPage).ClearMappers();
+                (page as S50CAMappingPage).ClearMappers();
             }
 
-            handler = Handler.GetPage(S50PageName.PAGE_MAPPING_DEFAULT_ACT);
-            if (!(handler is NullPage))
+            page = Handler.GetPage(S50PageName.PAGE_MAPPING_DEFAULT_ACT);
+            if (!(page is NullPage))
             {
-                (handler as S50CAMappingPage).ClearMappers();
+                (page as S50CAMappingPage).ClearMappers();
             }
 
-            handler = Handler.GetPage(S50PageName.PAGE_MAPPING_TAX);
-            if (!(handler is NullPage))
+            page = Handler.GetPage(S50PageName.PAGE_MAPPING_TAX);
+            if (!(page is NullPage))
             {
-                (handler as S50CAMappingPage).ClearMappers();
+                (page as S50CAMappingPage).ClearMappers();
             }
 
-            handler = Handler.GetPage(S50PageName.PAGE_OPTION);
-            if (!(handler is NullPage))
+            page = Handler.GetPage(S50PageName.PAGE_OPTION);
+            if (!(page is NullPage))
             {
-                (handler as S50CAOptionsPage).ResetPage();
+                (page as S50CAOptionsPage).ResetPage();
             }
             // Called to refresh lblError as the user types; the result is ignored.
             ValidatePage();
