@@ -62,7 +62,7 @@ namespace Sage.CA.ZALVADOR.S50.Migration.S50
 
             // This is a linear search on the id's string form, and the first match wins if ids
             // repeat.
-            S50NominalAccount account = _s50ControlAccts.FirstOrDefault(rate => rate.Id.ToStr() == id);
+            S50NominalAccount account = _s50ControlAccts.FirstOrDefault(acct => acct.Id.ToStr() == id);
             if (account == null)
                 return new NullDataRecord();
             return new DataRecord(account.Id.ToStr(), account);
