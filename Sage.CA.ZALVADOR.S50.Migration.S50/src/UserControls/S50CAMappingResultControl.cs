@@ -77,17 +77,17 @@ namespace Sage.CA.ZALVADOR.S50.Migration.S50.UserControls
 
             // The cast assumes the handler is attached only to a grid; any other sender would make
             // this null.
-            var cbxColumn = sender as DataGridView;
+            var grid = sender as DataGridView;
 
             // If cell is within the view and is a combo box cell, drop down the combobox automatically. 
-            if (cbxColumn.Columns[e.ColumnIndex] is DataGridViewComboBoxColumn && continueOn)
+            if (grid.Columns[e.ColumnIndex] is DataGridViewComboBoxColumn && continueOn)
             {
-                cbxColumn.BeginEdit(true);
+                grid.BeginEdit(true);
                 // BeginEdit may not create an editing control, and the cast assumes a combo box
                 // column yields a ComboBox.
-                if (cbxColumn.EditingControl != null)
+                if (grid.EditingControl != null)
                 {
-                    ((ComboBox)cbxColumn.EditingControl).DroppedDown = true;
+                    ((ComboBox)grid.EditingControl).DroppedDown = true;
                 }
             }
         }
