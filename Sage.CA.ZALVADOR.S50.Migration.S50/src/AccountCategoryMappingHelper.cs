@@ -37,8 +37,8 @@ namespace Sage.CA.ZALVADOR.S50.Migration.S50
         /// </summary>
         public string GetS50AccountClass(double accountNumber, int accountClass)
         {
-            var S50AccountRange = Sage50AccountRange.Where(a => a.StartAccount <= accountNumber && a.EndAccount >= accountNumber).FirstOrDefault();
-            if (S50AccountRange == null)
+            var accountRange = Sage50AccountRange.Where(a => a.StartAccount <= accountNumber && a.EndAccount >= accountNumber).FirstOrDefault();
+            if (accountRange == null)
             {
                 Status.Error( StatusArea.Mapping, ResourceUtil.GetString("ErrorReport_InvalidAccountRange"));
                 return null;
@@ -46,7 +46,7 @@ namespace Sage.CA.ZALVADOR.S50.Migration.S50
 
             // Range classes 1 to 5 stand for asset, liability, equity, revenue and expense; any
             // other class returns null without logging an error.
-            switch (S50AccountRange.AccountClass)
+            switch (accountRange.AccountClass)
             {
                 case (int)S50AccountRange.S50AccountClass.Asset: return this._assetCategory.GetAccountClassDesc(accountClass);
                 case (int)S50AccountRange.S50AccountClass.Liability: return this._liabilityCategory.GetAccountClassDesc(accountClass);
@@ -74,16 +74,16 @@ namespace Sage.CA.ZALVADOR.S50.Migration.S50
         }
         public string GetS50AccountGroup(long accountNumber)
         {
-            var S50AccountRange = Sage50AccountRange
+            var accountRange = Sage50AccountRange
                .Where(a => a.StartAccount <= accountNumber && a.EndAccount >= accountNumber).FirstOrDefault();
 
-            if (S50AccountRange == null)
+            if (accountRange == null)
             {
                 Status.Error(StatusArea.Mapping, ResourceUtil.GetString("ErrorReport_InvalidAccountRange"));
                 return null;
             }
 
-            switch (S50AccountRange.AccountClass)
+            switch (accountRange.AccountClass)
             {
                 case (int)S50AccountRange.S50AccountClass.Asset: return Sage50AccountGroup.ASSET;
                 case (int)S50AccountRange.S50AccountClass.Liability: return Sage50AccountGroup.LIABILITY;
