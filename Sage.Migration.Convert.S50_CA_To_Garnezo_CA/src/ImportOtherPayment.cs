@@ -189,7 +189,7 @@ namespace Sage.Migration.Convert.S50_CA_To_Garnezo_CA
                     if (ledgerId != paymentLine.ledger_account_id)
                     {
                         // create a journal to suspend PST
-                        Decimal taxAmount = paymentLine.net_amount.Value + BelviVanTax.GetPstTaxAmount(paymentLine.tax_amount, paymentLine.tax_rate_id);
+                        Decimal taxAmount = paymentLine.net_amount.Value + BelviVanTax.GetPstTaxAmount(paymentLine.tax_amount, paymentLine.tax_rate_id, data.TaxLookupInfo?.TaxEntryDate);
                         CreateSuspenseLedgerAccountJournalEntry(ledgerId, taxAmount, payment.reference, data.JournalId, data.Date);
 
                         paymentLine.ledger_account_id = ledgerId;
@@ -240,7 +240,7 @@ namespace Sage.Migration.Convert.S50_CA_To_Garnezo_CA
                     if (ledgerId != paymentLine.ledger_account_id)
                     {
                         // create a journal to suspend PST
-                        Decimal taxAmount = BelviVanTax.GetPstTaxAmount(paymentLine.tax_amount, paymentLine.tax_rate_id);
+                        Decimal taxAmount = BelviVanTax.GetPstTaxAmount(paymentLine.tax_amount, paymentLine.tax_rate_id, data.TaxLookupInfo?.TaxEntryDate);
                         CreateSuspenseLedgerAccountJournalEntry(ledgerId, taxAmount, payment.reference, data.JournalId, data.Date);
 
                         paymentLine.ledger_account_id = ledgerId;
@@ -408,7 +408,7 @@ namespace Sage.Migration.Convert.S50_CA_To_Garnezo_CA
                     if (ledgerId != paymentLine.ledger_account_id)
                     {
                         // create a journal to suspend PST
-                        decimal taxAmount = BelviVanTax.GetPstTaxAmount(paymentLine.tax_amount, paymentLine.tax_rate_id);
+                        decimal taxAmount = BelviVanTax.GetPstTaxAmount(paymentLine.tax_amount, paymentLine.tax_rate_id, data.TaxLookupInfo?.TaxEntryDate);
                         CreateSuspenseLedgerAccountJournalEntry(ledgerId, -taxAmount, receipt.reference, data.JournalId, data.Date);
 
                         paymentLine.ledger_account_id = ledgerId;

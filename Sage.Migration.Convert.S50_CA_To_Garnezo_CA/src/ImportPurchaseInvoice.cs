@@ -214,7 +214,7 @@ namespace Sage.Migration.Convert.S50_CA_To_Garnezo_CA
                         {
                             // create suspense account journal entry
                             decimal amt = invoice_line.total_amount.Value - invoice_line.tax_amount.Value;
-                            amt += BelviVanTax.GetPstTaxAmount(invoice_line.tax_amount, invoice_line.tax_rate_id);
+                            amt += BelviVanTax.GetPstTaxAmount(invoice_line.tax_amount, invoice_line.tax_rate_id, data.TaxLookupInfo?.TaxEntryDate);
                             CreateSuspenseLedgerAccountJournalEntry(newLedgerAccountId, amt, entity.reference, data.JournalId, data.JournalDate);
                             invoice_line.ledger_account_id = newLedgerAccountId;
                         }
@@ -264,7 +264,7 @@ namespace Sage.Migration.Convert.S50_CA_To_Garnezo_CA
                     if (newLedgerAccountId != invoice_line.ledger_account_id)
                     {
                         // create suspense account journal entry
-                        decimal amt = BelviVanTax.GetPstTaxAmount(invoice_line.tax_amount, invoice_line.tax_rate_id);
+                        decimal amt = BelviVanTax.GetPstTaxAmount(invoice_line.tax_amount, invoice_line.tax_rate_id, data.TaxLookupInfo?.TaxEntryDate);
                         CreateSuspenseLedgerAccountJournalEntry(newLedgerAccountId, amt, entity.reference, data.JournalId, data.JournalDate);
                         invoice_line.ledger_account_id = newLedgerAccountId;
                     }
@@ -545,7 +545,7 @@ namespace Sage.Migration.Convert.S50_CA_To_Garnezo_CA
                         {
                             // create suspense account journal entry
                             decimal amt = invoice_line.total_amount.Value - invoice_line.tax_amount.Value;
-                            amt += BelviVanTax.GetPstTaxAmount(invoice_line.tax_amount, invoice_line.tax_rate_id);
+                            amt += BelviVanTax.GetPstTaxAmount(invoice_line.tax_amount, invoice_line.tax_rate_id, data.TaxLookupInfo?.TaxEntryDate);
                             // The amount is negated to match the credit note's sign, which is the
                             // reverse of the source.
                             CreateSuspenseLedgerAccountJournalEntry(newLedgerAccountId, -amt, entity.reference, data.JournalId, data.JournalDate);
@@ -590,7 +590,7 @@ namespace Sage.Migration.Convert.S50_CA_To_Garnezo_CA
                     if (newLedgerAccountId != invoice_line.ledger_account_id)
                     {
                         // create suspense account journal entry
-                        decimal amt = BelviVanTax.GetPstTaxAmount(invoice_line.tax_amount, invoice_line.tax_rate_id);
+                        decimal amt = BelviVanTax.GetPstTaxAmount(invoice_line.tax_amount, invoice_line.tax_rate_id, data.TaxLookupInfo?.TaxEntryDate);
                         CreateSuspenseLedgerAccountJournalEntry(newLedgerAccountId, -amt, entity.reference, data.JournalId, data.JournalDate);
                         invoice_line.ledger_account_id = newLedgerAccountId;
                     }

@@ -126,6 +126,14 @@ namespace Security.Tests
         }
 
         [Fact]
+        public void PstShare_OfACodeWhoseRateChanged_IsTakenAtTheTransactionDate()
+        {
+            // GST_PST_SK is GST 5% + PST 5% up to 2017-03-22, and GST 5% + PST 6% after, so
+            // a 2016 tax of 10.00 holds 5.00 of PST, not 10.00 * 6 / 11.
+            Assert.Equal(5.00M, BelviVanTax.GetPstTaxAmount(10.00M, "GST_PST_SK", new DateTime(2016, 6, 1)));
+        }
+
+        [Fact]
         public void Reports_AreWrittenForTheRun_AndTheFinalPageLinksThem()
         {
             var folder = Path.Combine(Path.GetTempPath(), "BelviVanTargetTests");

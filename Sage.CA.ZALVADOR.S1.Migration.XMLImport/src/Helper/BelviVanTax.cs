@@ -676,17 +676,17 @@ namespace Sage.CA.ZALVADOR.S1.Migration.XMLImport.Helper
         /// </summary>
         /// <param name="totalTaxAmount"> total tax amount from PA tax detail.</param>
         /// <param name="s1TaxCode"> tax code in the transaction contains PST (SK/BC/MB).</param>
+        /// <param name="dateTime"> the transaction's tax date, which picks the row of a code whose rate changed.</param>
         /// <returns> PST part of the total tax amount, or zero if no PST applies.</returns>
-        public static decimal GetPstTaxAmount(decimal? totalTaxAmount, string s1TaxCode)
+        public static decimal GetPstTaxAmount(decimal? totalTaxAmount, string s1TaxCode, DateTime? dateTime)
         {
             if (string.IsNullOrEmpty(s1TaxCode) || totalTaxAmount == null || totalTaxAmount == decimal.Zero)
             {
                 return decimal.Zero;
             }
 
-            // The first code match is taken without any date check. For codes that appear twice,
-            // such as GST_PST_SK, the later-dated row listed first is always used.
-            var taxRate = BelviVanTaxRates.FirstOrDefault(x => x.Code == s1TaxCode);
+            // For codes that appear twice, such as GST_PST_SK, the date picks the row.
+            var taxRate = BelviVanTaxRates.FirstOrDefault(x => x.Code == s1TaxCode && x.CanTaxBeUsed(dateTime));
             // SingleOrDefault throws if a code ever holds two PST entries.
             var pstTaxInfo = taxRate?.TaxInfoList?.SingleOrDefault(x => x.Type == TaxType.PST);
 
