@@ -146,22 +146,17 @@ namespace Sage.UK.ZALVADOR.S50.Migration.XMLImport
 			}
 			try
 			{
-				using (BinaryWriter oB = new BinaryWriter(File.Open(Path.Combine(TargetFolder, filename), FileMode.Open)))
+				using (BinaryWriter oB = new BinaryWriter(File.Open(Path.Combine(TargetFolder, filename), FileMode.Open), System.Text.Encoding.GetEncoding(1252)))
 				{
 					oB.Seek(offset, SeekOrigin.Begin);
 					// Writes size - 1 characters from value, space-padded or cut off to fit, then
 					// a terminator. Example: value "AB", size 5 writes 'A','B',' ',' ' and then
-					// the int 0.
+					// a zero byte. Each character takes one byte of the Windows code page 1252.
 					for (int i = 0; i < size - 1; i++)
 					{
-						// BinaryWriter encodes each char with its default UTF-8 encoding, so a
-						// non-ASCII character takes more than one byte and shifts the rest of the
-						// field.
 						oB.Write(i < value.Length ? Convert.ToChar(value.Substring(i, 1)) : Convert.ToChar(" "));
 					}
-					// Write(0) takes the int overload, so the terminator is four zero bytes and
-					// the patch spans size + 3 bytes, not size.
-					oB.Write(0); //null string
+					oB.Write((byte)0); //null string
 					return true;
 				}
 			}
@@ -242,9 +237,8 @@ namespace Sage.UK.ZALVADOR.S50.Migration.XMLImport
 			{
 				using (BinaryWriter oB = new BinaryWriter(File.Open(Path.Combine(TargetFolder, filename), FileMode.Open)))
 				{
-					// Here offset indexes into block, not into the file. The writer starts at
-					// position 0, so the bytes always land at the start of the file.
-					oB.Write(block, offset, size);
+					oB.Seek(offset, SeekOrigin.Begin);
+					oB.Write(block, 0, size);
 				}
 			}
 			catch (Exception)
@@ -288,8 +282,8 @@ namespace Sage.UK.ZALVADOR.S50.Migration.XMLImport
 			BinaryWriter oB = null;
 			try
 			{
-				// Opening with FileMode.Open means a missing file throws and is swallowed by the
-				// catch, so the patch is silently skipped.
+				// Opening with FileMode.Open means a missing file throws; the catch passes it on to
+				// the importer, which reports it.
 				using (oB = new BinaryWriter(File.Open(Path.Combine(TargetFolder, filename), FileMode.Open, FileAccess.ReadWrite)))
 				{
 					oB.Seek(offset, SeekOrigin.Begin);
@@ -301,7 +295,7 @@ namespace Sage.UK.ZALVADOR.S50.Migration.XMLImport
 			}
 			catch (Exception)
 			{
-				return;
+				throw;
 			}
 			finally
 			{

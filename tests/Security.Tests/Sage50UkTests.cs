@@ -130,7 +130,15 @@ namespace Security.Tests
             Assert.Equal("PTRADE   P1", _company.Field("PriceRecord", 1, "REFERENCE"));
             Assert.Equal(new[] { "C1", "1", "Invoice" }, new[] { "ACCOUNT_REF", "TYPE", "DETAILS" }.Select(n => _company.Posted("HeaderData", n)));
             Assert.Equal(new[] { "4000", "100", "20", "1" }, new[] { "NOMINAL_CODE", "NET_AMOUNT", "TAX_AMOUNT", "TAX_CODE" }.Select(n => _company.Posted("SplitData", n)));
-            Assert.Equal("user1", Encoding.ASCII.GetString(File.ReadAllBytes(Path.Combine(_company.DataFolder, "ESUBMSSN.DTA")), 0x01F0, 5));
+            var submission = File.ReadAllBytes(Path.Combine(_company.DataFolder, "ESUBMSSN.DTA"));
+            Assert.Equal("user1", Encoding.ASCII.GetString(submission, 0x01F0, 5));
+            Assert.Equal("José ", Encoding.GetEncoding(1252).GetString(submission, 0x0221, 5));
+        }
+
+        [Fact]
+        public void PatchingAMissingFileFails()
+        {
+            Assert.ThrowsAny<IOException>(() => SDO.BinaryPatchFile("MISSING.DTA", 0, (byte)1));
         }
 
         [Fact]
