@@ -38,13 +38,12 @@ namespace Sage.UK.ZALVADOR.S50.Migration.XMLImport
         public byte EuroSale { get; set; } // EU Sales 
 
         /// <summary>
-        /// IncludeInReturn defaults to 1, unlike the other flags. An absent attribute leaves the
-        /// CLR default of 0, so a value of 1 that was skipped on writing comes back as 0 on
-        /// reading. Keep this default in step with the reader.
+        /// IncludeInReturn defaults to 1, unlike the other flags, so an absent attribute reads as
+        /// 1. Keep the initial value in step with DefaultValue.
         /// </summary>
         [System.Xml.Serialization.XmlAttribute]
         [System.ComponentModel.DefaultValue(1)]
-        public byte IncludeInReturn { get; set; } // Include VAT in Return 
+        public byte IncludeInReturn { get; set; } = 1; // Include VAT in Return 
 
         [System.Xml.Serialization.XmlAttribute]
         [System.ComponentModel.DefaultValue(0)]
